@@ -302,7 +302,7 @@ Class LicenzaMx
             Return mPunti
         End Get
     End Property
-    Public ReadOnly Property Options(ByVal i As Integer) As Boolean
+    Default Public ReadOnly Property Options(ByVal i As Integer) As Boolean
         Get
             ' An out-of-range index is clamped, so -1 reads option 0 and 9 reads option 7.
             If i < 0 Then

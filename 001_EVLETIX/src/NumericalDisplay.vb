@@ -84,25 +84,25 @@ Public Class NumericalDisplay
                     Else
                         Select Case mCanale.AlarmType
 
-                            Case DataRec.AlarmTypes.High
+                            Case DataRec.AlarmTypes.H
+                                lblHighHigh.BackColor = cColoreOff
+                                lblHigh.BackColor = cColoreOn
+                                lblLow.BackColor = cColoreOff
+                                lblLowLow.BackColor = cColoreOff
+
+                            Case DataRec.AlarmTypes.HH
                                 lblHighHigh.BackColor = cColoreOn
                                 lblHigh.BackColor = cColoreOn
                                 lblLow.BackColor = cColoreOff
                                 lblLowLow.BackColor = cColoreOff
 
-                            Case DataRec.AlarmTypes.HighHigh
-                                lblHighHigh.BackColor = cColoreOff
-                                lblHigh.BackColor = cColoreOn
-                                lblLow.BackColor = cColoreOff
-                                lblLowLow.BackColor = cColoreOff
-
-                            Case DataRec.AlarmTypes.Low
+                            Case DataRec.AlarmTypes.L
                                 lblHighHigh.BackColor = cColoreOff
                                 lblHigh.BackColor = cColoreOff
                                 lblLow.BackColor = cColoreOn
                                 lblLowLow.BackColor = cColoreOff
 
-                            Case DataRec.AlarmTypes.LowLow
+                            Case DataRec.AlarmTypes.LL
                                 lblHighHigh.BackColor = cColoreOff
                                 lblHigh.BackColor = cColoreOff
                                 lblLow.BackColor = cColoreOn

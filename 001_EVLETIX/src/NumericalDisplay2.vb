@@ -43,7 +43,7 @@ Public Class NumericalDisplay2
             Try
                 If mCanale.Valido Then
                     Select Case mCanale.DataType
-                        Case EVLETIX.Modbus.TipoDiDati.Bit
+                        Case EVLETIX.Modbus.TipoDiDati.BOOL
 
                             If mCanale.Value Then
                                 Me.lblValore.Text = "ON"

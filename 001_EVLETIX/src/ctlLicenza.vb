@@ -21,34 +21,34 @@ Public Class ctlLicenza
     End Sub
 
     Private Sub Init()
-        LicenzaMx.FindLicence()
-        If LicenzaMx.IsLicenced Then
-            lblUser.Text = LicenzaMx.User
+        modMainDR.LicenzaMx.FindLicence()
+        If modMainDR.LicenzaMx.IsLicenced Then
+            lblUser.Text = modMainDR.LicenzaMx.User
             ' A licence with zero points means no limit on points.
-            If LicenzaMx.Punti = 0 Then
+            If modMainDR.LicenzaMx.Punti = 0 Then
                 lblPunti.Text = Testi.PuntiIllimitati
             Else
-                lblPunti.Text = LicenzaMx.Punti.ToString
+                lblPunti.Text = modMainDR.LicenzaMx.Punti.ToString
             End If
             ' Minor version is padded to two digits, so major 3 and minor 5 show as "3.05".
-            lblVersioneMax.Text = LicenzaMx.MajorVersionMax.ToString + "." + LicenzaMx.MinorVersionMax.ToString("00")
+            lblVersioneMax.Text = modMainDR.LicenzaMx.MajorVersionMax.ToString + "." + modMainDR.LicenzaMx.MinorVersionMax.ToString("00")
             ' Feature indexes 0 to 3 drive labels lblOpzione1 to lblOpzione4.
-            If LicenzaMx(0) Then
+            If modMainDR.LicenzaMx(0) Then
                 lblOpzione1.Text = Testi.Abilitato
             Else
                 lblOpzione1.Text = Testi.Disabilitato
             End If
-            If LicenzaMx(1) Then
+            If modMainDR.LicenzaMx(1) Then
                 lblOpzione2.Text = Testi.Abilitato
             Else
                 lblOpzione2.Text = Testi.Disabilitato
             End If
-            If LicenzaMx(2) Then
+            If modMainDR.LicenzaMx(2) Then
                 lblOpzione3.Text = Testi.Abilitato
             Else
                 lblOpzione3.Text = Testi.Disabilitato
             End If
-            If LicenzaMx(3) Then
+            If modMainDR.LicenzaMx(3) Then
                 lblOpzione4.Text = Testi.Abilitato
             Else
                 lblOpzione4.Text = Testi.Disabilitato

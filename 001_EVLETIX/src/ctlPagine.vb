@@ -44,6 +44,7 @@ Public Class ctlPagine
 
     Private Sub btnDeletePagina_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeletePagina.Click
         ' Grid row 0 is the header, hence the -1.
+        If grdPagine.RowSel < 1 Then Exit Sub
         mTables.Pages.Rows.RemoveAt(grdPagine.RowSel - 1)
         MyBase.OnTextChanged(EventArgs.Empty)
     End Sub

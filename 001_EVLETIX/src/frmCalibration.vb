@@ -105,6 +105,8 @@ Friend Class frmCalibration
     Private Sub updateUI()
         Dim j As Int32
         Dim top As ctlCalibIntestazione
+        ' After the last point there is no column left to fill (with 5 points mStep = 5 is out of range).
+        If mStep >= mCalibrazione.CalibRow.Punti Then ctlCalibBottom.Enabled = False : Exit Sub
         top = ctlCalibTop.CtlCalibIntestazioni(mStep)
         For j = 0 To mCalibrazione.CalibRow.Punti - 1
             If j = mStep Then
@@ -144,6 +146,8 @@ Friend Class frmCalibration
     ''' </summary>
     Private Sub btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlCalibBottom.TextChanged
         mStep += 1
+        ' Each point averages only its own samples, so the button waits for a full new window.
+        mMedie.ForEach(Sub(m) m.Reset())
         updateUI()
         If mStep > mCalibrazione.CalibRow.Punti - 1 Then
             Me.calcolaCalibrazione()

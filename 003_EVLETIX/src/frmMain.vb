@@ -8,7 +8,7 @@ Imports Landador.Controlli.Renderer
 Imports Landador.Extensions
 Imports EVLETIX.Finestre
 Imports EVLETIX.Risorse
-Imports EVLETIX.Res
+Imports Res
 
 Partial Public Class frmMain
     Implements EVLETIX.Driver.IParentObject
@@ -396,7 +396,7 @@ Partial Public Class frmMain
         msVisualizza.Visible = False
 
         ' Start OPC Data access
-        ServerOPC.Initialize(500, Logger, Not (LicenzaOK()))
+        ServerOPC.LoadConfiguration(Logger, SettingUA) : ServerOPC.Initialize(Logger)
         ' variabili di sistema in formato Object
         InitTags()
 
@@ -412,7 +412,7 @@ Partial Public Class frmMain
     Private WithEvents mTimerChiusura As Timer
     Const IntervalTimerChiusura As Integer = 5000
 
-    Private Sub frm_Closing(sender As Object, e As ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frm_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Dim conn As Integer = 0
 
         conn = ServerOPC.ClientConnections
@@ -422,7 +422,7 @@ Partial Public Class frmMain
             mTimerChiusura.Interval = IntervalTimerChiusura
             Chiusura = True
             Logger.WriteInfo(Testi.OPC_RequestDisconnect)
-            ServerOPC.RequestDisconnect()
+            ServerOPC.Server.Stop()
             e.Cancel = True
             mTimerChiusura.Start()
         End If
@@ -626,7 +626,7 @@ Partial Public Class frmMain
             count = 0
 
             If Progetto IsNot Nothing AndAlso Not Progetto.DR.DemoMode AndAlso Not l Then
-                If LicenzaMx.IsLicenced Then
+                If modMainDR.LicenzaMx.IsLicenced Then
                     If LicenzaOpzioneOK(LicenzaTipoOpzione.MultiClient) Then
                         slLicenza.Text = Testi.LicenzaDemo & Testi.LicenzaCanali
                     Else

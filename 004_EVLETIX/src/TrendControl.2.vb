@@ -718,7 +718,7 @@ Partial Public Class TrendControl
 
     Friend Function getChannelFromName(nome As String) As Channel
         ' Returns Nothing when no channel has that name.
-        Return mChannels.Find(Function(c As Channel) c.Nome = nome)
+        Return mChannels.Find(Function(c As Channel) c.Name = nome)
     End Function
 
     Private Function getPennaFromName(nome As String) As Penna

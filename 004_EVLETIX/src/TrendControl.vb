@@ -33,10 +33,10 @@ Partial Public Class TrendControl
     ''' </summary>
     Private Const FORMAT_DOUBLE As String = "0.000"
 
-    Private mPenne As List(Of Penna)
+    Private mPenne As New List(Of Penna)
 
-    Private mAllChannels As List(Of Channel)
-    Private mChannels As List(Of Channel)
+    Private mAllChannels As New List(Of Channel)
+    Private mChannels As New List(Of Channel)
     Private mFile As String
 
     Private mShowMinMax As Boolean        'Flag visibilitÓ dati min max
@@ -82,7 +82,7 @@ Partial Public Class TrendControl
     Private mReportSettings As ReportSettings
     Private mNumeroPenne As Integer
     Private mReport As C1.C1Report.C1Report
-    Private mDataTableNames As List(Of String)
+    Private mDataTableNames As New List(Of String)
     Private mDstt As String
     Private mSeriesList As ChartDataSeriesCollection
 

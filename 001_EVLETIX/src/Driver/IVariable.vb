@@ -67,6 +67,11 @@ Public Interface IVariable
     ''' Effettua la scrittura del valore newValue.
     ''' </summary>
     Function WriteValue(ByRef newValue As Object) As Boolean
+    ReadOnly Property Name As String
+    Property Description As String
+    Property Handle As Int32
+    ReadOnly Property ItemID As String
+    Sub UpdateTag(ByVal value As Object, ByVal quality As Quality, ByVal timestamp As Date)
 End Interface
 
 End Namespace

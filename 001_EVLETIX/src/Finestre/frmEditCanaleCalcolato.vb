@@ -387,7 +387,7 @@ Public Class frmEditCanaleCalcolato
             Dim index As Integer = Me.txtEspressione.SelectionStart
             Me.txtEspressione.Text = Me.txtEspressione.Text.Insert(index, fr.Funzione)
             Select Case fr.Tipo
-                Case frmAddFunzione.TipoFunzione.digitale_uscita, frmAddFunzione.TipoFunzione.digitale_ingresso
+                Case frmAddFunzione.TipoFunzione.digitale
                     Me.txtEspressione.SelectionStart = index + fr.Funzione.Length
                 Case frmAddFunzione.TipoFunzione.analogica
                     ' For analog functions the caret ends one character before the end of the

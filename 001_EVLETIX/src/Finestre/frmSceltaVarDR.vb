@@ -139,7 +139,7 @@ Public Class frmSceltaVarDR
             If grd.SelectedRows.Count > 0 Then
                 Dim r As DS.DsVariabili.SceltaVarRow = DsVar.SceltaVar.Item(grd.SelectedRows(0))
                 If r.Enabled Then
-                    Return DirectCast(mTWS.Moduli(lbModuli.SelectedIndex).Bits(r.Index), Variabili.VariableBit).Bit
+                    Return DirectCast(If(IndiceModulo = -2, mTWS.ModuloRTU1, mTWS.Moduli(IndiceModulo)).Bits(r.Index), Variabili.VariableBit).Bit
                 End If
             End If
             Return -1

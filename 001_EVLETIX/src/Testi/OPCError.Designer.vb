@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports System
 
-Namespace Testi
     
     '''<summary>
     '''  Classe di risorse fortemente tipizzata per la ricerca di stringhe localizzate e così via.
@@ -401,4 +400,3 @@ Namespace Testi
             End Get
         End Property
     End Class
-End Namespace

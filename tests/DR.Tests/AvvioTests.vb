@@ -1,0 +1,42 @@
+Imports System.IO
+Imports EVLETIX
+Imports Xunit
+
+''' <summary>
+''' L'avvio del programma: Init (come all'evento Startup di My.MyApp) e il caricamento della
+''' finestra principale, poi l'apertura del progetto d'esempio dalla lista dei file recenti.
+''' </summary>
+Public Class AvvioTests
+
+    <Fact>
+    Public Sub AvviaEApreUnProgettoRecente()
+        ' Le impostazioni dell'utente (DR.ini) vanno in una cartella di prova.
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N")))
+        Dim file As String = ProgettoTests.CopiaEsempio()
+
+        modMainDR.Init()
+        Assert.NotNull(modMainDR.FormMain)
+        Assert.NotNull(modMainDR.Logger)
+        Assert.True(Directory.Exists(modMainDR.Setting.CartellaProgetti))
+
+        modMainDR.Setting.FileRecenti = New List(Of String) From {file}
+        Dim f As frmMain = modMainDR.FormMain
+        f.Show()
+        Application.DoEvents()
+        Dim ms = CType(f.Controls.Find("ms", True)(0), MenuStrip)
+        Assert.True(ms.Visible)
+        Assert.Single(f.FileRecenti)
+
+        Dim recenti = CType(ms.Items.Find("msFileRecenti", True)(0), ToolStripMenuItem)
+        recenti.DropDownItems(0).PerformClick()
+        Application.DoEvents()
+        Assert.NotNull(modMainDR.Progetto)
+        Assert.Equal(file, modMainDR.Progetto.DR.File)
+        Assert.EndsWith(file, f.Text)
+        Assert.True(ms.Items.Find("msVisualizza", True)(0).Visible)
+
+        f.Close()
+        Assert.True(IO.File.Exists(modMainDR.FileImpostazioni))
+    End Sub
+
+End Class

@@ -1,0 +1,140 @@
+Imports System.IO
+Imports EVLETIX
+Imports Xunit
+
+''' <summary>
+''' Le pagine che modificano il progetto, usate dalla finestra principale come farebbe l'utente:
+''' impostazioni generali, canali (acquisiti, calcolati, aggiunti dai moduli), gruppi e unità.
+''' </summary>
+Public Class PagesTests
+
+    Private Shared Function Trova(Of T As Control)(ByVal c As Control, ByVal nome As String) As T
+        Return CType(c.Controls.Find(nome, True)(0), T)
+    End Function
+
+    ''' <summary>Esegue azione sulla finestra di tipo T appena si apre (modale).</summary>
+    Private Shared Sub AllaFinestra(Of T As Form)(ByVal azione As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 If f IsNot Nothing AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     azione(f)
+                                 End If
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    ''' <summary>Avvia il programma e apre una copia del progetto d'esempio.</summary>
+    Private Shared Function ApriEsempio() As frmMain
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N")))
+        Dim file As String = ProgettoTests.CopiaEsempio()
+        modMainDR.Init()
+        modMainDR.Setting.FileRecenti = New List(Of String) From {file}
+        Dim f As frmMain = modMainDR.FormMain
+        f.Show()
+        Application.DoEvents()
+        Menu(f, "msFileRecenti").DropDownItems(0).PerformClick()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function Menu(ByVal f As frmMain, ByVal nome As String) As ToolStripMenuItem
+        Return CType(Trova(Of MenuStrip)(f, "ms").Items.Find(nome, True)(0), ToolStripMenuItem)
+    End Function
+
+    Private Shared Function Pagina(Of T As Control)(ByVal f As frmMain, ByVal voce As String) As T
+        Menu(f, voce).PerformClick()
+        Application.DoEvents()
+        Return Trova(Of Control)(f, "pnlMain").Controls.OfType(Of T)().First()
+    End Function
+
+    <Fact>
+    Public Sub ImpostazioniGeneraliModificanoIlProgetto()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim g As ctlGenerale = Trova(Of Control)(f, "pnlMain").Controls.OfType(Of ctlGenerale)().First()
+            Assert.Equal("Esempio", Trova(Of TextBox)(g, "txtNomeFileRec").Text)
+            Assert.Equal("127.0.0.1", Trova(Of TextBox)(g, "txtIndirizzoIP").Text)
+            Assert.False(f.Modificato)
+
+            Trova(Of TextBox)(g, "txtNomeFileRec").Text = "Prova"
+            Trova(Of ComboBox)(g, "cmbProtocollo").SelectedItem = Modbus.Protocollo.ModbusRTU
+            Trova(Of NumericUpDown)(g, "nudSalvataggio").Value = 10
+            Assert.True(f.Modificato)
+            Assert.False(Trova(Of TextBox)(g, "txtIndirizzoIP").Enabled)
+            Assert.True(Trova(Of ComboBox)(g, "cmbPortaSeriale").Enabled)
+
+            Menu(f, "msFileSalva").PerformClick()
+            Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
+            Assert.Equal("Prova", dr.NomeFileRec)
+            Assert.Equal(Modbus.Protocollo.ModbusRTU, dr.Protocollo)
+            Assert.Equal(10, dr.TempoSalvataggio)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CanaliAggiuntiDaiModuliEntranoNelProgetto()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+            AllaFinestra(Of Finestre.frmAddChannels)(Sub(a)
+                                                        Dim lb = Trova(Of ListBox)(a, "lbModuli")
+                                                        lb.ClearSelected()
+                                                        lb.SelectedIndex = 1
+                                                        Trova(Of Button)(a, "btnOK").PerformClick()
+                                                    End Sub)
+            Trova(Of Button)(c, "btnAggiungiModuli").PerformClick()
+            Assert.True(f.Modificato)
+
+            Dim tab As DataRec.DataRecDS = modMainDR.Progetto.DR.Tabelle
+            Dim pressione = tab.Channels.FindChannelByName("Pressione")
+            Assert.Equal(2S, pressione.SlaveNumber)
+            Assert.Equal(10S, pressione.Address)
+            Assert.Equal(30000.0, pressione.FSIng)
+            Assert.Equal(CShort(-1), pressione.Bit)
+            Dim guasto = tab.Channels.FindChannelByName("Guasto")
+            Assert.Equal(1S, guasto.Bit)
+            Assert.Equal(12S, guasto.Address)
+            Assert.Equal(8, tab.Channels.Count)
+            Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Guasto"))
+
+            Menu(f, "msFileSalva").PerformClick()
+            Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
+            Assert.Equal(8, dr.Tabelle.Channels.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CanaleCalcolatoConTSat()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+            AllaFinestra(Of Finestre.frmEditCanaleCalcolato)(Sub(e)
+                                                                Trova(Of TextBox)(e, "txtNome").Text = "Ebollizione"
+                                                                Trova(Of TextBox)(e, "txtEspressione").Text = "TSat(Temperatura * 1000, ""Water"") - 273.15"
+                                                                Trova(Of Button)(e, "btnOK").PerformClick()
+                                                            End Sub)
+            Trova(Of Button)(c, "btnNuovoCalcolato").PerformClick()
+
+            Dim r = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Ebollizione")
+            Assert.True(r.ISFormula)
+            Dim v As Double
+            Assert.True(modMainDR.Progetto.ValoreCanaleCalcolato("TSat(101325, ""Water"") - 273.15", v))
+            Assert.InRange(v, 99.9, 100.1)
+            Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Ebollizione"))
+
+            ' Il canale nuovo è tra quelli che il gruppo analogico può accogliere.
+            Dim p As ctlPagine = Pagina(Of ctlPagine)(f, "msVisualizzaGruppiCanali")
+            Dim lv = Trova(Of ListView)(p, "lvCanaliNonSelezionati")
+            Assert.Contains(lv.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Ebollizione")
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class
