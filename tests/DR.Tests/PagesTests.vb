@@ -80,6 +80,23 @@ Public Class PagesTests
         Dim f As frmMain = ApriEsempio()
         Try
             Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+
+            ' Canale nuovo: il selettore si apre da solo; si sceglie Portata del secondo modulo.
+            AllaFinestra(Of Finestre.frmSceltaVarDR_IO)(Sub(s)
+                                                           Trova(Of ListBox)(s, "lbModuli").SelectedIndex = 1
+                                                           Dim grd = Trova(Of Control)(s, "grd")
+                                                           CallByName(grd, "Row", CallType.Let, 1)
+                                                           GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
+                                                           Trova(Of Button)(s, "btnOK").PerformClick()
+                                                           AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick())
+                                                       End Sub)
+            Trova(Of Button)(c, "btnNuovo").PerformClick()
+            Dim portata = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Portata")
+            Assert.Equal(2S, portata.SlaveNumber)
+            Assert.Equal(11S, portata.Address)
+            Assert.Equal(CInt(Modbus.TipoVariabiliModbus.modbusOutputRegister), portata.IDRegisterType)
+            Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Portata"))
+
             AllaFinestra(Of Finestre.frmAddChannels)(Sub(a)
                                                         Dim lb = Trova(Of ListBox)(a, "lbModuli")
                                                         lb.ClearSelected()
@@ -98,12 +115,12 @@ Public Class PagesTests
             Dim guasto = tab.Channels.FindChannelByName("Guasto")
             Assert.Equal(1S, guasto.Bit)
             Assert.Equal(12S, guasto.Address)
-            Assert.Equal(8, tab.Channels.Count)
+            Assert.Equal(9, tab.Channels.Count)
             Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Guasto"))
 
             Menu(f, "msFileSalva").PerformClick()
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
-            Assert.Equal(8, dr.Tabelle.Channels.Count)
+            Assert.Equal(9, dr.Tabelle.Channels.Count)
         Finally
             f.Close()
         End Try

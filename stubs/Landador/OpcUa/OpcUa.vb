@@ -8,8 +8,8 @@ Namespace Marcom.OPCUA.Server
 
     ''' <summary>What a node manager sees of its server.</summary>
     Public Interface IServerInternal
-        ''' <summary>The server's type table (this stand-in keeps none).</summary>
-        ReadOnly Property TypeTree As Object
+        ''' <summary>The server's type table (this stand-in keeps none: built-in types only).</summary>
+        ReadOnly Property TypeTree As ITypeTable
         ReadOnly Property SessionManager As SessionManager
         ''' <summary>Index of a namespace URI in the server's table, adding it when new.</summary>
         Function GetNamespaceIndex(ByVal uri As String) As UShort
@@ -252,10 +252,10 @@ Namespace Landador.OPCUA.Server
         Private Class ServerData
             Implements IServerInternal
 
-            Private ReadOnly mNamespaces As New List(Of String) From {"http://opcfoundation.org/UA/"}
-
-            Public ReadOnly Property TypeTree As Object Implements Marcom.OPCUA.Server.IServerInternal.TypeTree
+            Public ReadOnly Property TypeTree As ITypeTable Implements Marcom.OPCUA.Server.IServerInternal.TypeTree
             Public ReadOnly Property SessionManager As New Marcom.OPCUA.Server.SessionManager Implements Marcom.OPCUA.Server.IServerInternal.SessionManager
+
+            Private ReadOnly mNamespaces As New List(Of String) From {"http://opcfoundation.org/UA/"}
 
             Public Function GetNamespaceIndex(ByVal uri As String) As UShort Implements Marcom.OPCUA.Server.IServerInternal.GetNamespaceIndex
                 SyncLock mNamespaces
