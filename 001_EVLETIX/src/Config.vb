@@ -4,7 +4,7 @@ Imports Landador.Configurazione
 ''' Configurazione del DataRecorder: guida, percorso del TrendViewer e tipi di progetto del
 ''' dispositivo.
 ''' </summary>
-Public Module Config
+Public NotInheritable Class Config
 
     ''' <summary>
     ''' Tipo di progetto del dispositivo (attributo TipoProgetto della sua configurazione).
@@ -21,7 +21,7 @@ Public Module Config
     ''' <summary>
     ''' La guida del programma (la stessa di modMainDR).
     ''' </summary>
-    Public ReadOnly Property HTMLHelp As HTMLHelp
+    Public Shared ReadOnly Property HTMLHelp As HTMLHelp
         Get
             Return modMainDR.HTMLHelp
         End Get
@@ -30,10 +30,10 @@ Public Module Config
     ''' <summary>
     ''' Il TrendViewer, installato accanto al DataRecorder.
     ''' </summary>
-    Public ReadOnly Property PathTrendViewer As String
+    Public Shared ReadOnly Property PathTrendViewer As String
         Get
             Return App.Directory & "TrendViewer.exe"
         End Get
     End Property
 
-End Module
+End Class

@@ -218,7 +218,7 @@ Partial Public Class TrendControl
 
     Private Sub cmbCanale_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCanale.SelectedIndexChanged
         Dim p As Penna = getPennaFromRow(grdPenne.Row)
-        If cmbCanale.SelectedItem IsNot Nothing Then
+        If cmbCanale.SelectedItem IsNot Nothing AndAlso p IsNot Nothing Then
             p.SetCanale(CType(cmbCanale.SelectedItem, Channel))
             p.Checked = True
             aggiornaPenne()

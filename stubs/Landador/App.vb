@@ -6,7 +6,7 @@ Namespace Landador.Configurazione
 
     ''' <summary>Extensions of the files that sit beside the executable (GetFileApp).</summary>
     Public Enum Estensioni
-        ''' <summary>The help file (HTML Help).</summary>
+        ''' <summary>The help file: a plain HTML page, &lt;program&gt;.htm.</summary>
         hlp
         ''' <summary>The same help file, under the name 004 uses.</summary>
         Help
@@ -20,9 +20,20 @@ Namespace Landador.Configurazione
         Protected Sub New()
         End Sub
 
+        ''' <summary>
+        ''' The program: the entry assembly, or, when a host (e.g. a test runner) loaded the program
+        ''' into its own domain, the loaded assembly with an entry point in the domain's folder.
+        ''' </summary>
         Private Shared ReadOnly Property Asm As Assembly
             Get
-                Return If(System.Reflection.Assembly.GetEntryAssembly(), System.Reflection.Assembly.GetCallingAssembly())
+                Dim a = System.Reflection.Assembly.GetEntryAssembly()
+                If a IsNot Nothing Then Return a
+                Dim baseDir = AppDomain.CurrentDomain.BaseDirectory
+                For Each l In AppDomain.CurrentDomain.GetAssemblies()
+                    If l.IsDynamic OrElse l.EntryPoint Is Nothing Then Continue For
+                    If IO.Path.GetDirectoryName(l.Location).TrimEnd(IO.Path.DirectorySeparatorChar) = baseDir.TrimEnd(IO.Path.DirectorySeparatorChar) Then Return l
+                Next
+                Return GetType(App).Assembly
             End Get
         End Property
 
@@ -57,7 +68,7 @@ Namespace Landador.Configurazione
         Public Shared Function GetFileApp(ByVal estensione As Estensioni) As String
             Dim ext As String
             Select Case estensione
-                Case Estensioni.hlp, Estensioni.Help : ext = ".chm"
+                Case Estensioni.hlp, Estensioni.Help : ext = ".htm"
                 Case Else : ext = "." & estensione.ToString
             End Select
             Return Directory & Assembly & ext

@@ -72,7 +72,10 @@ Namespace Landador.Mail
                 For Each a In message.Attachments
                     msg.Attachments.Add(New Attachment(a.File))
                 Next
-                client = New SmtpClient(Host, Port) With {.EnableSsl = (SslType <> SslMode.None)}
+                Dim server As String = Host
+                Dim serverPort As Integer = Port
+                ServerFor(server, serverPort)
+                client = New SmtpClient(server, serverPort) With {.EnableSsl = (SslType <> SslMode.None)}
                 If AuthenticationMode <> AuthenticationType.None AndAlso Not String.IsNullOrEmpty(User) Then
                     client.Credentials = New NetworkCredential(User, Password)
                 End If
@@ -94,6 +97,25 @@ Namespace Landador.Mail
                     End Try
                     op.PostOperationCompleted(Sub(s) RaiseEvent SendCompleted(Me, DirectCast(s, AsyncCompletedEventArgs)), New AsyncCompletedEventArgs(err, err IsNot Nothing, Nothing))
                 End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Where a server name is sent: the environment variable LANDADOR_MAIL_HOSTS may point
+        ''' names at other servers, as "name=host[:port]" pairs separated by ";" (like a hosts
+        ''' entry, e.g. "mail.vendor.example=localhost:2525" for a mail server on this machine).
+        ''' Unset, or for a name it does not list, the name and port stay as set.
+        ''' </summary>
+        Private Shared Sub ServerFor(ByRef server As String, ByRef serverPort As Integer)
+            Dim map As String = Environment.GetEnvironmentVariable("LANDADOR_MAIL_HOSTS")
+            If String.IsNullOrEmpty(map) Then Return
+            For Each pair As String In map.Split(";"c)
+                Dim kv = pair.Split("="c)
+                If kv.Length <> 2 OrElse Not String.Equals(kv(0).Trim, server, StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim target = kv(1).Trim.Split(":"c)
+                server = target(0)
+                If target.Length > 1 Then serverPort = Integer.Parse(target(1))
+                Return
+            Next
         End Sub
 
     End Class

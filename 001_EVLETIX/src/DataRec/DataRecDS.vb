@@ -342,6 +342,14 @@ Partial Public Class DataRecDS
                 Me("IDDataType") = value
             End Set
         End Property
+        ''' <summary>
+        ''' Digitale quando il tipo di dato è BOOL.
+        ''' </summary>
+        Public ReadOnly Property IsDigital As Boolean
+            Get
+                Return Not IsIDDataTypeNull() AndAlso IDDataType = Modbus.TipoDiDati.BOOL
+            End Get
+        End Property
         Public Property ModuleNumber As Integer
             Get
                 Return Campo(Of Integer)("ModuleNumber")

@@ -1,0 +1,144 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' One test a job of the TrendViewer's menus, toolbar and tabs, each on a recording made here.
+''' </summary>
+Public Class JobTests
+
+    Private Shared Function Opened(nome As String, Optional rows As Integer = 360) As (f As EVLETIX.Finestre.frmMain, db As String)
+        Dim f = TV.Main()
+        Dim db = TV.MakeDb(nome, rows)
+        TV.Open(f, db)
+        f.TabControl.SelectedIndex = 0
+        Return (f, db)
+    End Function
+
+    ''' <summary>Gives the first pen of the tab a channel, as choosing it in the grid does.</summary>
+    Private Shared Sub ChooseChannel(tc As EVLETIX.TrendControl, row As Integer, canale As String)
+        tc.grdPenne.Row = row
+        tc.cmbCanale.SelectedIndex = -1
+        tc.cmbCanale.SelectedIndex = tc.cmbCanale.FindStringExact(canale)
+    End Sub
+
+    Private Shared Function SerieY(tc As EVLETIX.TrendControl, i As Integer) As Double()
+        Return CType(tc.Chart.ChartGroups(0).ChartData.SeriesList(i).Y.CopyDataOut(GetType(Double)), Double())
+    End Function
+
+    <Fact>
+    Public Sub UpdateReadsTheRowsAddedSinceTheFileWasOpened()
+        Dim o = Opened("update")
+        Using c As New System.Data.SQLite.SQLiteConnection("data source=" & o.db)
+            c.Open()
+            TV.AddRows(c, TV.T0, 360, 6)
+        End Using
+        o.f.tbAggiorna.PerformClick()
+        Assert.Equal(TV.T0.AddSeconds(3650), o.f.TC.MaxDate)
+        ' The end picker sat at the last record, so the window slides to the new one.
+        Assert.Equal(TV.T0.AddSeconds(3650), o.f.TC.DateEnd)
+    End Sub
+
+    <Fact>
+    Public Sub APenPlotsTheRowsOfItsChannelAndNormalisesThem()
+        Dim tc = TV.NewTab(Opened("pen").f)
+        ChooseChannel(tc, 1, "T1")
+        Dim y = SerieY(tc, 0)
+        Assert.Equal(360, y.Length)
+        For i = 0 To 359
+            Assert.Equal(20 + i / 10, y(i), 6)
+        Next
+        ' Max-min normalisation maps the shown range onto 0..100.
+        tc.cmbNormalizzazione.SelectedIndex = 1
+        y = SerieY(tc, 0)
+        Assert.Equal(0, y.Min, 6)
+        Assert.Equal(100, y.Max, 6)
+        ' The grid shows the statistics of the window.
+        Dim p = CType(tc.grdPenne.Rows(1).DataSource, EVLETIX.Penna)
+        Assert.Equal(55.9, p.Max, 6)
+        Assert.Equal(20, p.Min, 6)
+    End Sub
+
+    <Fact>
+    Public Sub EditAddsAndRemovesATrendTab()
+        Dim f = Opened("tabs").f
+        f.msModificaAggiungiTrendViewer.PerformClick()
+        Assert.Equal(5, f.TabControl.TabPages.Count)
+        Dim tc = CType(f.TabControl.SelectedTab.Controls(0), EVLETIX.TrendControl)
+        Assert.Equal(TV.T0, tc.MinDate)
+        f.msModificaRimuoviTrendViewer.PerformClick()
+        Assert.Equal(4, f.TabControl.TabPages.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ALayoutSavedIsReadBackWithItsPens()
+        Dim o = Opened("layout")
+        ChooseChannel(o.f.TC, 1, "P1")
+        o.f.TC.txtNome.Text = "Pressione"
+        Dim ini = Path.Combine(TV.Dir, "layout.ini")
+        o.f.GetType().GetMethod("salvaImpostazioni", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o.f, {ini})
+        ChooseChannel(o.f.TC, 1, "T1")
+        o.f.TC.txtNome.Text = "x"
+        o.f.FileConfigRecenti = New List(Of String) From {ini}
+        o.f.msFileConfigurazioniRecenti.DropDownItems(0).PerformClick()
+        Assert.Equal("Pressione", o.f.TC.txtNome.Text)
+        Assert.Equal("P1", o.f.TC.PenneSelezionate.Single)
+    End Sub
+
+    <Fact>
+    Public Sub CsvHoldsTheRowsOfTheChosenRange()
+        Dim o = Opened("csv")
+        Dim msg = TV.OnDialog(Sub(d) d.Close())
+        o.f.TC.ExportToCSV(True, TV.T0.AddMinutes(10), TV.T0.AddMinutes(20))
+        Dim csv = TV.Dir & "\csv1.csv"
+        Assert.Contains(csv, msg())
+        Dim lines = File.ReadAllLines(csv)
+        Assert.Equal("TimeStamp;T1;P1;D1;Flow_rate", lines(0))
+        Assert.Equal(62, lines.Length)
+    End Sub
+
+    <Fact>
+    Public Sub ReportPrintWithoutAPrinterGivesTheProgramsMessage()
+        Dim o = Opened("print")
+        Dim msg = TV.OnDialog(Sub(d) d.Close())
+        o.f.msStampaReportStampa.PerformClick()
+        Assert.Contains(EVLETIX.TestiLoc.ErroreStampante, msg())
+    End Sub
+
+    <Fact>
+    Public Sub AlarmsTabListsTheAlarmsOfTheChosenChannels()
+        Dim f = Opened("alarms").f
+        Dim ac = f.AC
+        f.TabControl.SelectedTab = f.tpAlarm
+        ac.ListaCanali.SetSelected(ac.ListaCanali.Items.IndexOf("T1"), True)
+        ac.btnAggiornaLista.PerformClick()
+        Dim t = CType(ac.FlexGrid.DataSource, DataTable)
+        Assert.Equal({"HI", "OK"}, t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Event"))).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub NotesAreWrittenReadBackModifiedAndDeleted()
+        Dim o = Opened("notes")
+        Dim n = o.f.Note
+        o.f.TabControl.SelectedTab = o.f.tpNote
+        TV.OnDialog(Sub(d)
+                        CType(d, EVLETIX.frmNote).txtDescription.Text = "Avvio 'forno'"
+                        CType(d, EVLETIX.frmNote).btnOK.PerformClick()
+                    End Sub)
+        n.btnAdd.PerformClick()
+        Assert.Equal("Avvio 'forno'", TV.Query(o.db, "SELECT [Description] FROM [Notes]").Rows(0)(0))
+        Assert.Equal("Avvio 'forno'", CType(n.mDsDR.Notes.Rows(0), EVLETIX.dsDR.NotesRow).Description)
+
+        n.grd.Select(1, 1)
+        TV.OnDialog(Sub(d)
+                        CType(d, EVLETIX.frmNote).txtCode.Text = "C7"
+                        CType(d, EVLETIX.frmNote).btnOK.PerformClick()
+                    End Sub)
+        n.btnModify.PerformClick()
+        Assert.Equal("C7", TV.Query(o.db, "SELECT [Code] FROM [Notes]").Rows(0)(0))
+
+        n.grd.Select(1, 1)
+        n.btnDelete.PerformClick()
+        Assert.Equal(0, TV.Query(o.db, "SELECT * FROM [Notes]").Rows.Count)
+    End Sub
+
+End Class
