@@ -245,7 +245,7 @@ Friend Module Funzioni
             ' If every value is DBNull, count is 0 and the mean becomes NaN.
             media /= count
 
-            If media <> Double.NaN Then
+            If Not Double.IsNaN(media) Then
                 For Each _r As DataRow In dati.Rows
                     If Not _r(canale) Is DBNull.Value Then
                         varianza += (media - CDbl(_r(canale))) ^ 2
@@ -297,7 +297,7 @@ Friend Module Funzioni
 
             media /= count
 
-            If media <> Double.NaN Then
+            If Not Double.IsNaN(media) Then
                 For Each r As DataRow In tDati.Rows
                     If Not r(canale) Is DBNull.Value Then
                         varianza += (media - CDbl(r(canale))) ^ 2

@@ -586,7 +586,7 @@ Partial Public Class TrendControl
                     CaptionsHeight = mReportSettings.LogoAzienda.Height * MAX_NUMERO_PENNE
                 End If
             End If
-            .Height = logoWidth
+            .Height = CaptionsHeight
             .Visible = True
 
             Dim fld As C1.C1Report.Field = .Fields.Add("FldLogo", "", 100, 0, logoWidth, CaptionsHeight)

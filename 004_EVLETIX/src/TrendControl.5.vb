@@ -365,7 +365,7 @@ Partial Public Class TrendControl
         For i = 0 To mPenne.Count - 1
             mPenne(i).Serie = mSeriesList(i)
         Next
-        aggiornaGraficoTot(rbAnalog.Checked)
+        aggiornaGraficoTot(rbLineaCont.Checked)
     End Sub
 
     Private Sub grd_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdPenne.MouseDown

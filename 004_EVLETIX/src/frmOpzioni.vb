@@ -18,9 +18,9 @@ Friend Class frmOpzioni
 
 		Dim ogg As Settings = Setting
 
-		' Language is an index into the list filled in New, so it must be 0 or 1; any other value
-		' throws here.
-		cmbLingua.SelectedIndex = ogg.Language
+		' The list filled in New holds Italiano (0) and English (1); any other saved language runs
+		' in Italian (see setLanguage), so it shows as Italiano.
+		cmbLingua.SelectedIndex = If(ogg.Language = Languages.English, 1, 0)
 		' The value must lie within the 5 to 86400 range set in the designer, or the assignment
 		' throws.
 		txtAutoUpdate.Value = ogg.AutoUpdateSeconds

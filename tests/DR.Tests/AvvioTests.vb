@@ -11,7 +11,7 @@ Public Class AvvioTests
     <Fact>
     Public Sub AvviaEApreUnProgettoRecente()
         ' Le impostazioni dell'utente (DR.ini) vanno in una cartella di prova.
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N")))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
         Dim file As String = ProgettoTests.CopiaEsempio()
 
         modMainDR.Init()
@@ -23,17 +23,17 @@ Public Class AvvioTests
         Dim f As frmMain = modMainDR.FormMain
         f.Show()
         Application.DoEvents()
-        Dim ms = CType(f.Controls.Find("ms", True)(0), MenuStrip)
-        Assert.True(ms.Visible)
+        Assert.True(f.ms.Visible)
+        Assert.True(f.ts.Visible)
         Assert.Single(f.FileRecenti)
 
-        Dim recenti = CType(ms.Items.Find("msFileRecenti", True)(0), ToolStripMenuItem)
-        recenti.DropDownItems(0).PerformClick()
+        f.msFileRecenti.DropDownItems(0).PerformClick()
         Application.DoEvents()
         Assert.NotNull(modMainDR.Progetto)
         Assert.Equal(file, modMainDR.Progetto.DR.File)
         Assert.EndsWith(file, f.Text)
-        Assert.True(ms.Items.Find("msVisualizza", True)(0).Visible)
+        Assert.True(f.msVisualizza.Visible)
+        Assert.True(f.dwForm.IsOpen)
 
         f.Close()
         Assert.True(IO.File.Exists(modMainDR.FileImpostazioni))

@@ -15,7 +15,7 @@ Public Class EngineProjectTests
         Dim dr As New DataRecorder With {
             .Protocollo = Modbus.Protocollo.ModbusTCP, .IndirizzoIP = "127.0.0.1", .Porta = porta,
             .TempoCampionamento = 1, .TempoSalvataggio = 1, .DemoMode = True, .NomeFileRec = "Prova",
-            .CartellaDownload = Path.Combine(Path.GetTempPath(), "EngineTests_" & Guid.NewGuid.ToString("N"))}
+            .CartellaDownload = Path.Combine(Path.GetTempPath(), "EngineTests_" & System.Guid.NewGuid.ToString("N"))}
         With dr.Tabelle
             .DataType.Rows.Add(Modbus.TipoDiDati.BOOL, "BOOL")
             .DataType.Rows.Add(Modbus.TipoDiDati.INT, "INT")

@@ -11,7 +11,7 @@ Public Class ProgettoTests
     ''' Copia il progetto d'esempio in una cartella nuova e restituisce il percorso del .sdr.
     ''' </summary>
     Friend Shared Function CopiaEsempio() As String
-        Dim cartella As String = Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N"))
+        Dim cartella As String = Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(cartella)
         Dim origine As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Esempio")
         For Each f As String In Directory.GetFiles(origine)

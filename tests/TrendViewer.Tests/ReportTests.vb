@@ -12,7 +12,9 @@ Imports Xunit
 ''' </summary>
 Public Class ReportTests
 
+    ''' <summary>The report of an exception, in the running program.</summary>
     Private Shared Function NewReport(msg As String) As EVLETIX.Finestre.frmInviaException
+        TV.Main()
         Try
             Throw New InvalidOperationException(msg)
         Catch ex As Exception
@@ -34,15 +36,23 @@ Public Class ReportTests
 
     <Fact>
     Public Sub AnExceptionOnTheUIThreadShowsTheReport()
+        TV.Main()
         Dim app As New EVLETIX.My.MyApp()
         Dim shown As String = Nothing
         Modal(Sub(d)
                   shown = CType(d, EVLETIX.Finestre.frmInviaException).txtError.Text
                   d.Close()
               End Sub)
+        ' A window whose first paint fails: the message loop hands the exception to the program.
         Using host As New Form With {.ShowInTaskbar = False}
+            Dim failed As Boolean
+            AddHandler host.Paint, Sub()
+                                       If failed Then Return
+                                       failed = True
+                                       Throw New ApplicationException("on-ui-thread")
+                                   End Sub
             host.Show()
-            host.BeginInvoke(New MethodInvoker(Sub() Throw New ApplicationException("on-ui-thread")))
+            host.Invalidate()
             Assert.True(Pump(Function() shown IsNot Nothing))
         End Using
         ' The handler My.MyApp added stays for the rest of the run otherwise.

@@ -105,6 +105,7 @@ Module TV
             f.TabControl.SelectedIndex = 1
             f.msModificaRimuoviTrendViewer.PerformClick()
         End While
+        f.TabControl.SelectedIndex = 0
         f.msModificaAggiungiTrendViewer.PerformClick()
         Application.DoEvents()
         Return CType(f.TabControl.SelectedTab.Controls(0), EVLETIX.TrendControl)
@@ -125,7 +126,9 @@ Module TV
     ''' </summary>
     Public Function OnDialog(action As Action(Of Form)) As Func(Of String)
         Dim seen As String = Nothing
+        mDialogTimer?.Stop()
         Dim t As New Timer With {.Interval = 100}
+        mDialogTimer = t
         AddHandler t.Tick, Sub()
                                For Each frm As Form In Application.OpenForms
                                    If frm IsNot EVLETIX.modMain.FormMain AndAlso frm.Visible AndAlso frm.Modal Then
@@ -141,6 +144,8 @@ Module TV
         t.Start()
         Return Function() seen
     End Function
+
+    Private mDialogTimer As Timer
 
     Private Iterator Function AllText(c As Control) As IEnumerable(Of String)
         For Each x As Control In c.Controls

@@ -61,8 +61,12 @@ Public Class TrendTabTests
         Assert.Equal(TV.T0.AddSeconds(450), tc.DateStart)
         tc.btnIndietro.PerformClick()
         Assert.Equal(TV.T0.AddSeconds(300), tc.DateStart)
+        ' Restore goes back to the first record; the fixed span is kept, the free one shows all.
         tc.btnRipristina.PerformClick()
         Assert.Equal(TV.T0, tc.DateStart)
+        Assert.Equal(TV.T0.AddMinutes(10), tc.DateEnd)
+        tc.cmbIntervallo.SelectedIndex = 0
+        tc.btnRipristina.PerformClick()
         Assert.Equal(TV.T0.AddSeconds(3590), tc.DateEnd)
     End Sub
 

@@ -1,0 +1,397 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports System.Net
+Imports System.Net.Security
+Imports System.Net.Sockets
+Imports System.Security.Cryptography.X509Certificates
+Imports EVLETIX
+Imports Xunit
+
+''' <summary>
+''' I lavori accanto all'acquisizione: il rapporto di un'eccezione non gestita (copia, invio, invio
+''' col progetto), la guida, le informazioni sul programma e lo splash all'avvio.
+''' </summary>
+Public Class ReportTests
+
+    Private Shared ReadOnly Cartella As String = Path.Combine(Path.GetTempPath(), "DR.Tests", "report" & Process.GetCurrentProcess().Id)
+
+    ''' <summary>Il programma avviato (Init e la finestra principale), una volta per esecuzione.</summary>
+    Private Shared Function Programma() As frmMain
+        If modMainDR.FormMain Is Nothing OrElse modMainDR.FormMain.IsDisposed Then
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Cartella, "config"))
+            modMainDR.Init()
+            modMainDR.FormMain.Show()
+            Application.DoEvents()
+        End If
+        Return modMainDR.FormMain
+    End Function
+
+    Private Shared Function NuovoRapporto(msg As String) As Finestre.frmInviaException
+        Programma()
+        Try
+            Throw New InvalidOperationException(msg)
+        Catch ex As Exception
+            Return New Finestre.frmInviaException(ex)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub IlRapportoDaDataApplicazioneVersioneSistemaEdEccezione()
+        Dim f = NuovoRapporto("rapporto-testo")
+        Dim t = f.txtError.Text
+        Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, t)
+        Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Data Recorder" & vbNewLine, t)
+        Assert.Contains(vbTab & "1.39" & vbNewLine, t)
+        Assert.Contains("O.S.:         " & vbTab & Environment.OSVersion.VersionString, t)
+        Assert.Contains("System.InvalidOperationException: rapporto-testo" & vbLf & "  at DR.Tests.ReportTests.NuovoRapporto", t.Replace(vbCrLf, vbLf))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub UnEccezioneSulThreadDellInterfacciaMostraIlRapporto()
+        Programma()
+        Dim app As New EVLETIX.My.MyApp()
+        Dim mostrato As String = Nothing
+        Modale(Sub(d)
+                   mostrato = CType(d, Finestre.frmInviaException).txtError.Text
+                   d.Close()
+               End Sub)
+        ' Una finestra il cui primo disegno fallisce: il ciclo dei messaggi passa l'eccezione al programma.
+        Using host As New Form With {.ShowInTaskbar = False}
+            Dim fallito As Boolean
+            AddHandler host.Paint, Sub()
+                                       If fallito Then Return
+                                       fallito = True
+                                       Throw New ApplicationException("sul-thread-ui")
+                                   End Sub
+            host.Show()
+            host.Invalidate()
+            Assert.True(Attendi(Function() mostrato IsNot Nothing))
+        End Using
+        ' Altrimenti il gestore aggiunto da My.MyApp resterebbe per il resto dell'esecuzione.
+        Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
+        app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
+        Assert.Contains("System.ApplicationException: sul-thread-ui", mostrato)
+    End Sub
+
+    <Fact>
+    Public Sub CopiaMetteIlRapportoNegliAppunti()
+        Dim f = NuovoRapporto("rapporto-copia")
+        f.Show()
+        Clipboard.Clear()
+        f.btnCopy.PerformClick()
+        Assert.Equal(f.txtError.Text, Clipboard.GetText())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub InviaSpedisceIlRapportoAllAssistenza()
+        Using server As New ServerSmtp()
+            Dim f = NuovoRapporto("rapporto-invio")
+            f.Show()
+            Dim esito As String = Nothing
+            Modale(Sub(d)
+                       esito = d.Controls.Cast(Of Control).Select(Function(c) c.Text).Aggregate(d.Text, Function(a, b) a & "|" & b)
+                       d.Close()
+                   End Sub)
+            f.btnSend.PerformClick()
+            Assert.False(f.btnCopy.Enabled)
+            Assert.True(Attendi(Function() esito IsNot Nothing))
+            Assert.Contains(Dratefen.Testi.TestiCommon.EmailInviata, esito)
+            Dim m = server.Messaggi.Single()
+            Assert.Contains("RCPT TO:<supporto@support.example>", m)
+            Assert.Contains("Subject: " & Dratefen.Testi.TestiCommon.Eccezione & ": Z-NET4 Data Recorder - 1.39", m)
+            Assert.Contains("rapporto-invio", m)
+            Assert.DoesNotContain("Content-Disposition: attachment", m)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InviaColProgettoAllegaLaCartellaCompressaEPoiLaCancella()
+        Dim fm = Programma()
+        Dim file = ProgettoTests.CopiaEsempio()
+        fm.GetType().GetMethod("apriProgetto", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fm, {file})
+        Assert.Equal(file, modMainDR.Progetto.DR.File)
+        Dim zip = Path.Combine(Path.GetTempPath(), "Esempio.zip")
+        Using server As New ServerSmtp()
+            Dim f = NuovoRapporto("rapporto-progetto")
+            f.Show()
+            Assert.True(f.btnSendProject.Enabled)
+            Dim esito As String = Nothing
+            Modale(Sub(d)
+                       esito = d.Text
+                       d.Close()
+                   End Sub)
+            f.btnSendProject.PerformClick()
+            Assert.True(Attendi(Function() esito IsNot Nothing))
+            Dim voci = VociZip(Allegato(server.Messaggi.Single(), "Esempio.zip"))
+            Assert.Contains("Esempio.xml", voci.Keys)
+            Assert.Contains("TWS.cfg", voci.Keys)
+            Assert.Equal(IO.File.ReadAllBytes(file), voci("Esempio.sdr"))
+            Assert.False(IO.File.Exists(zip))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaGuidaApreLaSuaPagina()
+        Dim fm = Programma()
+        Dim pagina = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DR.htm")
+        Assert.True(IO.File.Exists(pagina))
+        Dim aperta = Visualizzatore(Sub() fm.msHelpHelp.PerformClick())
+        Assert.Equal(pagina, aperta)
+    End Sub
+
+    <Fact>
+    Public Sub InformazioniMostraNomeEVersione()
+        Dim fm = Programma()
+        Dim about As Landador.Finestre.frmAbout = Nothing
+        Dim visto As String = Nothing
+        Modale(Sub(d)
+                   about = CType(d, Landador.Finestre.frmAbout)
+                   visto = about.ApplicationName & "|" & about.Version
+                   d.Close()
+               End Sub)
+        fm.msHelpAbout.PerformClick()
+        Assert.Equal("Z-NET4 Data Recorder|1.39", visto)
+        Assert.NotNull(about.LogoImage)
+    End Sub
+
+    <Fact>
+    Public Sub LoSplashSiVedeMentreDRParte()
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DR.exe") & """") With {.UseShellExecute = False}
+        psi.EnvironmentVariables("XDG_CONFIG_HOME") = Path.Combine(Cartella, "splash")
+        Using p = Process.Start(psi)
+            Try
+                ' Lo splash (600x400, al centro dello schermo) si vede prima della finestra principale,
+                ' che resta quando lo splash se ne è andato.
+                Dim splash As String = Nothing
+                Assert.True(Attendi(Function()
+                                        splash = Finestre600x400().FirstOrDefault(AddressOf Visibile)
+                                        Return splash IsNot Nothing
+                                    End Function, 60))
+                Assert.True(Attendi(Function() Not Visibile(splash) AndAlso FinestraPrincipale(), 60))
+            Finally
+                p.Kill()
+                p.WaitForExit()
+            End Try
+        End Using
+    End Sub
+
+    ' ---- aiuti ----
+
+    Private Shared Function Xwininfo(args As String) As String
+        Using p = Process.Start(New ProcessStartInfo("xwininfo", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return o
+        End Using
+    End Function
+
+    Private Shared Function Finestre600x400() As IEnumerable(Of String)
+        Return Xwininfo("-root -tree").Split(CChar(vbLf)).Where(Function(l) l.Contains(" 600x400+")).Select(Function(l) l.Trim().Split(" "c)(0)).ToList()
+    End Function
+
+    Private Shared Function Visibile(id As String) As Boolean
+        Return id IsNot Nothing AndAlso Xwininfo("-id " & id).Contains("IsViewable")
+    End Function
+
+    Private Shared Function FinestraPrincipale() As Boolean
+        Return Xwininfo("-root -tree").Split(CChar(vbLf)).Any(Function(l) l.Contains("""Z-NET4 Data Recorder") AndAlso Visibile(l.Trim().Split(" "c)(0)))
+    End Function
+
+    ''' <summary>Fa girare il thread dell'interfaccia finché la condizione vale (al più tanti secondi).</summary>
+    Private Shared Function Attendi(cond As Func(Of Boolean), Optional secondi As Integer = 30) As Boolean
+        Dim sw = Stopwatch.StartNew()
+        Do Until cond() OrElse sw.Elapsed.TotalSeconds > secondi
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return cond()
+    End Function
+
+    ''' <summary>Esegue l'azione sulla prossima finestra modale che il programma mostra.</summary>
+    Private Shared Sub Modale(azione As Action(Of Form))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                               If d Is Nothing Then Return
+                               t.Stop()
+                               azione(d)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Esegue l'azione con un visualizzatore nel PATH che annota il file che gli si chiede di
+    ''' aprire, e restituisce quel file.
+    ''' </summary>
+    Private Shared Function Visualizzatore(azione As Action) As String
+        Dim bin = Path.Combine(Cartella, "viewer")
+        Directory.CreateDirectory(bin)
+        Dim annotato = Path.Combine(bin, "aperto.txt")
+        IO.File.Delete(annotato)
+        IO.File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & annotato & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
+        Dim path0 = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & path0)
+        Try
+            azione()
+            Dim sw = Stopwatch.StartNew()
+            Do Until IO.File.Exists(annotato) OrElse sw.Elapsed.TotalSeconds > 10
+                Threading.Thread.Sleep(50)
+            Loop
+            Threading.Thread.Sleep(100)
+            Return If(IO.File.Exists(annotato), IO.File.ReadAllText(annotato), Nothing)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+        End Try
+    End Function
+
+    ''' <summary>Il contenuto decodificato dell'allegato del messaggio col nome dato.</summary>
+    Private Shared Function Allegato(messaggio As String, nome As String) As Byte()
+        Dim at = messaggio.IndexOf("name=" & nome)
+        If at < 0 Then at = messaggio.IndexOf("name=""" & nome)
+        Assert.True(at >= 0, "manca l'allegato " & nome)
+        Dim inizio = messaggio.IndexOf(vbCrLf & vbCrLf, at) + 4
+        Dim fine = messaggio.IndexOf(vbCrLf & "--", inizio)
+        Return Convert.FromBase64String(messaggio.Substring(inizio, fine - inizio).Replace(vbCrLf, ""))
+    End Function
+
+    ''' <summary>Le voci di un file zip (intestazioni locali), col contenuto decompresso.</summary>
+    Private Shared Function VociZip(zip As Byte()) As Dictionary(Of String, Byte())
+        Dim voci As New Dictionary(Of String, Byte())
+        Dim pos = 0
+        Do While BitConverter.ToInt32(zip, pos) = &H4034B50
+            Dim metodo = BitConverter.ToInt16(zip, pos + 8)
+            Dim dim1 = BitConverter.ToInt32(zip, pos + 18)
+            Dim lungNome = BitConverter.ToInt16(zip, pos + 26)
+            Dim inizio = pos + 30 + lungNome + BitConverter.ToInt16(zip, pos + 28)
+            Dim nome = Text.Encoding.UTF8.GetString(zip, pos + 30, lungNome)
+            Using m As New MemoryStream
+                If metodo = 0 Then
+                    m.Write(zip, inizio, dim1)
+                Else
+                    Using d As New DeflateStream(New MemoryStream(zip, inizio, dim1), CompressionMode.Decompress)
+                        d.CopyTo(m)
+                    End Using
+                End If
+                voci(nome) = m.ToArray()
+            End Using
+            pos = inizio + dim1
+        Loop
+        Return voci
+    End Function
+
+    ''' <summary>
+    ''' Un server di posta su 127.0.0.1 e una porta libera, per la prova: parla SMTP con STARTTLS
+    ''' (un certificato fatto qui con openssl) e AUTH, e tiene ogni messaggio ricevuto (busta e dati).
+    ''' Finché vive, il nome del server del programma punta a lui tramite l'impostazione
+    ''' LANDADOR_MAIL_HOSTS del framework, e il suo certificato è quello accettato.
+    ''' </summary>
+    Private Class ServerSmtp
+        Implements IDisposable
+
+        Public ReadOnly Messaggi As New Concurrent.ConcurrentQueue(Of String)
+        Private ReadOnly mListener As New TcpListener(IPAddress.Loopback, 0)
+        Private ReadOnly mCert As X509Certificate2
+
+        Public Sub New()
+            mCert = Certificato()
+            mListener.Start()
+            Dim porta = CType(mListener.LocalEndpoint, IPEndPoint).Port
+            Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", "mail.support.example=127.0.0.1:" & porta)
+            ServicePointManager.ServerCertificateValidationCallback = Function(s, c, ch, e) c IsNot Nothing AndAlso c.GetCertHashString() = mCert.GetCertHashString()
+            Dim th As New Threading.Thread(AddressOf Servi) With {.IsBackground = True}
+            th.Start()
+        End Sub
+
+        Private Shared Function Certificato() As X509Certificate2
+            Dim d = Path.Combine(Cartella, "smtp")
+            Dim pfx = Path.Combine(d, "sink.pfx")
+            If Not IO.File.Exists(pfx) Then
+                Directory.CreateDirectory(d)
+                OpenSsl(d, "req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 2 -subj /CN=127.0.0.1 -addext subjectAltName=IP:127.0.0.1")
+                OpenSsl(d, "pkcs12 -export -out sink.pfx -inkey k.pem -in c.pem -passout pass:x -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1")
+            End If
+            Return New X509Certificate2(pfx, "x")
+        End Function
+
+        Private Shared Sub OpenSsl(dir As String, args As String)
+            Using p = Process.Start(New ProcessStartInfo("openssl", args) With {.WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardError = True})
+                p.StandardError.ReadToEnd()
+                p.WaitForExit()
+            End Using
+        End Sub
+
+        Private Sub Servi()
+            Try
+                Do
+                    Using c = mListener.AcceptTcpClient()
+                        Sessione(c.GetStream())
+                    End Using
+                Loop
+            Catch ex As Exception
+                ' fermato
+            End Try
+        End Sub
+
+        Private Sub Sessione(s As Stream)
+            Dim r As New StreamReader(s)
+            Dim w As New StreamWriter(s) With {.NewLine = vbCrLf, .AutoFlush = True}
+            Dim msg As New Text.StringBuilder
+            w.WriteLine("220 127.0.0.1 ESMTP")
+            Do
+                Dim riga = r.ReadLine()
+                If riga Is Nothing Then Exit Do
+                Dim cmd = riga.ToUpperInvariant()
+                If cmd.StartsWith("EHLO") Then
+                    w.WriteLine("250-127.0.0.1")
+                    If TypeOf s IsNot SslStream Then w.WriteLine("250-STARTTLS")
+                    w.WriteLine("250 AUTH LOGIN PLAIN")
+                ElseIf cmd = "STARTTLS" Then
+                    w.WriteLine("220 ready")
+                    Dim tls As New SslStream(s)
+                    tls.AuthenticateAsServer(mCert)
+                    s = tls
+                    r = New StreamReader(s)
+                    w = New StreamWriter(s) With {.NewLine = vbCrLf, .AutoFlush = True}
+                ElseIf cmd.StartsWith("AUTH LOGIN") Then
+                    w.WriteLine("334 VXNlcm5hbWU6")
+                    r.ReadLine()
+                    w.WriteLine("334 UGFzc3dvcmQ6")
+                    r.ReadLine()
+                    w.WriteLine("235 ok")
+                ElseIf cmd.StartsWith("AUTH PLAIN") Then
+                    w.WriteLine("235 ok")
+                ElseIf cmd.StartsWith("MAIL FROM") OrElse cmd.StartsWith("RCPT TO") Then
+                    msg.Append(riga).Append(vbCrLf)
+                    w.WriteLine("250 ok")
+                ElseIf cmd = "DATA" Then
+                    w.WriteLine("354 go on")
+                    Do
+                        riga = r.ReadLine()
+                        If riga Is Nothing OrElse riga = "." Then Exit Do
+                        msg.Append(riga).Append(vbCrLf)
+                    Loop
+                    Messaggi.Enqueue(msg.ToString())
+                    msg.Clear()
+                    w.WriteLine("250 queued")
+                ElseIf cmd = "QUIT" Then
+                    w.WriteLine("221 bye")
+                    Exit Do
+                Else
+                    w.WriteLine("250 ok")
+                End If
+            Loop
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mListener.Stop()
+            Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", Nothing)
+            ServicePointManager.ServerCertificateValidationCallback = Nothing
+        End Sub
+    End Class
+
+End Class
