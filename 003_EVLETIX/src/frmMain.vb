@@ -269,6 +269,11 @@ Partial Public Class frmMain
         reg.ShowDialog(Me)
     End Sub
 
+    Private Sub msStrumentiConfigServer_Click(sender As Object, e As EventArgs) Handles msStrumentiConfigServer.Click
+        Dim cfg As New frmConfigServer(SettingUA)
+        cfg.ShowDialog(Me)
+    End Sub
+
     Private Sub msOnlineConnetti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msOnlineConnetti.Click, tbConnetti.Click
         Me.Cursor = Cursors.WaitCursor
 
@@ -811,6 +816,19 @@ Partial Public Class frmMain
         cambiaControllo(licenza)
 
         nbLicenza.Checked = True
+    End Sub
+
+    ' The server's status control outlives the panel: ctlStatoOPCUA detaches it when it closes.
+    Private mServerCtl As Landador.OPCUA.Controls.ServerCtl
+    Private Sub msVisualizzaStatoOPCUA_Click(sender As Object, e As EventArgs) Handles msVisualizzaStatoOPCUA.Click, nbStatoOPCUA.Activate
+        If nbStatoOPCUA.Checked Then Exit Sub
+
+        If mServerCtl Is Nothing Then mServerCtl = New Landador.OPCUA.Controls.ServerCtl(ServerOPC.Server)
+        Dim stato As New ctlStatoOPCUA
+        stato.Init(mServerCtl)
+        cambiaControllo(stato)
+
+        nbStatoOPCUA.Checked = True
     End Sub
 
     Private Sub msVisualizzaReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msVisualizzaReport.Click, nbReport.Activate

@@ -89,12 +89,15 @@ Public Class ReportSettings
         End Set
     End Property
 
+    ''' <summary>
+    ''' Colour or black and white; a machine without that printer prints in colour.
+    ''' </summary>
     Public Property StampaAColori As Boolean
         Get
-            Return SettingsStampante.DefaultPageSettings.Color
+            Return Not SettingsStampante.IsValid OrElse SettingsStampante.DefaultPageSettings.Color
         End Get
         Set(value As Boolean)
-            SettingsStampante.DefaultPageSettings.Color = value
+            If SettingsStampante.IsValid Then SettingsStampante.DefaultPageSettings.Color = value
         End Set
     End Property
 

@@ -526,7 +526,7 @@ Namespace C1.Win.C1FlexGrid
                 mRows.Reset()
                 mProps = Nothing
                 If mDataSource IsNot Nothing Then
-                    mProps = ListBindingHelper.GetListItemProperties(mDataSource, mDataMember, Nothing)
+                    mProps = ListBindingHelper.GetListItemProperties(ListBindingHelper.GetList(mDataSource, mDataMember))
                     If mAutoGenerate Then
                         mCols.Clear()
                         For Each pd As PropertyDescriptor In mProps

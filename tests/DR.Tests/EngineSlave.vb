@@ -20,7 +20,7 @@ Friend NotInheritable Class EngineSlave
         Port = CType(l.LocalEndpoint, IPEndPoint).Port
         l.Stop()
         Dim exe As String = Path.Combine(RepoRoot(), "stubs", "ModbusSlave", "bin", "Debug", "net48", "ModbusSlave.exe")
-        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port) With {.UseShellExecute = False, .CreateNoWindow = True}
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True}
         mProcess = Process.Start(psi)
         Master = New ModbusTcpMaster("127.0.0.1", Port, 2000)
         Dim limite As DateTime = DateTime.Now.AddSeconds(15)

@@ -87,13 +87,20 @@ Public Class JobTests
     <Fact>
     Public Sub CsvHoldsTheRowsOfTheChosenRange()
         Dim o = Opened("csv")
+        ' File > CSV with no dates chosen: every row of every data table.
+        TV.OnDialog(Sub(d)
+                        TV.OnDialog(Sub(m) m.Close())
+                        CType(d, EVLETIX.frmEsportaDate).btnOK.PerformClick()
+                    End Sub)
+        o.f.tbCSV.PerformClick()
+        Dim lines = File.ReadAllLines(TV.Dir & "\csv1.csv")
+        Assert.Equal("TimeStamp;T1;P1;D1;Flow_rate", lines(0))
+        Assert.Equal(361, lines.Length)
+        ' Between two dates (both included).
         Dim msg = TV.OnDialog(Sub(d) d.Close())
         o.f.TC.ExportToCSV(True, TV.T0.AddMinutes(10), TV.T0.AddMinutes(20))
-        Dim csv = TV.Dir & "\csv1.csv"
-        Assert.Contains(csv, msg())
-        Dim lines = File.ReadAllLines(csv)
-        Assert.Equal("TimeStamp;T1;P1;D1;Flow_rate", lines(0))
-        Assert.Equal(62, lines.Length)
+        Assert.Contains(TV.Dir & "\csv2.csv", msg())
+        Assert.Equal(62, File.ReadAllLines(TV.Dir & "\csv2.csv").Length)
     End Sub
 
     <Fact>

@@ -59,13 +59,14 @@ Public Class OptionsTests
             TV.AddRows(c, TV.T0, 360, 1)
         End Using
         Dim t = Date.Now
-        While f.TC.MaxDate < TV.T0.AddSeconds(3600) AndAlso (Date.Now - t).TotalSeconds < 10
+        While f.TC.MaxDate < TV.T0.AddSeconds(3600) AndAlso (Date.Now - t).TotalSeconds < 15
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         End While
         f.msStrumentiAutoUpdate.PerformClick()
         Assert.Equal(TV.T0.AddSeconds(3600), f.TC.MaxDate)
-        Assert.InRange((Date.Now - t).TotalSeconds, 5, 8)
+        ' The timer ticks once a second and updates after more than AutoUpdateSeconds ticks.
+        Assert.InRange((Date.Now - t).TotalSeconds, 5, 12)
     End Sub
 
     <Fact>

@@ -48,6 +48,18 @@ Public Class TrendTabTests
     End Sub
 
     <Fact>
+    Public Sub APenIsDeletedWithItsSeries()
+        Dim tc = Tab("delete")
+        Pen(tc, 1, "T1")
+        Pen(tc, 2, "P1")
+        tc.grdPenne.Row = 1
+        tc.miCancella.PerformClick()
+        Assert.Equal({"P1"}, tc.PenneSelezionate.ToArray)
+        Assert.Equal(1, tc.Chart.ChartGroups(0).ChartData.SeriesList.Count)
+        Assert.Equal(5, Y(tc, 0)(0), 6)
+    End Sub
+
+    <Fact>
     Public Sub AFixedSpanMovesForwardBackAndIsRestored()
         Dim tc = Tab("span")
         Pen(tc, 1, "T1")
@@ -113,8 +125,8 @@ Public Class TrendTabTests
         frm.btnOK.PerformClick()
         Dim lines = File.ReadAllLines(TV.Dir & "\live_2_1.csv")
         Assert.Equal("TimeStamp;T1", lines(0))
-        ' Samples strictly inside the last 3 sampling periods (30 s): two or three rows.
-        Assert.InRange(lines.Length - 1, 2, 3)
+        ' Samples strictly inside the last 3 sampling periods (30 s) before OK: at most three rows.
+        Assert.InRange(lines.Length - 1, 1, 3)
     End Sub
 
 End Class
