@@ -42,12 +42,13 @@ Public Class SettingsUA
     Private mServerConfiguration As EVLETIX.Driver.ServerConfiguration
     Public Property ServerConfiguration As Driver.ServerConfiguration
         Get
-            ' Every read overwrites the ports with 40001 and 40002, the same as HttpDefaultPort
-            ' and TcpDefaultPort, so ports restored from file or set through the setter are not
-            ' what callers see.
-            If mServerConfiguration Is Nothing Then mServerConfiguration = New Driver.ServerConfiguration
-            mServerConfiguration.HttpPort = 40001
-            mServerConfiguration.TcpPort = 40002
+            ' A new configuration starts on ports 40001 and 40002, the same as HttpDefaultPort
+            ' and TcpDefaultPort; ports restored from file or set by the user are kept.
+            If mServerConfiguration Is Nothing Then
+                mServerConfiguration = New Driver.ServerConfiguration
+                mServerConfiguration.HttpPort = 40001
+                mServerConfiguration.TcpPort = 40002
+            End If
             Return mServerConfiguration
         End Get
         Set(value As Driver.ServerConfiguration)

@@ -40,6 +40,7 @@ Namespace C1.Win.C1FlexGrid
         Private mColumnInfo As String = String.Empty
         Private mEditorColumn As Column
         Private mEditorRow As Integer
+        Private mBoundList As IBindingList
 
         Public Event AfterEdit As EventHandler(Of RowColEventArgs)
         Public Event AfterResizeColumn As EventHandler(Of RowColEventArgs)
@@ -321,6 +322,7 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(value As Integer)
                 If value <= 0 Then Exit Property
+                value = Math.Max(value, MinTextRowHeight)
                 mView.RowTemplate.Height = value
                 For Each r As DataGridViewRow In mView.Rows
                     r.Height = value
@@ -473,13 +475,21 @@ Namespace C1.Win.C1FlexGrid
             Return If(vr Is Nothing, mView.RowTemplate.Height, vr.Height)
         End Function
 
+        ''' <summary>Mono's DataGridView paints no text in a row lower than the font's height plus its
+        ''' cell margins (18 px for the default font), so data rows are kept at least this tall.</summary>
+        Private ReadOnly Property MinTextRowHeight As Integer
+            Get
+                Return mView.Font.Height + 7
+            End Get
+        End Property
+
         Friend Sub SetRowHeight(gridRow As Integer, h As Integer)
             If gridRow < mRows.Fixed Then
                 mView.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.EnableResizing
                 mView.ColumnHeadersHeight = Math.Max(4, h)
             Else
                 Dim vr As DataGridViewRow = ViewRow(gridRow)
-                If vr IsNot Nothing Then vr.Height = Math.Max(2, h)
+                If vr IsNot Nothing Then vr.Height = Math.Max(MinTextRowHeight, h)
             End If
         End Sub
 
@@ -525,8 +535,11 @@ Namespace C1.Win.C1FlexGrid
                 mView.Columns.Clear()
                 mRows.Reset()
                 mProps = Nothing
+                watchList(Nothing)
                 If mDataSource IsNot Nothing Then
-                    mProps = ListBindingHelper.GetListItemProperties(ListBindingHelper.GetList(mDataSource, mDataMember))
+                    Dim list As Object = ListBindingHelper.GetList(mDataSource, mDataMember)
+                    mProps = ListBindingHelper.GetListItemProperties(list)
+                    watchList(TryCast(list, IBindingList))
                     If mAutoGenerate Then
                         mCols.Clear()
                         For Each pd As PropertyDescriptor In mProps
@@ -555,6 +568,33 @@ Namespace C1.Win.C1FlexGrid
                 mBuilding = False
             End Try
         End Sub
+
+        ''' <summary>Follows the bound list, so that the columns are bound again by Name when the
+        ''' list's item properties change (a BindingSource given its data source after the grid).</summary>
+        Private Sub watchList(list As IBindingList)
+            If mBoundList IsNot Nothing Then RemoveHandler mBoundList.ListChanged, AddressOf boundListChanged
+            mBoundList = list
+            If list IsNot Nothing Then AddHandler list.ListChanged, AddressOf boundListChanged
+        End Sub
+
+        Private Sub boundListChanged(sender As Object, e As ListChangedEventArgs)
+            If mBuilding OrElse mInit OrElse mDataSource Is Nothing Then Exit Sub
+            Select Case e.ListChangedType
+                Case ListChangedType.Reset, ListChangedType.PropertyDescriptorAdded,
+                     ListChangedType.PropertyDescriptorDeleted, ListChangedType.PropertyDescriptorChanged
+                    Dim now As PropertyDescriptorCollection = ListBindingHelper.GetListItemProperties(ListBindingHelper.GetList(mDataSource, mDataMember))
+                    If Not sameProperties(now, mProps) Then ApplyLayout()
+            End Select
+        End Sub
+
+        Private Shared Function sameProperties(a As PropertyDescriptorCollection, b As PropertyDescriptorCollection) As Boolean
+            If a Is Nothing OrElse b Is Nothing Then Return a Is b
+            If a.Count <> b.Count Then Return False
+            For i As Integer = 0 To a.Count - 1
+                If a(i).Name <> b(i).Name OrElse a(i).PropertyType IsNot b(i).PropertyType Then Return False
+            Next
+            Return True
+        End Function
 
         Private Function makeViewColumn(c As Column) As DataGridViewColumn
             Dim pd As PropertyDescriptor = boundProperty(c)

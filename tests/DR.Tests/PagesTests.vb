@@ -13,11 +13,11 @@ Public Class PagesTests
     End Function
 
     ''' <summary>Esegue azione sulla finestra di tipo T appena si apre (modale).</summary>
-    Private Shared Sub AllaFinestra(Of T As Form)(ByVal azione As Action(Of T))
+    Private Shared Sub AllaFinestra(Of T As Form)(ByVal azione As Action(Of T), Optional ByVal pronta As Func(Of T, Boolean) = Nothing)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If f IsNot Nothing AndAlso f.Visible Then
+                                 If f IsNot Nothing AndAlso f.Visible AndAlso (pronta Is Nothing OrElse pronta(f)) Then
                                      tmr.Stop()
                                      azione(f)
                                  End If
@@ -40,7 +40,16 @@ Public Class PagesTests
     End Function
 
     Private Shared Function Menu(ByVal f As frmMain, ByVal nome As String) As ToolStripMenuItem
-        Return CType(Trova(Of MenuStrip)(f, "ms").Items.Find(nome, True)(0), ToolStripMenuItem)
+        Return Voce(Trova(Of MenuStrip)(f, "ms").Items, nome)
+    End Function
+
+    Private Shared Function Voce(ByVal voci As ToolStripItemCollection, ByVal nome As String) As ToolStripMenuItem
+        For Each v As ToolStripMenuItem In voci.OfType(Of ToolStripMenuItem)()
+            If v.Name = nome Then Return v
+            Dim r = Voce(v.DropDownItems, nome)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
     End Function
 
     Private Shared Function Pagina(Of T As Control)(ByVal f As frmMain, ByVal voce As String) As T
@@ -88,7 +97,8 @@ Public Class PagesTests
                                                            CallByName(grd, "Row", CallType.Let, 1)
                                                            GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
                                                            Trova(Of Button)(s, "btnOK").PerformClick()
-                                                           AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick())
+                                                           AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick(),
+                                                                                                   Function(e) Trova(Of Button)(e, "btnOK").Enabled)
                                                        End Sub)
             Trova(Of Button)(c, "btnNuovo").PerformClick()
             Dim portata = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Portata")

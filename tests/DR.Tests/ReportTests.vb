@@ -91,7 +91,7 @@ Public Class ReportTests
             f.Show()
             Dim esito As String = Nothing
             Modale(Sub(d)
-                       esito = d.Controls.Cast(Of Control).Select(Function(c) c.Text).Aggregate(d.Text, Function(a, b) a & "|" & b)
+                       esito = Testi(d)
                        d.Close()
                    End Sub)
             f.btnSend.PerformClick()
@@ -101,7 +101,7 @@ Public Class ReportTests
             Dim m = server.Messaggi.Single()
             Assert.Contains("RCPT TO:<supporto@support.example>", m)
             Assert.Contains("Subject: " & Dratefen.Testi.TestiCommon.Eccezione & ": Z-NET4 Data Recorder - 1.39", m)
-            Assert.Contains("rapporto-invio", m)
+            Assert.Contains("rapporto-invio", Leggibile(m))
             Assert.DoesNotContain("Content-Disposition: attachment", m)
             f.Close()
         End Using
@@ -198,7 +198,7 @@ Public Class ReportTests
     End Function
 
     Private Shared Function FinestraPrincipale() As Boolean
-        Return Xwininfo("-root -tree").Split(CChar(vbLf)).Any(Function(l) l.Contains("""Z-NET4 Data Recorder") AndAlso Visibile(l.Trim().Split(" "c)(0)))
+        Return Xwininfo("-root -tree").Split(CChar(vbLf)).Any(Function(l) l.Contains("Z-NET4 Data Recorder") AndAlso Visibile(l.Trim().Split(" "c)(0)))
     End Function
 
     ''' <summary>Fa girare il thread dell'interfaccia finché la condizione vale (al più tanti secondi).</summary>
@@ -209,6 +209,12 @@ Public Class ReportTests
             Threading.Thread.Sleep(20)
         Loop
         Return cond()
+    End Function
+
+    ''' <summary>Il titolo e i testi di una finestra di messaggio (Mono li tiene in campi privati).</summary>
+    Private Shared Function Testi(d As Form) As String
+        Return d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(d))).Aggregate(d.Text, Function(a, b) a & "|" & b)
     End Function
 
     ''' <summary>Esegue l'azione sulla prossima finestra modale che il programma mostra.</summary>
@@ -247,6 +253,19 @@ Public Class ReportTests
         Finally
             Environment.SetEnvironmentVariable("PATH", path0)
         End Try
+    End Function
+
+    ''' <summary>Il messaggio con anche le sue parti base64 decodificate (così si invia un testo non ASCII).</summary>
+    Private Shared Function Leggibile(messaggio As String) As String
+        Dim blocchi = Text.RegularExpressions.Regex.Matches(messaggio, "(?m)(^[A-Za-z0-9+/=]{4,}\r\n)+")
+        Return messaggio & String.Concat(blocchi.Cast(Of Text.RegularExpressions.Match).Select(
+            Function(b)
+                Try
+                    Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(b.Value.Replace(vbCrLf, "")))
+                Catch ex As FormatException
+                    Return ""
+                End Try
+            End Function))
     End Function
 
     ''' <summary>Il contenuto decodificato dell'allegato del messaggio col nome dato.</summary>

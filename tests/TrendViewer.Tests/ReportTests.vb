@@ -78,7 +78,7 @@ Public Class ReportTests
             f.Show()
             Dim result As String = Nothing
             Modal(Sub(d)
-                      result = d.Controls.Cast(Of Control).Select(Function(c) c.Text).Aggregate(d.Text, Function(a, b) a & "|" & b)
+                      result = Texts(d)
                       d.Close()
                   End Sub)
             f.btnSend.PerformClick()
@@ -88,7 +88,7 @@ Public Class ReportTests
             Dim m = sink.Messages.Single()
             Assert.Contains("RCPT TO:<support@vendor.example>", m)
             Assert.Contains("Subject: " & Dratefen.Testi.TestiCommon.Eccezione & ": Z-NET4 Trend Viewer - 1.39", m)
-            Assert.Contains("report-send", m)
+            Assert.Contains("report-send", Readable(m))
             Assert.DoesNotContain("Content-Disposition: attachment", m)
             f.Close()
         End Using
@@ -156,6 +156,12 @@ Public Class ReportTests
         Return cond()
     End Function
 
+    ''' <summary>The title and texts of a message box (Mono keeps them in private fields).</summary>
+    Private Shared Function Texts(d As Form) As String
+        Return d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(d))).Aggregate(d.Text, Function(a, b) a & "|" & b)
+    End Function
+
     ''' <summary>Runs the action on the next modal window the program shows.</summary>
     Private Shared Sub Modal(action As Action(Of Form))
         Dim t As New Timer With {.Interval = 100}
@@ -192,6 +198,19 @@ Public Class ReportTests
         Finally
             Environment.SetEnvironmentVariable("PATH", path0)
         End Try
+    End Function
+
+    ''' <summary>The message with its base64 parts decoded too (a body that is not plain ASCII is sent so).</summary>
+    Private Shared Function Readable(message As String) As String
+        Dim blocks = Text.RegularExpressions.Regex.Matches(message, "(?m)(^[A-Za-z0-9+/=]{4,}\r\n)+")
+        Return message & String.Concat(blocks.Cast(Of Text.RegularExpressions.Match).Select(
+            Function(b)
+                Try
+                    Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(b.Value.Replace(vbCrLf, "")))
+                Catch ex As FormatException
+                    Return ""
+                End Try
+            End Function))
     End Function
 
     ''' <summary>The decoded content of the message's attachment with the given file name.</summary>
