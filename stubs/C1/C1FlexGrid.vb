@@ -924,6 +924,11 @@ Namespace C1.Win.C1FlexGrid
 
 #End Region
 
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then watchList(Nothing)
+            MyBase.Dispose(disposing)
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             mInit = True
         End Sub

@@ -25,6 +25,14 @@ Public Class PagesTests
         tmr.Start()
     End Sub
 
+    Private Shared mVolte As Integer
+
+    ''' <summary>Vero quando la condizione regge da alcuni giri del timer (la finestra ha finito di caricarsi).</summary>
+    Private Shared Function Pronta(ByVal condizione As Boolean) As Boolean
+        mVolte = If(condizione, mVolte + 1, 0)
+        Return mVolte > 4
+    End Function
+
     ''' <summary>Avvia il programma e apre una copia del progetto d'esempio.</summary>
     Private Shared Function ApriEsempio() As frmMain
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N")))
@@ -80,6 +88,7 @@ Public Class PagesTests
             Assert.Equal(Modbus.Protocollo.ModbusRTU, dr.Protocollo)
             Assert.Equal(10, dr.TempoSalvataggio)
         Finally
+            f.Modificato = False
             f.Close()
         End Try
     End Sub
@@ -98,7 +107,7 @@ Public Class PagesTests
                                                            GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
                                                            Trova(Of Button)(s, "btnOK").PerformClick()
                                                            AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick(),
-                                                                                                   Function(e) Trova(Of Button)(e, "btnOK").Enabled)
+                                                                                                   Function(e) Pronta(Trova(Of Button)(e, "btnOK").Enabled))
                                                        End Sub)
             Trova(Of Button)(c, "btnNuovo").PerformClick()
             Dim portata = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Portata")
@@ -132,6 +141,7 @@ Public Class PagesTests
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
             Assert.Equal(9, dr.Tabelle.Channels.Count)
         Finally
+            f.Modificato = False
             f.Close()
         End Try
     End Sub
@@ -160,6 +170,7 @@ Public Class PagesTests
             Dim lv = Trova(Of ListView)(p, "lvCanaliNonSelezionati")
             Assert.Contains(lv.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Ebollizione")
         Finally
+            f.Modificato = False
             f.Close()
         End Try
     End Sub

@@ -402,6 +402,8 @@ Public Class frmEditCanale
     ''' change events this raises are followed by a reset of the modified flag.
     ''' </summary>
     Private Sub frmEditCanale_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Under Mono, OK's DialogResult closes the form before btnOK_Click reads the controls.
+        If DialogResult = DialogResult.OK Then Exit Sub
         row2Form()
         setModificato(False)
     End Sub

@@ -229,6 +229,8 @@ Public Class frmEditCanaleCalcolato
     End Function
 
     Private Sub frmEditCanale_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Under Mono, OK's DialogResult closes the form before btnOK_Click reads the controls.
+        If DialogResult = DialogResult.OK Then Exit Sub
         row2Form()
 
         ' Must follow row2Form. Refilling the controls while mStarted is already true raises

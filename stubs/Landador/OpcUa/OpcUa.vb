@@ -217,6 +217,8 @@ Namespace Landador.OPCUA.Server
         End Property
 
         Public ReadOnly Property Properties As ServerProperties
+        ''' <summary>The configuration the server was started with.</summary>
+        Public ReadOnly Property Configuration As ApplicationConfiguration
         Public ReadOnly Property StartTime As Date
         Public ReadOnly Property IsRunning As Boolean
             Get
@@ -231,6 +233,7 @@ Namespace Landador.OPCUA.Server
             _Properties = LoadServerProperties()
             mMaster = CreateMasterNodeManager(data, configuration)
             mInternal = data
+            _Configuration = configuration
             mMaster.Startup()
             _StartTime = Date.Now
         End Sub
@@ -290,18 +293,24 @@ Namespace Landador.OPCUA.Controls
 
         Public Property Server As Landador.OPCUA.Server.StandardServer
 
-        Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
-            MyBase.OnVisibleChanged(e)
-            tmr.Enabled = Visible
-            If Visible Then tmr_Tick(Nothing, EventArgs.Empty)
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MyBase.OnLoad(e)
+            tmr.Enabled = True
+            tmr_Tick(Nothing, EventArgs.Empty)
         End Sub
 
         Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
             If Server Is Nothing OrElse Not Server.IsRunning Then
                 lbl.Text = "Server: stopped"
             Else
-                lbl.Text = "Server: running since " & Server.StartTime.ToString("G") & vbCrLf &
-                           "Sessions: " & Server.CurrentInstance.SessionManager.GetSessions().Count
+                Dim t As String = "Server: running since " & Server.StartTime.ToString("G") & vbCrLf &
+                                  "Product: " & Server.Properties.ProductName & " " & Server.Properties.SoftwareVersion & vbCrLf
+                If Server.Configuration.ServerConfiguration IsNot Nothing Then
+                    For Each a In Server.Configuration.ServerConfiguration.BaseAddresses
+                        t &= "Endpoint: " & a & vbCrLf
+                    Next
+                End If
+                lbl.Text = t & "Sessions: " & Server.CurrentInstance.SessionManager.GetSessions().Count
             End If
         End Sub
 
