@@ -99,6 +99,7 @@ Partial Class ctlGenerale
         Me.bp.Controls.Add(Me.gbTrendViewer)
         Me.bp.Size = New System.Drawing.Size(800, 560)
         Me.bp.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.bp.AutoScroll = True
         Me.bp.Style.Blend.Enabled = True
         Me.bp.Name = "bp"
         '

@@ -175,4 +175,40 @@ Public Class PagesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PaginaEUnitaAggiunteRestanoNelProgetto()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim p As ctlPagine = Pagina(Of ctlPagine)(f, "msVisualizzaGruppiCanali")
+            Trova(Of Button)(p, "btnAddPagina").PerformClick()
+            Dim tab As DataRec.DataRecDS = modMainDR.Progetto.DR.Tabelle
+            Assert.Equal(2, tab.Pages.Count)
+            Dim lv = Trova(Of ListView)(p, "lvCanaliNonSelezionati")
+            lv.Items(0).Selected = True
+            Trova(Of Button)(p, "btnSX").PerformClick()
+            Assert.Single(tab.Pages(1).GetChannelPageRows())
+
+            ' Unità nuova scritta nella riga vuota in fondo alla griglia.
+            Dim u As ctlUdm = Pagina(Of ctlUdm)(f, "msUdm")
+            Dim dgv = Trova(Of Control)(u, "grd").Controls.OfType(Of DataGridView)().First()
+            Dim colNome = dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "Name").Index
+            dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(colNome)
+            dgv.BeginEdit(True)
+            dgv.EditingControl.Text = "bar"
+            dgv.EndEdit()
+            dgv.CurrentCell = dgv.Rows(0).Cells(colNome)
+            Assert.Contains(tab.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")))
+            Assert.True(f.Modificato)
+
+            Menu(f, "msFileSalva").PerformClick()
+            Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
+            Assert.Equal(2, dr.Tabelle.Pages.Count)
+            Assert.Single(dr.Tabelle.Pages(1).GetChannelPageRows())
+            Assert.Contains(dr.Tabelle.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")))
+        Finally
+            f.Modificato = False
+            f.Close()
+        End Try
+    End Sub
+
 End Class
