@@ -27,9 +27,9 @@ Partial Class ctlGenerale
     Friend WithEvents txtCartellaDownload As System.Windows.Forms.TextBox
     Friend WithEvents btnCartellaDownload As System.Windows.Forms.Button
     Friend WithEvents lblCampionamento As System.Windows.Forms.Label
-    Friend WithEvents nudCampionamento As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbCampionamento As System.Windows.Forms.ComboBox
     Friend WithEvents lblSalvataggio As System.Windows.Forms.Label
-    Friend WithEvents nudSalvataggio As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbSalvataggio As System.Windows.Forms.ComboBox
     Friend WithEvents chkDemoMode As System.Windows.Forms.CheckBox
     Friend WithEvents gbComunicazione As System.Windows.Forms.GroupBox
     Friend WithEvents lblProtocollo As System.Windows.Forms.Label
@@ -60,9 +60,9 @@ Partial Class ctlGenerale
         Me.txtCartellaDownload = New System.Windows.Forms.TextBox()
         Me.btnCartellaDownload = New System.Windows.Forms.Button()
         Me.lblCampionamento = New System.Windows.Forms.Label()
-        Me.nudCampionamento = New System.Windows.Forms.NumericUpDown()
+        Me.cmbCampionamento = New System.Windows.Forms.ComboBox()
         Me.lblSalvataggio = New System.Windows.Forms.Label()
-        Me.nudSalvataggio = New System.Windows.Forms.NumericUpDown()
+        Me.cmbSalvataggio = New System.Windows.Forms.ComboBox()
         Me.chkDemoMode = New System.Windows.Forms.CheckBox()
         Me.gbComunicazione = New System.Windows.Forms.GroupBox()
         Me.lblProtocollo = New System.Windows.Forms.Label()
@@ -85,8 +85,6 @@ Partial Class ctlGenerale
         Me.gbRegistrazione.SuspendLayout()
         Me.gbComunicazione.SuspendLayout()
         Me.gbTrendViewer.SuspendLayout()
-        CType(Me.nudCampionamento, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudSalvataggio, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudPorta, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -128,9 +126,9 @@ Partial Class ctlGenerale
         Me.gbRegistrazione.Controls.Add(Me.txtCartellaDownload)
         Me.gbRegistrazione.Controls.Add(Me.btnCartellaDownload)
         Me.gbRegistrazione.Controls.Add(Me.lblCampionamento)
-        Me.gbRegistrazione.Controls.Add(Me.nudCampionamento)
+        Me.gbRegistrazione.Controls.Add(Me.cmbCampionamento)
         Me.gbRegistrazione.Controls.Add(Me.lblSalvataggio)
-        Me.gbRegistrazione.Controls.Add(Me.nudSalvataggio)
+        Me.gbRegistrazione.Controls.Add(Me.cmbSalvataggio)
         Me.gbRegistrazione.Controls.Add(Me.chkDemoMode)
         Me.gbRegistrazione.Location = New System.Drawing.Point(12, 50)
         Me.gbRegistrazione.Size = New System.Drawing.Size(580, 160)
@@ -178,14 +176,12 @@ Partial Class ctlGenerale
         Me.lblCampionamento.Name = "lblCampionamento"
         resources.ApplyResources(Me.lblCampionamento, "lblCampionamento")
         '
-        'nudCampionamento
+        'cmbCampionamento
         '
-        Me.nudCampionamento.Location = New System.Drawing.Point(220, 85)
-        Me.nudCampionamento.Size = New System.Drawing.Size(80, 20)
-        Me.nudCampionamento.Minimum = 1
-        Me.nudCampionamento.Maximum = 3600
-        Me.nudCampionamento.Value = 1
-        Me.nudCampionamento.Name = "nudCampionamento"
+        Me.cmbCampionamento.Location = New System.Drawing.Point(220, 85)
+        Me.cmbCampionamento.Size = New System.Drawing.Size(80, 21)
+        Me.cmbCampionamento.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbCampionamento.Name = "cmbCampionamento"
         '
         'lblSalvataggio
         '
@@ -194,14 +190,12 @@ Partial Class ctlGenerale
         Me.lblSalvataggio.Name = "lblSalvataggio"
         resources.ApplyResources(Me.lblSalvataggio, "lblSalvataggio")
         '
-        'nudSalvataggio
+        'cmbSalvataggio
         '
-        Me.nudSalvataggio.Location = New System.Drawing.Point(220, 115)
-        Me.nudSalvataggio.Size = New System.Drawing.Size(80, 20)
-        Me.nudSalvataggio.Minimum = 1
-        Me.nudSalvataggio.Maximum = 86400
-        Me.nudSalvataggio.Value = 30
-        Me.nudSalvataggio.Name = "nudSalvataggio"
+        Me.cmbSalvataggio.Location = New System.Drawing.Point(220, 115)
+        Me.cmbSalvataggio.Size = New System.Drawing.Size(80, 21)
+        Me.cmbSalvataggio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSalvataggio.Name = "cmbSalvataggio"
         '
         'chkDemoMode
         '
@@ -352,8 +346,6 @@ Partial Class ctlGenerale
         Me.Name = "ctlGenerale"
         Me.Size = New System.Drawing.Size(800, 560)
         Me.Tag = "Guida/menu/Impostazioni generali.htm"
-        CType(Me.nudCampionamento, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudSalvataggio, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudPorta, System.ComponentModel.ISupportInitialize).EndInit()
         Me.bp.ResumeLayout(False)
         Me.gbRegistrazione.ResumeLayout(False)

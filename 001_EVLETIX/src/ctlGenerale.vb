@@ -24,8 +24,8 @@ Public Class ctlGenerale
             cmbPortaSeriale.Text = .PortaSeriale
             cmbBaudRate.Text = .BaudRate.ToString
             cmbParita.SelectedItem = .Parita
-            nudCampionamento.Value = Math.Min(Math.Max(.TempoCampionamento, nudCampionamento.Minimum), nudCampionamento.Maximum)
-            nudSalvataggio.Value = Math.Min(Math.Max(.TempoSalvataggio, nudSalvataggio.Minimum), nudSalvataggio.Maximum)
+            selezionaTempo(cmbCampionamento, .TempoCampionamento)
+            selezionaTempo(cmbSalvataggio, .TempoSalvataggio)
         End With
         mCaricamento = False
         abilitazioneControlli()
@@ -59,9 +59,18 @@ Public Class ctlGenerale
             Dim baud As Integer
             If Integer.TryParse(cmbBaudRate.Text, baud) Then .BaudRate = baud
             .Parita = cmbParita.SelectedItem
-            .TempoCampionamento = CInt(nudCampionamento.Value)
-            .TempoSalvataggio = CInt(nudSalvataggio.Value)
+            .TempoCampionamento = CInt(cmbCampionamento.SelectedItem)
+            .TempoSalvataggio = CInt(cmbSalvataggio.SelectedItem)
         End With
+    End Sub
+
+    ''' <summary>
+    ''' I tempi sono gli intervalli del timer di campionamento (SyncTimer.Intervals, in secondi);
+    ''' un valore del file che non è tra questi resta visibile.
+    ''' </summary>
+    Private Sub selezionaTempo(ByVal cmb As ComboBox, ByVal secondi As Integer)
+        If Not cmb.Items.Contains(secondi) Then cmb.Items.Add(secondi)
+        cmb.SelectedItem = secondi
     End Sub
 
     ''' <summary>
@@ -79,7 +88,7 @@ Public Class ctlGenerale
     Private Sub changed(ByVal sender As Object, ByVal e As EventArgs) Handles txtNomeFileRec.TextChanged, txtCartellaDownload.TextChanged,
         chkDemoMode.CheckedChanged, txtTrendViewer.TextChanged, cmbProtocollo.SelectedIndexChanged, txtIndirizzoIP.TextChanged,
         nudPorta.ValueChanged, cmbPortaSeriale.TextChanged, cmbBaudRate.TextChanged, cmbParita.SelectedIndexChanged,
-        nudCampionamento.ValueChanged, nudSalvataggio.ValueChanged
+        cmbCampionamento.SelectedIndexChanged, cmbSalvataggio.SelectedIndexChanged
 
         If mCaricamento OrElse mPrj Is Nothing Then Exit Sub
         abilitazioneControlli()
@@ -123,6 +132,10 @@ Public Class ctlGenerale
             cmbParita.Items.Add(p)
         Next
         cmbPortaSeriale.Items.AddRange(IO.Ports.SerialPort.GetPortNames())
+        For Each t As Integer In [Enum].GetValues(GetType(SyncTimer.Intervals))
+            cmbCampionamento.Items.Add(t)
+            cmbSalvataggio.Items.Add(t)
+        Next
         cmbBaudRate.Items.AddRange(New Object() {"1200", "2400", "4800", "9600", "19200", "38400", "57600", "115200"})
     End Sub
 End Class

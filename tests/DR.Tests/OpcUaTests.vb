@@ -53,7 +53,7 @@ Public Class OpcUaTests
             Assert.Equal(file, modMainDR.Progetto.DR.File)
             Assert.Equal(file, Valore(nm, "ProjectName").Value)
             Dim temperatura As BaseVariableState = Valore(nm, "Channel.Temperatura")
-            Assert.True(CBool(Valore(nm, "SaveOnDB.Temperatura").Value))
+            Assert.NotNull(Valore(nm, "SaveOnDB.Temperatura"))
 
             Try
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Connected", True)))

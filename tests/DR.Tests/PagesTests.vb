@@ -35,7 +35,7 @@ Public Class PagesTests
 
     ''' <summary>Avvia il programma e apre una copia del progetto d'esempio.</summary>
     Private Shared Function ApriEsempio() As frmMain
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", Guid.NewGuid.ToString("N")))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
         Dim file As String = ProgettoTests.CopiaEsempio()
         modMainDR.Init()
         modMainDR.Setting.FileRecenti = New List(Of String) From {file}
@@ -77,7 +77,7 @@ Public Class PagesTests
 
             Trova(Of TextBox)(g, "txtNomeFileRec").Text = "Prova"
             Trova(Of ComboBox)(g, "cmbProtocollo").SelectedItem = Modbus.Protocollo.ModbusRTU
-            Trova(Of NumericUpDown)(g, "nudSalvataggio").Value = 10
+            Trova(Of ComboBox)(g, "cmbSalvataggio").SelectedItem = 60
             Assert.True(f.Modificato)
             Assert.False(Trova(Of TextBox)(g, "txtIndirizzoIP").Enabled)
             Assert.True(Trova(Of ComboBox)(g, "cmbPortaSeriale").Enabled)
@@ -86,7 +86,7 @@ Public Class PagesTests
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
             Assert.Equal("Prova", dr.NomeFileRec)
             Assert.Equal(Modbus.Protocollo.ModbusRTU, dr.Protocollo)
-            Assert.Equal(10, dr.TempoSalvataggio)
+            Assert.Equal(60, dr.TempoSalvataggio)
         Finally
             f.Modificato = False
             f.Close()
