@@ -417,7 +417,7 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(value As IDictionary)
                 mDataMap = value
-                Grid.UpdateColumn(Me, True)
+                Grid.UpdateColumn(Me, False)
             End Set
         End Property
 

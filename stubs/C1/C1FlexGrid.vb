@@ -17,6 +17,9 @@ Namespace C1.Win.C1FlexGrid
         Implements ISupportInitialize
 
         Private WithEvents mView As FlexView
+        Private WithEvents mNewRow As DataGridView
+        Private WithEvents mMapEditor As ComboBox
+        Private ReadOnly mMapKeys As New List(Of Object)
         Private ReadOnly mCols As ColumnCollection
         Private ReadOnly mRows As RowCollection
         Private ReadOnly mStyles As CellStyleCollection
@@ -59,7 +62,6 @@ Namespace C1.Win.C1FlexGrid
             mRows = New RowCollection(Me)
             mStyles = New CellStyleCollection(AddressOf fixedStyleChanged, AddressOf normalStyleChanged)
             mView = New FlexView(Me) With {
-                .Dock = DockStyle.Fill,
                 .AutoGenerateColumns = False,
                 .AllowUserToAddRows = False,
                 .AllowUserToDeleteRows = False,
@@ -67,6 +69,21 @@ Namespace C1.Win.C1FlexGrid
                 .RowHeadersVisible = False,
                 .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
                 .EnableHeadersVisualStyles = False}
+            ' The line for a new item is the grid's own: a one-row view under the data rows that adds
+            ' an item to the bound list only when the user enters a value in it.
+            mNewRow = New DataGridView With {
+                .AutoGenerateColumns = False,
+                .AllowUserToAddRows = False,
+                .AllowUserToDeleteRows = False,
+                .AllowUserToResizeRows = False,
+                .AllowUserToResizeColumns = False,
+                .RowHeadersVisible = False,
+                .ColumnHeadersVisible = False,
+                .BorderStyle = BorderStyle.None,
+                .ScrollBars = ScrollBars.None,
+                .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
+                .Visible = False}
+            Controls.Add(mNewRow)
             Controls.Add(mView)
             ' A new grid has ten unbound columns until ColumnInfo or a data source says otherwise.
             For i As Integer = 0 To 9
@@ -194,7 +211,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        ''' <summary>Shows an empty row at the bottom that adds an item to the bound list.</summary>
+        ''' <summary>Shows the grid's own empty line under the rows; a value entered in it adds one item to the bound list.</summary>
         Public Property AllowAddNew As Boolean
             Get
                 Return mAllowAddNew
@@ -327,6 +344,7 @@ Namespace C1.Win.C1FlexGrid
                 For Each r As DataGridViewRow In mView.Rows
                     r.Height = value
                 Next
+                syncNewRow()
             End Set
         End Property
 
@@ -447,7 +465,7 @@ Namespace C1.Win.C1FlexGrid
 
         Friend ReadOnly Property DataRowCount As Integer
             Get
-                Return mView.Rows.Count - If(mView.AllowUserToAddRows, 1, 0)
+                Return mView.Rows.Count
             End Get
         End Property
 
@@ -600,22 +618,9 @@ Namespace C1.Win.C1FlexGrid
             Dim pd As PropertyDescriptor = boundProperty(c)
             Dim t As Type = If(c.DataType, If(pd Is Nothing, Nothing, pd.PropertyType))
             Dim vc As DataGridViewColumn
-            If c.DataMap IsNot Nothing Then
-                Dim items As New List(Of KeyValuePair(Of Object, String))
-                For Each de As DictionaryEntry In c.DataMap
-                    Dim k As Object = de.Key
-                    If pd IsNot Nothing Then
-                        Try
-                            k = convertTo(k, pd.PropertyType)
-                        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is FormatException
-                        End Try
-                    End If
-                    items.Add(New KeyValuePair(Of Object, String)(k, If(de.Value Is Nothing, String.Empty, de.Value.ToString)))
-                Next
-                vc = New DataGridViewComboBoxColumn With {
-                    .DataSource = items, .ValueMember = "Key", .DisplayMember = "Value",
-                    .DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing}
-            ElseIf t Is GetType(Boolean) Then
+            ' A DataMap column is a text column: CellFormatting shows the mapped text and the map
+            ' editor (a drop-down list of the map's texts) writes the chosen key.
+            If c.DataMap Is Nothing AndAlso t Is GetType(Boolean) Then
                 vc = New DataGridViewCheckBoxColumn
             Else
                 vc = New DataGridViewTextBoxColumn
@@ -649,9 +654,11 @@ Namespace C1.Win.C1FlexGrid
                 mBuilding = True
                 Try
                     updateViewColumn(c, vc)
+                    syncNewRow()
                 Finally
                     mBuilding = False
                 End Try
+                mView.InvalidateColumn(vc.Index)
             End If
         End Sub
 
@@ -671,7 +678,6 @@ Namespace C1.Win.C1FlexGrid
                     mView.SelectionMode = DataGridViewSelectionMode.CellSelect
                     mView.MultiSelect = True
             End Select
-            mView.AllowUserToAddRows = mAllowAddNew AndAlso mDataSource IsNot Nothing
             mView.AllowUserToOrderColumns = (mAllowDragging And AllowDraggingEnum.Columns) <> 0
             mView.AllowUserToResizeColumns = (mAllowResizing And AllowResizingEnum.Columns) <> 0
             Dim last As DataGridViewColumn = mView.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
@@ -680,6 +686,7 @@ Namespace C1.Win.C1FlexGrid
                 Dim c As Column = TryCast(vc.Tag, Column)
                 If c IsNot Nothing Then updateViewColumn(c, vc)
             Next
+            syncNewRow()
         End Sub
 
         Private Sub fixedStyleChanged(s As CellStyle)
@@ -712,6 +719,13 @@ Namespace C1.Win.C1FlexGrid
                     e.Value = u.Value
                 End If
             End If
+            If c IsNot Nothing AndAlso c.DataMap IsNot Nothing Then
+                Dim i As Integer = mapIndex(c.DataMap, e.Value)
+                If i >= 0 Then
+                    e.Value = mapEntries(c.DataMap)(i).Value
+                    e.FormattingApplied = True
+                End If
+            End If
             Dim styleName As String = Nothing
             If mCellStyles.TryGetValue(New Point(e.ColumnIndex, gr), styleName) Then
                 Dim s As CellStyle = mStyles(styleName)
@@ -732,8 +746,8 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub mView_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles mView.CurrentCellDirtyStateChanged
-            ' A check box or a drop-down takes its value at once, as a finished edit.
-            If mView.IsCurrentCellDirty AndAlso (TypeOf mView.CurrentCell Is DataGridViewCheckBoxCell OrElse TypeOf mView.CurrentCell Is DataGridViewComboBoxCell) Then
+            ' A check box takes its value at once, as a finished edit.
+            If mView.IsCurrentCellDirty AndAlso TypeOf mView.CurrentCell Is DataGridViewCheckBoxCell Then
                 mView.CommitEdit(DataGridViewDataErrorContexts.Commit)
                 mView.EndEdit()
             End If
@@ -754,15 +768,20 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub mView_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles mView.DataError
-            ' A value the cell cannot show or take (e.g. a key missing from a DataMap) is left as it is.
+            ' A value the cell cannot show or take is left as it is.
             e.ThrowException = False
         End Sub
 
         Private Sub mView_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles mView.CellBeginEdit
             Dim c As Column = TryCast(mView.Columns(e.ColumnIndex).Tag, Column)
-            If c Is Nothing OrElse c.Editor Is Nothing Then Exit Sub
-            e.Cancel = True
-            showEditor(c, e.RowIndex)
+            If c Is Nothing Then Exit Sub
+            If c.DataMap IsNot Nothing Then
+                e.Cancel = True
+                showMapEditor(c, e.RowIndex)
+            ElseIf c.Editor IsNot Nothing Then
+                e.Cancel = True
+                showEditor(c, e.RowIndex)
+            End If
         End Sub
 
         Private Sub mView_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles mView.CellClick
@@ -770,7 +789,7 @@ Namespace C1.Win.C1FlexGrid
             Dim vc As DataGridViewColumn = mView.Columns(e.ColumnIndex)
             Dim c As Column = TryCast(vc.Tag, Column)
             If vc.ReadOnly OrElse c Is Nothing Then Exit Sub
-            If c.Editor IsNot Nothing OrElse TypeOf vc Is DataGridViewComboBoxColumn OrElse TypeOf vc Is DataGridViewCheckBoxColumn Then
+            If c.Editor IsNot Nothing OrElse c.DataMap IsNot Nothing OrElse TypeOf vc Is DataGridViewCheckBoxColumn Then
                 mView.BeginEdit(True)
             End If
         End Sub
@@ -853,6 +872,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub mView_ColumnWidthChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles mView.ColumnWidthChanged
+            syncNewRow()
             If Not mBuilding Then RaiseEvent AfterResizeColumn(Me, New RowColEventArgs(-1, e.Column.Index))
         End Sub
 
@@ -920,6 +940,233 @@ Namespace C1.Win.C1FlexGrid
         Protected Overrides Sub OnGotFocus(e As EventArgs)
             MyBase.OnGotFocus(e)
             mView.Focus()
+        End Sub
+
+#End Region
+
+#Region "New row and DataMap"
+
+        ''' <summary>Gives the new-row line the view's columns (kind, width, visibility, editing) and
+        ''' shows it while the grid is bound with AllowAddNew.</summary>
+        Private Sub syncNewRow()
+            If mNewRow Is Nothing Then Exit Sub
+            Dim shown As Boolean = mAllowAddNew AndAlso mDataSource IsNot Nothing AndAlso mView.ColumnCount > 0
+            If shown Then
+                Dim same As Boolean = mNewRow.ColumnCount = mView.ColumnCount
+                For i As Integer = 0 To mView.ColumnCount - 1
+                    If Not same Then Exit For
+                    same = mNewRow.Columns(i).Tag Is mView.Columns(i).Tag
+                Next
+                If Not same Then
+                    mNewRow.Rows.Clear()
+                    mNewRow.Columns.Clear()
+                    For Each vc As DataGridViewColumn In mView.Columns
+                        Dim nc As DataGridViewColumn
+                        If TypeOf vc Is DataGridViewCheckBoxColumn Then
+                            nc = New DataGridViewCheckBoxColumn
+                        Else
+                            nc = New DataGridViewTextBoxColumn
+                        End If
+                        nc.Tag = vc.Tag
+                        nc.SortMode = DataGridViewColumnSortMode.NotSortable
+                        mNewRow.Columns.Add(nc)
+                    Next
+                    mNewRow.Rows.Add()
+                End If
+                mNewRow.DefaultCellStyle.BackColor = mView.DefaultCellStyle.BackColor
+                mNewRow.Rows(0).Height = mView.RowTemplate.Height
+                For i As Integer = 0 To mView.ColumnCount - 1
+                    Dim vc As DataGridViewColumn = mView.Columns(i)
+                    Dim nc As DataGridViewColumn = mNewRow.Columns(i)
+                    nc.Visible = vc.Visible
+                    nc.Width = vc.Width
+                    nc.ReadOnly = vc.ReadOnly OrElse boundProperty(TryCast(vc.Tag, Column)) Is Nothing
+                Next
+            End If
+            mNewRow.Visible = shown
+            placeNewRow()
+        End Sub
+
+        ''' <summary>Puts the new-row line right under the last data row, or at the bottom of the grid
+        ''' (the view shortened to make room) when the rows fill it.</summary>
+        Private Sub placeNewRow()
+            If mNewRow Is Nothing OrElse mView Is Nothing Then Exit Sub
+            Dim sz As Size = ClientSize
+            If Not mNewRow.Visible Then
+                mView.SetBounds(0, 0, sz.Width, sz.Height)
+                Exit Sub
+            End If
+            Dim border As Integer = If(mView.BorderStyle = BorderStyle.None, 0, 1)
+            Dim h As Integer = mView.RowTemplate.Height
+            Dim bottom As Integer = border + If(mView.ColumnHeadersVisible, mView.ColumnHeadersHeight, 0)
+            For Each r As DataGridViewRow In mView.Rows
+                If r.Visible Then bottom += r.Height
+            Next
+            If bottom + h + border <= sz.Height Then
+                mView.SetBounds(0, 0, sz.Width, sz.Height)
+            Else
+                mView.SetBounds(0, 0, sz.Width, Math.Max(0, sz.Height - h))
+                bottom = sz.Height - h
+            End If
+            mNewRow.SetBounds(border, bottom, Math.Max(0, sz.Width - 2 * border), h)
+            mNewRow.BringToFront()
+        End Sub
+
+        Protected Overrides Sub OnLayout(levent As LayoutEventArgs)
+            MyBase.OnLayout(levent)
+            placeNewRow()
+        End Sub
+
+        Private Sub mView_RowsChanged(sender As Object, e As EventArgs) Handles mView.RowsAdded, mView.RowsRemoved, mView.RowHeightChanged, mView.ColumnHeadersHeightChanged, mView.DataBindingComplete
+            placeNewRow()
+        End Sub
+
+        Private Sub mNewRow_Leave(sender As Object, e As EventArgs) Handles mNewRow.Leave
+            mNewRow.ClearSelection()
+        End Sub
+
+        Private Shared Function isEmpty(v As Object) As Boolean
+            Return v Is Nothing OrElse TypeOf v Is DBNull OrElse (TypeOf v Is String AndAlso CStr(v).Length = 0)
+        End Function
+
+        ''' <summary>A value entered in the new-row line adds one item to the bound list, with every
+        ''' value the line holds; the line empties and the cursor goes to the new item's row.</summary>
+        Private Sub mNewRow_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles mNewRow.CellEndEdit
+            If isEmpty(mNewRow.Rows(0).Cells(e.ColumnIndex).Value) OrElse BindingContext Is Nothing Then Exit Sub
+            Dim cm As CurrencyManager = TryCast(BindingContext(mDataSource, mDataMember), CurrencyManager)
+            Dim list As IBindingList = If(cm Is Nothing, Nothing, TryCast(cm.List, IBindingList))
+            If list Is Nothing OrElse Not list.AllowNew Then Exit Sub
+            ' A DataView gets a whole DataRow added to its table (its AddNew row would reach the view
+            ' empty first); any other list gets its AddNew item filled and ended.
+            Dim dv As DataView = TryCast(list, DataView)
+            Dim row As DataRow = Nothing
+            Dim item As Object
+            If dv IsNot Nothing Then
+                row = dv.Table.NewRow()
+                item = row
+            Else
+                item = list.AddNew()
+            End If
+            Try
+                For Each nc As DataGridViewColumn In mNewRow.Columns
+                    Dim v As Object = mNewRow.Rows(0).Cells(nc.Index).Value
+                    Dim pd As PropertyDescriptor = boundProperty(TryCast(nc.Tag, Column))
+                    If pd Is Nothing OrElse pd.IsReadOnly OrElse isEmpty(v) Then Continue For
+                    If row IsNot Nothing Then
+                        row(pd.Name) = convertTo(v, pd.PropertyType)
+                    Else
+                        pd.SetValue(item, convertTo(v, pd.PropertyType))
+                    End If
+                Next
+            Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is ArgumentException
+                ' A value the field cannot take: no item is added, the line keeps what was typed.
+                If TypeOf item Is IEditableObject Then DirectCast(item, IEditableObject).CancelEdit()
+                Exit Sub
+            End Try
+            If row IsNot Nothing Then
+                dv.Table.Rows.Add(row)
+            ElseIf TypeOf item Is IEditableObject Then
+                DirectCast(item, IEditableObject).EndEdit()
+            End If
+            For Each cell As DataGridViewCell In mNewRow.Rows(0).Cells
+                cell.Value = Nothing
+            Next
+            Dim gr As Integer = list.IndexOf(item) + mRows.Fixed
+            If row IsNot Nothing Then
+                For i As Integer = 0 To dv.Count - 1
+                    If dv(i).Row Is row Then gr = i + mRows.Fixed
+                Next
+            End If
+            Dim ci As Integer = e.ColumnIndex
+            raiseAfterEdit(gr, e.ColumnIndex)
+            placeNewRow()
+            ' Run after the line has moved its cursor (Tab goes on to the next column).
+            Dim moveTo As Action = Sub()
+                                       If mNewRow.CurrentCell IsNot Nothing Then ci = mNewRow.CurrentCell.ColumnIndex
+                                       placeNewRow()
+                                       [Select](gr, ci)
+                                       mView.Focus()
+                                   End Sub
+            If IsHandleCreated Then BeginInvoke(moveTo) Else moveTo()
+        End Sub
+
+        Private Shared Function mapEntries(map As IDictionary) As List(Of DictionaryEntry)
+            Dim l As New List(Of DictionaryEntry)
+            For Each de As DictionaryEntry In map
+                l.Add(New DictionaryEntry(de.Key, If(de.Value Is Nothing, String.Empty, de.Value.ToString)))
+            Next
+            Return l
+        End Function
+
+        ''' <summary>Position in the map of the key equal to value (compared as text when the types
+        ''' differ, e.g. an Integer key and a Byte field), or -1.</summary>
+        Private Shared Function mapIndex(map As IDictionary, value As Object) As Integer
+            If isEmpty(value) Then Return -1
+            Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+            Dim i As Integer = 0
+            For Each de As DictionaryEntry In map
+                If Object.Equals(de.Key, value) OrElse String.Equals(Convert.ToString(de.Key, inv), Convert.ToString(value, inv)) Then Return i
+                i += 1
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>Opens a drop-down list of the map's texts over the cell, on the current value;
+        ''' only a text the user picks writes its key into the cell.</summary>
+        Private Sub showMapEditor(c As Column, viewRow As Integer)
+            If mMapEditor Is Nothing Then
+                mMapEditor = New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Visible = False}
+                Controls.Add(mMapEditor)
+            End If
+            Dim ci As Integer = mCols.IndexOf(c)
+            mEditorColumn = Nothing
+            mMapEditor.Items.Clear()
+            mMapKeys.Clear()
+            For Each de As DictionaryEntry In mapEntries(c.DataMap)
+                mMapKeys.Add(de.Key)
+                mMapEditor.Items.Add(de.Value)
+            Next
+            mMapEditor.SelectedIndex = mapIndex(c.DataMap, GetData(viewRow + mRows.Fixed, ci))
+            Dim r As Rectangle = mView.GetCellDisplayRectangle(ci, viewRow, False)
+            mMapEditor.SetBounds(mView.Left + r.X, mView.Top + r.Y, r.Width, r.Height)
+            mEditorColumn = c
+            mEditorRow = viewRow + mRows.Fixed
+            mMapEditor.Visible = True
+            mMapEditor.BringToFront()
+            mMapEditor.Focus()
+        End Sub
+
+        Private Sub mMapEditor_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles mMapEditor.SelectionChangeCommitted
+            If mEditorColumn Is Nothing OrElse mMapEditor.SelectedIndex < 0 Then Exit Sub
+            Dim ci As Integer = mCols.IndexOf(mEditorColumn)
+            Dim gr As Integer = mEditorRow
+            Dim k As Object = mMapKeys(mMapEditor.SelectedIndex)
+            closeMapEditor()
+            If Not Object.Equals(GetData(gr, ci), k) Then
+                SetData(gr, ci, k)
+                raiseAfterEdit(gr, ci)
+            End If
+        End Sub
+
+        Private Sub mMapEditor_KeyDown(sender As Object, e As KeyEventArgs) Handles mMapEditor.KeyDown
+            If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.Enter Then
+                closeMapEditor()
+                e.Handled = True
+            End If
+        End Sub
+
+        Private Sub mMapEditor_Leave(sender As Object, e As EventArgs) Handles mMapEditor.Leave
+            If mEditorColumn IsNot Nothing Then
+                mEditorColumn = Nothing
+                mMapEditor.Visible = False
+            End If
+        End Sub
+
+        Private Sub closeMapEditor()
+            If mEditorColumn Is Nothing Then Exit Sub
+            mEditorColumn = Nothing
+            mView.Focus()
+            mMapEditor.Visible = False
         End Sub
 
 #End Region

@@ -53,7 +53,7 @@ Public Class OpcUaTests
             Assert.Equal(file, modMainDR.Progetto.DR.File)
             Assert.Equal(file, Valore(nm, "ProjectName").Value)
             Dim temperatura As BaseVariableState = Valore(nm, "Channel.Temperatura")
-            Assert.NotNull(Valore(nm, "SaveOnDB.Temperatura"))
+            Assert.True(CBool(Valore(nm, "SaveOnDB.Temperatura").Value))
 
             Try
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Connected", True)))
@@ -75,6 +75,16 @@ Public Class OpcUaTests
             Assert.False(CBool(Valore(nm, "Connected").Value))
             f.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaPortaSceltaRestaDopoIlSalvataggio()
+        Dim file As String = Path.Combine(Path.GetTempPath(), System.Guid.NewGuid.ToString("N") & "_Common.ini")
+        Dim s As New SettingsUA
+        Assert.Equal(40001US, s.ServerConfiguration.HttpPort)
+        s.ServerConfiguration.HttpPort = 40011US
+        s.Save(file)
+        Assert.Equal(40011US, SettingsUA.RestoreOrEmpty(file).ServerConfiguration.HttpPort)
     End Sub
 
 End Class

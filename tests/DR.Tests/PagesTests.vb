@@ -183,28 +183,43 @@ Public Class PagesTests
             Trova(Of Button)(p, "btnAddPagina").PerformClick()
             Dim tab As DataRec.DataRecDS = modMainDR.Progetto.DR.Tabelle
             Assert.Equal(2, tab.Pages.Count)
+            ' La colonna Tipo mostra il nome del tipo della pagina (1 = analogica).
+            Dim pagine = Trova(Of Control)(p, "grdPagine").Controls.OfType(Of DataGridView)().First(Function(d) d.ColumnHeadersVisible)
+            Assert.Equal("Analogica", pagine.Rows(1).Cells(2).FormattedValue)
             Dim lv = Trova(Of ListView)(p, "lvCanaliNonSelezionati")
             lv.Items(0).Selected = True
             Trova(Of Button)(p, "btnSX").PerformClick()
             Assert.Single(tab.Pages(1).GetChannelPageRows())
 
-            ' Unità nuova scritta nella riga vuota in fondo alla griglia.
+            ' Unità nuova scritta nella riga vuota in fondo alla griglia (nome, poi descrizione).
             Dim u As ctlUdm = Pagina(Of ctlUdm)(f, "msUdm")
-            Dim dgv = Trova(Of Control)(u, "grd").Controls.OfType(Of DataGridView)().First()
-            Dim colNome = dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "Name").Index
-            dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(colNome)
-            dgv.BeginEdit(True)
-            dgv.EditingControl.Text = "bar"
-            dgv.EndEdit()
-            dgv.CurrentCell = dgv.Rows(0).Cells(colNome)
-            Assert.Contains(tab.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")))
+            Dim unita As Integer = tab.UdM.Rows.Count
+            Dim grd = Trova(Of Control)(u, "grd")
+            Dim nuova = grd.Controls.OfType(Of DataGridView)().First(Function(d) Not d.ColumnHeadersVisible)
+            Dim righe = grd.Controls.OfType(Of DataGridView)().First(Function(d) d.ColumnHeadersVisible)
+            nuova.Focus()
+            nuova.CurrentCell = nuova.Rows(0).Cells(2)
+            nuova.BeginEdit(True)
+            nuova.EditingControl.Text = "bar"
+            nuova.EndEdit()
+            Application.DoEvents()
+            righe.CurrentCell = righe.Rows(righe.RowCount - 1).Cells(3)
+            righe.BeginEdit(True)
+            righe.EditingControl.Text = "Bar unit"
+            righe.EndEdit()
+            Application.DoEvents()
+            Assert.Equal(unita + 1, tab.UdM.Rows.Count)
+            Dim bar As DataRow = tab.UdM.Rows(unita)
+            Assert.Equal("bar", bar("Name"))
+            Assert.Equal("Bar unit", bar("Description"))
+            Assert.Equal("bar", righe.Rows(righe.RowCount - 1).Cells(2).FormattedValue)
             Assert.True(f.Modificato)
 
             Menu(f, "msFileSalva").PerformClick()
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
             Assert.Equal(2, dr.Tabelle.Pages.Count)
             Assert.Single(dr.Tabelle.Pages(1).GetChannelPageRows())
-            Assert.Contains(dr.Tabelle.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")))
+            Assert.Single(dr.Tabelle.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")) AndAlso "Bar unit".Equals(r("Description")))
         Finally
             f.Modificato = False
             f.Close()

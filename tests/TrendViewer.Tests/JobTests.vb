@@ -27,6 +27,9 @@ Public Class JobTests
 
     <Fact>
     Public Sub UpdateReadsTheRowsAddedSinceTheFileWasOpened()
+        ' Update reads every trend tab: start from the program as a user starts it, with no layout
+        ' loaded by an earlier test (a layout pen with no channel is checked when a file is reopened).
+        If EVLETIX.modMain.FormMain IsNot Nothing Then TV.Quit()
         Dim o = Opened("update")
         Using c As New System.Data.SQLite.SQLiteConnection("data source=" & o.db)
             c.Open()
@@ -61,6 +64,7 @@ Public Class JobTests
     <Fact>
     Public Sub EditAddsAndRemovesATrendTab()
         Dim f = Opened("tabs").f
+        TV.RemoveAddedTabs(f)
         f.msModificaAggiungiTrendViewer.PerformClick()
         Assert.Equal(5, f.TabControl.TabPages.Count)
         Dim tc = CType(f.TabControl.SelectedTab.Controls(0), EVLETIX.TrendControl)

@@ -98,13 +98,20 @@ Module TV
     End Sub
 
     ''' <summary>
-    ''' A fresh trend tab from Edit > Add (the tabs added before are removed with Edit > Remove).
+    ''' Removes the trend tabs added before (Edit > Remove), so only the first one is left.
     ''' </summary>
-    Public Function NewTab(f As EVLETIX.Finestre.frmMain) As EVLETIX.TrendControl
+    Public Sub RemoveAddedTabs(f As EVLETIX.Finestre.frmMain)
         While f.TabControl.TabPages.Count > 4
             f.TabControl.SelectedIndex = 1
             f.msModificaRimuoviTrendViewer.PerformClick()
         End While
+    End Sub
+
+    ''' <summary>
+    ''' A fresh trend tab from Edit > Add (the tabs added before are removed with Edit > Remove).
+    ''' </summary>
+    Public Function NewTab(f As EVLETIX.Finestre.frmMain) As EVLETIX.TrendControl
+        RemoveAddedTabs(f)
         f.TabControl.SelectedIndex = 0
         f.msModificaAggiungiTrendViewer.PerformClick()
         Application.DoEvents()

@@ -187,6 +187,7 @@ Public Class ServerOPC
                             item.Handle = getHandle()
                             mOPCItemsNode.Add(tmp, item)
                             mOPCItemsID.Add(item.Handle, item)
+                            UpdateTag(item, quality)
                         Else
                             item.Handle = 0
                         End If
