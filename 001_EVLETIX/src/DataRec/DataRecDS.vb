@@ -185,7 +185,7 @@ Partial Public Class DataRecDS
             Colonna("Enabled", GetType(Boolean), True)
             Colonna("SlaveNumber", GetType(Short))
             Colonna("Address", GetType(Short))
-            Colonna("Bit", GetType(Short), CShort(0))
+            Colonna("Bit", GetType(Short), CShort(-1))
             Colonna("IDRegisterType", GetType(Integer))
             Colonna("IDDataType", GetType(Integer))
             Colonna("ModuleNumber", GetType(Integer))
