@@ -147,6 +147,26 @@ Public Class PagesTests
     End Sub
 
     <Fact>
+    Public Sub UnCanaleDelProgettoSiModificaERestaSulSuoRegistro()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+            Dim grd = Trova(Of DataGridView)(c, "grd")
+            Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
+            grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+            AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick(),
+                                                    Function(e) Pronta(Trova(Of Button)(e, "btnOK").Enabled))
+            Trova(Of Button)(c, "btnModifica").PerformClick()
+            Dim t = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Temperatura")
+            Assert.Equal(CShort(-1), t.Bit)
+            Assert.Equal(0S, t.Address)
+        Finally
+            f.Modificato = False
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CanaleCalcolatoConTSat()
         Dim f As frmMain = ApriEsempio()
         Try

@@ -1,9 +1,4 @@
 Imports System.IO
-Imports System.IO.Compression
-Imports System.Net
-Imports System.Net.Security
-Imports System.Net.Sockets
-Imports System.Security.Cryptography.X509Certificates
 Imports EVLETIX
 Imports Xunit
 
@@ -86,7 +81,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub InviaSpedisceIlRapportoAllAssistenza()
-        Using server As New ServerSmtp()
+        Using server As New SmtpSink("mail.support.example", Cartella)
             Dim f = NuovoRapporto("rapporto-invio")
             f.Show()
             Dim esito As String = Nothing
@@ -98,10 +93,10 @@ Public Class ReportTests
             Assert.False(f.btnCopy.Enabled)
             Assert.True(Attendi(Function() esito IsNot Nothing))
             Assert.Contains(Dratefen.Testi.TestiCommon.EmailInviata, esito)
-            Dim m = server.Messaggi.Single()
+            Dim m = server.Messages.Single()
             Assert.Contains("RCPT TO:<supporto@support.example>", m)
             Assert.Contains("Subject: " & Dratefen.Testi.TestiCommon.Eccezione & ": Z-NET4 Data Recorder - 1.39", m)
-            Assert.Contains("rapporto-invio", Leggibile(m))
+            Assert.Contains("rapporto-invio", SmtpSink.Readable(m))
             Assert.DoesNotContain("Content-Disposition: attachment", m)
             f.Close()
         End Using
@@ -114,7 +109,7 @@ Public Class ReportTests
         fm.GetType().GetMethod("apriProgetto", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fm, {file})
         Assert.Equal(file, modMainDR.Progetto.DR.File)
         Dim zip = Path.Combine(Path.GetTempPath(), "Esempio.zip")
-        Using server As New ServerSmtp()
+        Using server As New SmtpSink("mail.support.example", Cartella)
             Dim f = NuovoRapporto("rapporto-progetto")
             f.Show()
             Assert.True(f.btnSendProject.Enabled)
@@ -125,7 +120,7 @@ Public Class ReportTests
                    End Sub)
             f.btnSendProject.PerformClick()
             Assert.True(Attendi(Function() esito IsNot Nothing))
-            Dim voci = VociZip(Allegato(server.Messaggi.Single(), "Esempio.zip"))
+            Dim voci = SmtpSink.Entries(SmtpSink.Attachment(server.Messages.Single(), "Esempio.zip"))
             Assert.Contains("Esempio.xml", voci.Keys)
             Assert.Contains("TWS.cfg", voci.Keys)
             Assert.Equal(IO.File.ReadAllBytes(file), voci("Esempio.sdr"))
@@ -254,163 +249,5 @@ Public Class ReportTests
             Environment.SetEnvironmentVariable("PATH", path0)
         End Try
     End Function
-
-    ''' <summary>Il messaggio con anche le sue parti base64 decodificate (così si invia un testo non ASCII).</summary>
-    Private Shared Function Leggibile(messaggio As String) As String
-        Dim blocchi = Text.RegularExpressions.Regex.Matches(messaggio, "(?m)(^[A-Za-z0-9+/=]{4,}\r\n)+")
-        Return messaggio & String.Concat(blocchi.Cast(Of Text.RegularExpressions.Match).Select(
-            Function(b)
-                Try
-                    Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(b.Value.Replace(vbCrLf, "")))
-                Catch ex As FormatException
-                    Return ""
-                End Try
-            End Function))
-    End Function
-
-    ''' <summary>Il contenuto decodificato dell'allegato del messaggio col nome dato.</summary>
-    Private Shared Function Allegato(messaggio As String, nome As String) As Byte()
-        Dim at = messaggio.IndexOf("name=" & nome)
-        If at < 0 Then at = messaggio.IndexOf("name=""" & nome)
-        Assert.True(at >= 0, "manca l'allegato " & nome)
-        Dim inizio = messaggio.IndexOf(vbCrLf & vbCrLf, at) + 4
-        Dim fine = messaggio.IndexOf(vbCrLf & "--", inizio)
-        Return Convert.FromBase64String(messaggio.Substring(inizio, fine - inizio).Replace(vbCrLf, ""))
-    End Function
-
-    ''' <summary>Le voci di un file zip (intestazioni locali), col contenuto decompresso.</summary>
-    Private Shared Function VociZip(zip As Byte()) As Dictionary(Of String, Byte())
-        Dim voci As New Dictionary(Of String, Byte())
-        Dim pos = 0
-        Do While BitConverter.ToInt32(zip, pos) = &H4034B50
-            Dim metodo = BitConverter.ToInt16(zip, pos + 8)
-            Dim dim1 = BitConverter.ToInt32(zip, pos + 18)
-            Dim lungNome = BitConverter.ToInt16(zip, pos + 26)
-            Dim inizio = pos + 30 + lungNome + BitConverter.ToInt16(zip, pos + 28)
-            Dim nome = Text.Encoding.UTF8.GetString(zip, pos + 30, lungNome)
-            Using m As New MemoryStream
-                If metodo = 0 Then
-                    m.Write(zip, inizio, dim1)
-                Else
-                    Using d As New DeflateStream(New MemoryStream(zip, inizio, dim1), CompressionMode.Decompress)
-                        d.CopyTo(m)
-                    End Using
-                End If
-                voci(nome) = m.ToArray()
-            End Using
-            pos = inizio + dim1
-        Loop
-        Return voci
-    End Function
-
-    ''' <summary>
-    ''' Un server di posta su 127.0.0.1 e una porta libera, per la prova: parla SMTP con STARTTLS
-    ''' (un certificato fatto qui con openssl) e AUTH, e tiene ogni messaggio ricevuto (busta e dati).
-    ''' Finché vive, il nome del server del programma punta a lui tramite l'impostazione
-    ''' LANDADOR_MAIL_HOSTS del framework, e il suo certificato è quello accettato.
-    ''' </summary>
-    Private Class ServerSmtp
-        Implements IDisposable
-
-        Public ReadOnly Messaggi As New Concurrent.ConcurrentQueue(Of String)
-        Private ReadOnly mListener As New TcpListener(IPAddress.Loopback, 0)
-        Private ReadOnly mCert As X509Certificate2
-
-        Public Sub New()
-            mCert = Certificato()
-            mListener.Start()
-            Dim porta = CType(mListener.LocalEndpoint, IPEndPoint).Port
-            Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", "mail.support.example=127.0.0.1:" & porta)
-            ServicePointManager.ServerCertificateValidationCallback = Function(s, c, ch, e) c IsNot Nothing AndAlso c.GetCertHashString() = mCert.GetCertHashString()
-            Dim th As New Threading.Thread(AddressOf Servi) With {.IsBackground = True}
-            th.Start()
-        End Sub
-
-        Private Shared Function Certificato() As X509Certificate2
-            Dim d = Path.Combine(Cartella, "smtp")
-            Dim pfx = Path.Combine(d, "sink.pfx")
-            If Not IO.File.Exists(pfx) Then
-                Directory.CreateDirectory(d)
-                OpenSsl(d, "req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 2 -subj /CN=127.0.0.1 -addext subjectAltName=IP:127.0.0.1")
-                OpenSsl(d, "pkcs12 -export -out sink.pfx -inkey k.pem -in c.pem -passout pass:x -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1")
-            End If
-            Return New X509Certificate2(pfx, "x")
-        End Function
-
-        Private Shared Sub OpenSsl(dir As String, args As String)
-            Using p = Process.Start(New ProcessStartInfo("openssl", args) With {.WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardError = True})
-                p.StandardError.ReadToEnd()
-                p.WaitForExit()
-            End Using
-        End Sub
-
-        Private Sub Servi()
-            Try
-                Do
-                    Using c = mListener.AcceptTcpClient()
-                        Sessione(c.GetStream())
-                    End Using
-                Loop
-            Catch ex As Exception
-                ' fermato
-            End Try
-        End Sub
-
-        Private Sub Sessione(s As Stream)
-            Dim r As New StreamReader(s)
-            Dim w As New StreamWriter(s) With {.NewLine = vbCrLf, .AutoFlush = True}
-            Dim msg As New Text.StringBuilder
-            w.WriteLine("220 127.0.0.1 ESMTP")
-            Do
-                Dim riga = r.ReadLine()
-                If riga Is Nothing Then Exit Do
-                Dim cmd = riga.ToUpperInvariant()
-                If cmd.StartsWith("EHLO") Then
-                    w.WriteLine("250-127.0.0.1")
-                    If TypeOf s IsNot SslStream Then w.WriteLine("250-STARTTLS")
-                    w.WriteLine("250 AUTH LOGIN PLAIN")
-                ElseIf cmd = "STARTTLS" Then
-                    w.WriteLine("220 ready")
-                    Dim tls As New SslStream(s)
-                    tls.AuthenticateAsServer(mCert)
-                    s = tls
-                    r = New StreamReader(s)
-                    w = New StreamWriter(s) With {.NewLine = vbCrLf, .AutoFlush = True}
-                ElseIf cmd.StartsWith("AUTH LOGIN") Then
-                    w.WriteLine("334 VXNlcm5hbWU6")
-                    r.ReadLine()
-                    w.WriteLine("334 UGFzc3dvcmQ6")
-                    r.ReadLine()
-                    w.WriteLine("235 ok")
-                ElseIf cmd.StartsWith("AUTH PLAIN") Then
-                    w.WriteLine("235 ok")
-                ElseIf cmd.StartsWith("MAIL FROM") OrElse cmd.StartsWith("RCPT TO") Then
-                    msg.Append(riga).Append(vbCrLf)
-                    w.WriteLine("250 ok")
-                ElseIf cmd = "DATA" Then
-                    w.WriteLine("354 go on")
-                    Do
-                        riga = r.ReadLine()
-                        If riga Is Nothing OrElse riga = "." Then Exit Do
-                        msg.Append(riga).Append(vbCrLf)
-                    Loop
-                    Messaggi.Enqueue(msg.ToString())
-                    msg.Clear()
-                    w.WriteLine("250 queued")
-                ElseIf cmd = "QUIT" Then
-                    w.WriteLine("221 bye")
-                    Exit Do
-                Else
-                    w.WriteLine("250 ok")
-                End If
-            Loop
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mListener.Stop()
-            Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", Nothing)
-            ServicePointManager.ServerCertificateValidationCallback = Nothing
-        End Sub
-    End Class
 
 End Class
