@@ -35,6 +35,8 @@ Public Class AvvioTests
         Assert.True(f.msVisualizza.Visible)
         Assert.True(f.dwForm.IsOpen)
 
+        ' Chiusa senza la domanda di salvataggio, che in una prova resterebbe aperta.
+        f.Modificato = False
         f.Close()
         Assert.True(IO.File.Exists(modMainDR.FileImpostazioni))
     End Sub

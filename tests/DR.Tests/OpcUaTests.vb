@@ -73,6 +73,8 @@ Public Class OpcUaTests
             End Try
             Assert.Equal(StatoEnum.Disconnesso, modMainDR.Progetto.Stato)
             Assert.False(CBool(Valore(nm, "Connected").Value))
+            ' Chiusa senza la domanda di salvataggio, che in una prova resterebbe aperta.
+            f.Modificato = False
             f.Close()
         End Using
     End Sub
