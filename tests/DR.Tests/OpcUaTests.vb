@@ -18,15 +18,6 @@ Public Class OpcUaTests
         Return DirectCast(nm.Find(tag), BaseVariableState)
     End Function
 
-    Private Shared Sub Attendi(ByVal condizione As Func(Of Boolean), ByVal secondi As Integer)
-        Dim limite As DateTime = DateTime.Now.AddSeconds(secondi)
-        Do Until condizione() OrElse DateTime.Now > limite
-            Application.DoEvents()
-            Threading.Thread.Sleep(100)
-        Loop
-        Assert.True(condizione())
-    End Sub
-
     <Fact>
     Public Sub UnClientApreConnetteRegistraELeggeUnCanale()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
@@ -58,7 +49,7 @@ Public Class OpcUaTests
             Try
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Connected", True)))
                 Assert.Equal(StatoEnum.Connesso, modMainDR.Progetto.Stato)
-                Attendi(Function() StatusCode.IsGood(temperatura.StatusCode) AndAlso CDbl(temperatura.Value) = 50.0, 5)
+                Assert.True(Ui.Pump(Function() StatusCode.IsGood(temperatura.StatusCode) AndAlso CDbl(temperatura.Value) = 50.0, 5))
 
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Recording", True)))
                 Assert.True(modMainDR.Progetto.Recording)

@@ -47,7 +47,7 @@ Public Class ReportTests
         Programma()
         Dim app As New EVLETIX.My.MyApp()
         Dim mostrato As String = Nothing
-        Modale(Sub(d)
+        Ui.Modal(Sub(d)
                    mostrato = CType(d, Finestre.frmInviaException).txtError.Text
                    d.Close()
                End Sub)
@@ -61,7 +61,7 @@ Public Class ReportTests
                                    End Sub
             host.Show()
             host.Invalidate()
-            Assert.True(Attendi(Function() mostrato IsNot Nothing))
+            Assert.True(Ui.Pump(Function() mostrato IsNot Nothing))
         End Using
         ' Altrimenti il gestore aggiunto da My.MyApp resterebbe per il resto dell'esecuzione.
         Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
@@ -85,13 +85,13 @@ Public Class ReportTests
             Dim f = NuovoRapporto("rapporto-invio")
             f.Show()
             Dim esito As String = Nothing
-            Modale(Sub(d)
-                       esito = Testi(d)
+            Ui.Modal(Sub(d)
+                       esito = Ui.Texts(d)
                        d.Close()
                    End Sub)
             f.btnSend.PerformClick()
             Assert.False(f.btnCopy.Enabled)
-            Assert.True(Attendi(Function() esito IsNot Nothing))
+            Assert.True(Ui.Pump(Function() esito IsNot Nothing))
             Assert.Contains(Dratefen.Testi.TestiCommon.EmailInviata, esito)
             Dim m = server.Messages.Single()
             Assert.Contains("RCPT TO:<supporto@support.example>", m)
@@ -114,12 +114,12 @@ Public Class ReportTests
             f.Show()
             Assert.True(f.btnSendProject.Enabled)
             Dim esito As String = Nothing
-            Modale(Sub(d)
+            Ui.Modal(Sub(d)
                        esito = d.Text
                        d.Close()
                    End Sub)
             f.btnSendProject.PerformClick()
-            Assert.True(Attendi(Function() esito IsNot Nothing))
+            Assert.True(Ui.Pump(Function() esito IsNot Nothing))
             Dim voci = SmtpSink.Entries(SmtpSink.Attachment(server.Messages.Single(), "Esempio.zip"))
             Assert.Contains("Esempio.xml", voci.Keys)
             Assert.Contains("TWS.cfg", voci.Keys)
@@ -134,7 +134,7 @@ Public Class ReportTests
         Dim fm = Programma()
         Dim pagina = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DR.htm")
         Assert.True(IO.File.Exists(pagina))
-        Dim aperta = Visualizzatore(Sub() fm.msHelpHelp.PerformClick())
+        Dim aperta = Ui.Viewer(Cartella, Sub() fm.msHelpHelp.PerformClick())
         Assert.Equal(pagina, aperta)
     End Sub
 
@@ -143,7 +143,7 @@ Public Class ReportTests
         Dim fm = Programma()
         Dim about As Landador.Finestre.frmAbout = Nothing
         Dim visto As String = Nothing
-        Modale(Sub(d)
+        Ui.Modal(Sub(d)
                    about = CType(d, Landador.Finestre.frmAbout)
                    visto = about.ApplicationName & "|" & about.Version
                    d.Close()
@@ -162,11 +162,11 @@ Public Class ReportTests
                 ' Lo splash (600x400, al centro dello schermo) si vede prima della finestra principale,
                 ' che resta quando lo splash se ne è andato.
                 Dim splash As String = Nothing
-                Assert.True(Attendi(Function()
+                Assert.True(Ui.Pump(Function()
                                         splash = Finestre600x400().FirstOrDefault(AddressOf Visibile)
                                         Return splash IsNot Nothing
                                     End Function, 60))
-                Assert.True(Attendi(Function() Not Visibile(splash) AndAlso FinestraPrincipale(), 60))
+                Assert.True(Ui.Pump(Function() Not Visibile(splash) AndAlso FinestraPrincipale(), 60))
             Finally
                 p.Kill()
                 p.WaitForExit()
@@ -194,60 +194,6 @@ Public Class ReportTests
 
     Private Shared Function FinestraPrincipale() As Boolean
         Return Xwininfo("-root -tree").Split(CChar(vbLf)).Any(Function(l) l.Contains("Z-NET4 Data Recorder") AndAlso Visibile(l.Trim().Split(" "c)(0)))
-    End Function
-
-    ''' <summary>Fa girare il thread dell'interfaccia finché la condizione vale (al più tanti secondi).</summary>
-    Private Shared Function Attendi(cond As Func(Of Boolean), Optional secondi As Integer = 30) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        Do Until cond() OrElse sw.Elapsed.TotalSeconds > secondi
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return cond()
-    End Function
-
-    ''' <summary>Il titolo e i testi di una finestra di messaggio (Mono li tiene in campi privati).</summary>
-    Private Shared Function Testi(d As Form) As String
-        Return d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(d))).Aggregate(d.Text, Function(a, b) a & "|" & b)
-    End Function
-
-    ''' <summary>Esegue l'azione sulla prossima finestra modale che il programma mostra.</summary>
-    Private Shared Sub Modale(azione As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
-                               If d Is Nothing Then Return
-                               t.Stop()
-                               azione(d)
-                           End Sub
-        t.Start()
-    End Sub
-
-    ''' <summary>
-    ''' Esegue l'azione con un visualizzatore nel PATH che annota il file che gli si chiede di
-    ''' aprire, e restituisce quel file.
-    ''' </summary>
-    Private Shared Function Visualizzatore(azione As Action) As String
-        Dim bin = Path.Combine(Cartella, "viewer")
-        Directory.CreateDirectory(bin)
-        Dim annotato = Path.Combine(bin, "aperto.txt")
-        IO.File.Delete(annotato)
-        IO.File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & annotato & "'" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
-        Dim path0 = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & path0)
-        Try
-            azione()
-            Dim sw = Stopwatch.StartNew()
-            Do Until IO.File.Exists(annotato) OrElse sw.Elapsed.TotalSeconds > 10
-                Threading.Thread.Sleep(50)
-            Loop
-            Threading.Thread.Sleep(100)
-            Return If(IO.File.Exists(annotato), IO.File.ReadAllText(annotato), Nothing)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", path0)
-        End Try
     End Function
 
 End Class

@@ -34,7 +34,7 @@ Public Class ReportTests
         TV.Main()
         Dim app As New EVLETIX.My.MyApp()
         Dim shown As String = Nothing
-        Modal(Sub(d)
+        Ui.Modal(Sub(d)
                   shown = CType(d, EVLETIX.Finestre.frmInviaException).txtError.Text
                   d.Close()
               End Sub)
@@ -48,7 +48,7 @@ Public Class ReportTests
                                    End Sub
             host.Show()
             host.Invalidate()
-            Assert.True(Pump(Function() shown IsNot Nothing))
+            Assert.True(Ui.Pump(Function() shown IsNot Nothing))
         End Using
         ' The handler My.MyApp added stays for the rest of the run otherwise.
         Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
@@ -72,13 +72,13 @@ Public Class ReportTests
             Dim f = NewReport("report-send")
             f.Show()
             Dim result As String = Nothing
-            Modal(Sub(d)
-                      result = Texts(d)
+            Ui.Modal(Sub(d)
+                      result = Ui.Texts(d)
                       d.Close()
                   End Sub)
             f.btnSend.PerformClick()
             Assert.False(f.btnCopy.Enabled)
-            Assert.True(Pump(Function() result IsNot Nothing))
+            Assert.True(Ui.Pump(Function() result IsNot Nothing))
             Assert.Contains(Dratefen.Testi.TestiCommon.EmailInviata, result)
             Dim m = sink.Messages.Single()
             Assert.Contains("RCPT TO:<support@vendor.example>", m)
@@ -100,12 +100,12 @@ Public Class ReportTests
             f.Show()
             Assert.True(f.btnSendProject.Enabled)
             Dim result As String = Nothing
-            Modal(Sub(d)
+            Ui.Modal(Sub(d)
                       result = d.Text
                       d.Close()
                   End Sub)
             f.btnSendProject.PerformClick()
-            Assert.True(Pump(Function() result IsNot Nothing))
+            Assert.True(Ui.Pump(Function() result IsNot Nothing))
             Dim m = sink.Messages.Single()
             Dim entry = SmtpSink.Entries(SmtpSink.Attachment(m, "report.zip")).Single()
             Assert.Equal("report.sqlite", entry.Key)
@@ -120,7 +120,7 @@ Public Class ReportTests
         Dim main = TV.Main()
         Dim page = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TrendViewer.htm")
         Assert.True(File.Exists(page))
-        Dim opened = Viewer(Sub() main.msHelpHelp.PerformClick())
+        Dim opened = Ui.Viewer(TV.Dir, Sub() main.msHelpHelp.PerformClick())
         Assert.Equal(page, opened)
     End Sub
 
@@ -129,7 +129,7 @@ Public Class ReportTests
         Dim main = TV.Main()
         Dim about As Landador.Finestre.frmAbout = Nothing
         Dim seen As String = Nothing
-        Modal(Sub(d)
+        Ui.Modal(Sub(d)
                   about = CType(d, Landador.Finestre.frmAbout)
                   seen = about.ApplicationName & "|" & about.Version
                   d.Close()
@@ -138,61 +138,5 @@ Public Class ReportTests
         Assert.Equal("Z-NET4 Trend Viewer|1.39", seen)
         Assert.Equal("Dratefen S.r.l.", about.Company)
     End Sub
-
-    ' ---- helpers ----
-
-    ''' <summary>Pumps the UI thread until the condition holds (at most 30 s).</summary>
-    Private Shared Function Pump(cond As Func(Of Boolean)) As Boolean
-        Dim sw = Stopwatch.StartNew()
-        Do Until cond() OrElse sw.Elapsed.TotalSeconds > 30
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return cond()
-    End Function
-
-    ''' <summary>The title and texts of a message box (Mono keeps them in private fields).</summary>
-    Private Shared Function Texts(d As Form) As String
-        Return d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(d))).Aggregate(d.Text, Function(a, b) a & "|" & b)
-    End Function
-
-    ''' <summary>Runs the action on the next modal window the program shows.</summary>
-    Private Shared Sub Modal(action As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
-                               If d Is Nothing Then Return
-                               t.Stop()
-                               action(d)
-                           End Sub
-        t.Start()
-    End Sub
-
-    ''' <summary>
-    ''' Runs the action with a viewer on the PATH that records what it is asked to open, and returns
-    ''' that file.
-    ''' </summary>
-    Private Shared Function Viewer(action As Action) As String
-        Dim bin = Path.Combine(TV.Dir, "viewer")
-        Directory.CreateDirectory(bin)
-        Dim log = Path.Combine(bin, "opened.txt")
-        File.Delete(log)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & log & "'" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
-        Dim path0 = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & path0)
-        Try
-            action()
-            Dim sw = Stopwatch.StartNew()
-            Do Until File.Exists(log) OrElse sw.Elapsed.TotalSeconds > 10
-                Threading.Thread.Sleep(50)
-            Loop
-            Threading.Thread.Sleep(100)
-            Return If(File.Exists(log), File.ReadAllText(log), Nothing)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", path0)
-        End Try
-    End Function
 
 End Class
