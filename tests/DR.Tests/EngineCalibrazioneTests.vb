@@ -60,6 +60,9 @@ Public Class EngineCalibrazioneTests
             Finally
                 f.Dispose()
                 prj.Disconnetti()
+                ' OK segna modificato il progetto della finestra principale: chiusa senza la domanda.
+                modMainDR.FormMain.Modificato = False
+                modMainDR.FormMain.Dispose()
             End Try
             Return temp.ChannelRow
         End Using

@@ -12,7 +12,7 @@ Public Class ReportTests
 
     ''' <summary>Il programma avviato (Init e la finestra principale), una volta per esecuzione.</summary>
     Private Shared Function Programma() As frmMain
-        If modMainDR.FormMain Is Nothing OrElse modMainDR.FormMain.IsDisposed Then
+        If modMainDR.FormMain Is Nothing OrElse modMainDR.FormMain.IsDisposed OrElse Not modMainDR.FormMain.Visible Then
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Cartella, "config"))
             modMainDR.Init()
             modMainDR.FormMain.Show()
