@@ -30,7 +30,6 @@ Partial Class ctlGenerale
     Friend WithEvents cmbCampionamento As System.Windows.Forms.ComboBox
     Friend WithEvents lblSalvataggio As System.Windows.Forms.Label
     Friend WithEvents cmbSalvataggio As System.Windows.Forms.ComboBox
-    Friend WithEvents chkDemoMode As System.Windows.Forms.CheckBox
     Friend WithEvents gbComunicazione As System.Windows.Forms.GroupBox
     Friend WithEvents lblProtocollo As System.Windows.Forms.Label
     Friend WithEvents cmbProtocollo As System.Windows.Forms.ComboBox
@@ -63,7 +62,6 @@ Partial Class ctlGenerale
         Me.cmbCampionamento = New System.Windows.Forms.ComboBox()
         Me.lblSalvataggio = New System.Windows.Forms.Label()
         Me.cmbSalvataggio = New System.Windows.Forms.ComboBox()
-        Me.chkDemoMode = New System.Windows.Forms.CheckBox()
         Me.gbComunicazione = New System.Windows.Forms.GroupBox()
         Me.lblProtocollo = New System.Windows.Forms.Label()
         Me.cmbProtocollo = New System.Windows.Forms.ComboBox()
@@ -129,7 +127,6 @@ Partial Class ctlGenerale
         Me.gbRegistrazione.Controls.Add(Me.cmbCampionamento)
         Me.gbRegistrazione.Controls.Add(Me.lblSalvataggio)
         Me.gbRegistrazione.Controls.Add(Me.cmbSalvataggio)
-        Me.gbRegistrazione.Controls.Add(Me.chkDemoMode)
         Me.gbRegistrazione.Location = New System.Drawing.Point(12, 50)
         Me.gbRegistrazione.Size = New System.Drawing.Size(580, 160)
         Me.gbRegistrazione.BackColor = System.Drawing.Color.Transparent
@@ -196,13 +193,6 @@ Partial Class ctlGenerale
         Me.cmbSalvataggio.Size = New System.Drawing.Size(80, 21)
         Me.cmbSalvataggio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbSalvataggio.Name = "cmbSalvataggio"
-        '
-        'chkDemoMode
-        '
-        Me.chkDemoMode.Location = New System.Drawing.Point(340, 86)
-        Me.chkDemoMode.AutoSize = True
-        Me.chkDemoMode.Name = "chkDemoMode"
-        resources.ApplyResources(Me.chkDemoMode, "chkDemoMode")
         '
         'gbComunicazione
         '

@@ -2,8 +2,8 @@ Imports Landador.Controlli
 Imports EVLETIX.DataRec
 
 ''' <summary>
-''' Impostazioni generali del progetto: file di registrazione, cartella di download, modalità
-''' demo, configurazione del TrendViewer, comunicazione Modbus e tempi di campionamento e
+''' Impostazioni generali del progetto: file di registrazione, cartella di download,
+''' configurazione del TrendViewer, comunicazione Modbus e tempi di campionamento e
 ''' salvataggio. Ogni modifica è scritta nel DataRecorder e segnalata con TextChanged.
 ''' </summary>
 Public Class ctlGenerale
@@ -16,7 +16,6 @@ Public Class ctlGenerale
         With mPrj.DR
             txtNomeFileRec.Text = .NomeFileRec
             txtCartellaDownload.Text = .CartellaDownload
-            chkDemoMode.Checked = .DemoMode
             txtTrendViewer.Text = .TrendViewerConfiguration
             cmbProtocollo.SelectedItem = .Protocollo
             txtIndirizzoIP.Text = .IndirizzoIP
@@ -50,7 +49,6 @@ Public Class ctlGenerale
         With mPrj.DR
             .NomeFileRec = txtNomeFileRec.Text
             .CartellaDownload = txtCartellaDownload.Text
-            .DemoMode = chkDemoMode.Checked
             .TrendViewerConfiguration = txtTrendViewer.Text
             .Protocollo = cmbProtocollo.SelectedItem
             .IndirizzoIP = txtIndirizzoIP.Text
@@ -86,7 +84,7 @@ Public Class ctlGenerale
     End Sub
 
     Private Sub changed(ByVal sender As Object, ByVal e As EventArgs) Handles txtNomeFileRec.TextChanged, txtCartellaDownload.TextChanged,
-        chkDemoMode.CheckedChanged, txtTrendViewer.TextChanged, cmbProtocollo.SelectedIndexChanged, txtIndirizzoIP.TextChanged,
+        txtTrendViewer.TextChanged, cmbProtocollo.SelectedIndexChanged, txtIndirizzoIP.TextChanged,
         nudPorta.ValueChanged, cmbPortaSeriale.TextChanged, cmbBaudRate.TextChanged, cmbParita.SelectedIndexChanged,
         cmbCampionamento.SelectedIndexChanged, cmbSalvataggio.SelectedIndexChanged
 

@@ -702,7 +702,10 @@ Public Class Project
 
     Private Sub Schedula(ByVal ora As DateTime)
         If mDR.RecDIAbilitato Then
-            If mStato = StatoEnum.Disconnesso AndAlso mDR.ConnettiSeDisconnesso Then Connetti()
+            If mStato = StatoEnum.Disconnesso AndAlso mDR.ConnettiSeDisconnesso Then
+                Connetti()
+                FormMain.TimerLicenza.Start()
+            End If
             Dim di As Channel = mCanali.GetChannelFromName(mDR.RecDIChannel)
             If di Is Nothing OrElse Not di.Valido Then Return
             If CBool(di.Value) Then
@@ -747,6 +750,7 @@ Public Class Project
         If mStato = StatoEnum.Disconnesso Then
             If Not mDR.ConnettiSeDisconnesso Then Return
             Connetti()
+            FormMain.TimerLicenza.Start()
         End If
         StartRecording()
         If mRecording Then mAvviatoDaScheduler = True

@@ -1,38 +1,54 @@
 Imports System.IO
-Imports System.Reflection
 Imports Xunit
 Imports EVLETIX
 
 ''' <summary>
-''' The licence timer of the main window: with no dongle, a project not in demo mode is stopped and
-''' disconnected when it ticks; a demo project keeps running.
+''' The licence timer of the main window: with no dongle, a connection and a recording stop when it
+''' ticks, and a recording the scheduler starts again runs under the timer restarted, which stops it too.
 ''' </summary>
 Public Class EngineLicenzaTests
 
     <Fact>
-    Public Sub LicenceTimerStopsAnUnlicensedProjectUnlessInDemoMode()
+    Public Sub LicenceTimerStopsAnUnlicensedConnectionAndTheSchedulersRecording()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
         modMainDR.Init()
         Dim f As frmMain = modMainDR.FormMain
-        Dim tick As MethodInfo = GetType(frmMain).GetMethod("TimerLicenza_Tick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        ' The scheduler's timer hands its ticks to the window's thread through the window's handle.
+        Assert.NotEqual(IntPtr.Zero, f.Handle)
+        f.TimerLicenza.Interval = 1000
         Using slave As New EngineSlave
-            For Each demo As Boolean In {True, False}
-                Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(ProgettoTests.CopiaEsempio())
-                dr.Porta = slave.Port
-                dr.DemoMode = demo
-                modMainDR.Progetto = New Project(dr, f)
-                Dim prj As Project = modMainDR.Progetto
+            Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(ProgettoTests.CopiaEsempio())
+            dr.Porta = slave.Port
+            modMainDR.Progetto = New Project(dr, f)
+            Dim prj As Project = modMainDR.Progetto
+            Try
+                ' Connetti e registra, come msOnlinePlay: il timer parte con la connessione.
                 prj.Connetti()
+                f.TimerLicenza.Start()
                 prj.StartRecording()
                 Assert.True(prj.Recording)
-                tick.Invoke(f, {f, EventArgs.Empty})
-                Assert.Equal(demo, prj.Recording)
-                Assert.Equal(If(demo, StatoEnum.Connesso, StatoEnum.Disconnesso), prj.Stato)
+                Assert.True(Ui.Pump(Function() prj.Stato = StatoEnum.Disconnesso, 10))
+                Assert.False(prj.Recording)
+
+                ' Lo schedulatore riconnette e registra finché l'ingresso digitale è attivo.
+                slave.Master.WriteSingleCoil(1, 0, True)
+                dr.IsScheduler = True
+                dr.RecDIAbilitato = True
+                dr.RecDIChannel = "Pompa"
+                dr.ConnettiSeDisconnesso = True
+                prj.SchedulerStarted = True
+                For volta As Integer = 1 To 2
+                    Assert.True(Ui.Pump(Function() prj.Recording, 10))
+                    Assert.True(Ui.Pump(Function() prj.Stato = StatoEnum.Disconnesso, 10))
+                    Assert.False(prj.Recording)
+                Next
+            Finally
+                prj.SchedulerStarted = False
                 prj.Disconnetti()
-            Next
+                modMainDR.Progetto = Nothing
+                f.Dispose()
+            End Try
         End Using
-        modMainDR.Progetto = Nothing
-        f.Dispose()
     End Sub
 
 End Class

@@ -14,7 +14,7 @@ Public Class EngineProjectTests
     Friend Shared Function NuovoProgetto(ByVal porta As Integer) As DataRecorder
         Dim dr As New DataRecorder With {
             .Protocollo = Modbus.Protocollo.ModbusTCP, .IndirizzoIP = "127.0.0.1", .Porta = porta,
-            .TempoCampionamento = 1, .TempoSalvataggio = 1, .DemoMode = True, .NomeFileRec = "Prova",
+            .TempoCampionamento = 1, .TempoSalvataggio = 1, .NomeFileRec = "Prova",
             .CartellaDownload = Path.Combine(Path.GetTempPath(), "EngineTests_" & System.Guid.NewGuid.ToString("N"))}
         With dr.Tabelle
             .DataType.Rows.Add(Modbus.TipoDiDati.BOOL, "BOOL")
@@ -93,24 +93,30 @@ Public Class EngineProjectTests
 
     <Fact>
     Public Sub SchedulerConnectsAndRecordsWhileTheDigitalInputIsOn()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
+        modMainDR.Init()
+        ' The scheduler's ticks reach the main window's thread, which starts the licence timer.
+        Dim f As frmMain = modMainDR.FormMain
+        Assert.NotEqual(IntPtr.Zero, f.Handle)
         Using slave As New EngineSlave
             Dim dr As DataRecorder = NuovoProgetto(slave.Port)
             dr.IsScheduler = True
             dr.RecDIAbilitato = True
             dr.RecDIChannel = "Pompa"
             dr.ConnettiSeDisconnesso = True
-            Dim prj As New Project(dr, Nothing)
+            Dim prj As New Project(dr, f)
             Try
                 prj.SchedulerStarted = True
-                Attendi(Function() prj.Stato = StatoEnum.Connesso, 5)
+                Assert.True(Ui.Pump(Function() prj.Stato = StatoEnum.Connesso, 5))
                 Assert.False(prj.Recording)
                 slave.Master.WriteSingleCoil(1, 0, True)
-                Attendi(Function() prj.Recording, 5)
+                Assert.True(Ui.Pump(Function() prj.Recording, 5))
                 slave.Master.WriteSingleCoil(1, 0, False)
-                Attendi(Function() Not prj.Recording, 5)
+                Assert.True(Ui.Pump(Function() Not prj.Recording, 5))
             Finally
                 prj.SchedulerStarted = False
                 prj.Disconnetti()
+                f.Dispose()
             End Try
         End Using
     End Sub

@@ -112,7 +112,11 @@ Public Class DataRecorder
     ''' Cartella in cui sono scritti i file di registrazione.
     ''' </summary>
     Public Property CartellaDownload As String = String.Empty
-    Public Property DemoMode As Boolean
+    ''' <summary>
+    ''' Sempre falso: nessuna impostazione né il file del progetto lo attivano, così le regole della
+    ''' licenza valgono per ogni progetto.
+    ''' </summary>
+    Public ReadOnly Property DemoMode As Boolean
     ''' <summary>
     ''' File di configurazione passato al TrendViewer.
     ''' </summary>
