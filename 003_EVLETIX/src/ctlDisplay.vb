@@ -88,7 +88,7 @@ Public Class ctlDisplay
             Exit Sub
         End Try
 
-        Dim p_Analogici As Boolean = (mPaginaSelezionta.Type = 0)
+        Dim p_Analogici As Boolean = (mPaginaSelezionta.Type = DisplayType.Analogic)
 
         Dim r() As ChannelPageRow = mTables.Pages.FindByIDPage(mProgetto.SelectedPage).GetChannelPageRows
         ' Ordine values act as sort keys; Array.Sort reorders r with them, e.g. Ordine 3,1,2 gives

@@ -222,6 +222,11 @@ Namespace Marcom.McLog
             Write(testo, Landador.McLog.TipoLog.Trace)
         End Sub
 
+        ''' <summary>The same as WriteTrace (the OPC UA node manager traces its requests so).</summary>
+        Public Sub Trace(ByVal testo As String)
+            WriteTrace(testo)
+        End Sub
+
         Public Sub Flush()
             SyncLock mLock
                 If mWriter IsNot Nothing Then mWriter.Flush()

@@ -98,18 +98,13 @@ Namespace Marcom.OPCUA.Utility
 
     End Class
 
-    ''' <summary>The log the OPC UA helpers write their traces to.</summary>
+    ''' <summary>The log handed to the OPC UA helpers.</summary>
     Public Class Logger
 
         Protected Sub New()
         End Sub
 
         Public Shared Property Log As Marcom.McLog.Log
-
-        Public Shared Sub Trace(ByVal message As String)
-            Dim l = Log
-            If l IsNot Nothing Then l.WriteTrace(message)
-        End Sub
 
     End Class
 

@@ -37,7 +37,7 @@ Public Class OPCException
 
         If [Enum].IsDefined(GetType(OPCError), errorCode) Then
             ' The message resource is looked up by the OPCError member name.
-            res = EVLETIX.OPCError.ResourceManager.GetString(CType(errorCode, OPCError).ToString)
+            res = Testi.OPCError.ResourceManager.GetString(CType(errorCode, OPCError).ToString)
         Else
             Try
                 ' A failure HRESULT throws, and its message is kept. A success code (zero or

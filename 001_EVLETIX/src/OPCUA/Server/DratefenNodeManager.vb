@@ -589,7 +589,7 @@ Namespace OPCUA.Server
     ''' Returns a unique handle for the node.
     ''' </summary>
     Protected Overrides Function GetManagerHandle(context As Marcom.OPCUA.Server.ServerSystemContext, nodeId As Opc.Ua.NodeId, cache As System.Collections.Generic.IDictionary(Of Opc.Ua.NodeId, Opc.Ua.NodeState)) As Marcom.OPCUA.Server.NodeHandle
-      Utility.Logger.Trace("Request NodeID: " & nodeId.ToString())
+      Logger.Trace("Request NodeID: " & nodeId.ToString())
       SyncLock (Me.Lock)
         ' quickly exclude nodes that are not in the namespace. 
         If Not Me.IsNodeIdInNamespace(nodeId) Then
@@ -640,7 +640,7 @@ Namespace OPCUA.Server
 
 
     Protected Overrides Sub OnMonitoredItemDeleted(context As ServerSystemContext, handle As NodeHandle, monitoredItem As MonitoredItem)
-      Utility.Logger.Trace("Monitored Item Deleted: " & monitoredItem.ToString & " - NodeID: " & monitoredItem.NodeId.ToString)
+      Logger.Trace("Monitored Item Deleted: " & monitoredItem.ToString & " - NodeID: " & monitoredItem.NodeId.ToString)
       ' This runs once per deleted monitored item, so a node watched by several items reaches the
       ' host once per item. The host decides whether anything is removed.
       If Me.mOnRemoveNode IsNot Nothing Then
