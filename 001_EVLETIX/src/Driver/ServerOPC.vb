@@ -50,6 +50,7 @@ Public Class ServerOPC
 
         Public ReadOnly Property ClientConnections As Integer
             Get
+                If Not mServer.IsRunning Then Return 0
                 If mVariableClientConnected IsNot Nothing Then
                     Return CInt(mVariableClientConnected.Value)
                 Else
