@@ -392,6 +392,7 @@ Partial Public Class frmMain
             If Setting.SettingsFinestra IsNot Nothing Then
                 Impostazioni = Setting.SettingsFinestra
             End If
+            If msStrumentiAvviaRidotto.Checked Then WindowState = FormWindowState.Minimized
 
             FileRecenti = Setting.FileRecenti
         Catch Ex As Exception

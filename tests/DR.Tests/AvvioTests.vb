@@ -41,4 +41,32 @@ Public Class AvvioTests
         Assert.True(IO.File.Exists(modMainDR.FileImpostazioni))
     End Sub
 
+    <Fact>
+    Public Sub AvviaRidottoApreLaFinestraRidottaAIcona()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
+        modMainDR.Init()
+        Dim f As frmMain = modMainDR.FormMain
+        f.Show()
+        Application.DoEvents()
+        f.msStrumentiAvviaRidotto.PerformClick()
+        f.Modificato = False
+        f.Close()
+
+        ' L'avvio successivo legge la spunta salvata in DR.ini.
+        modMainDR.Init()
+        f = modMainDR.FormMain
+        Try
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(FormWindowState.Minimized, f.WindowState)
+            Assert.False(f.Visible)
+        Finally
+            ' Le prove che seguono leggono lo stesso DR.ini: vi torna la finestra normale, senza spunta.
+            f.msStrumentiAvviaRidotto.Checked = False
+            f.WindowState = FormWindowState.Normal
+            f.Modificato = False
+            f.Close()
+        End Try
+    End Sub
+
 End Class
