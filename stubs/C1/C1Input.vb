@@ -152,19 +152,23 @@ Namespace C1.Win.C1Input
     ''' <summary>
     ''' Numeric edit box: Value holds a Double; the text is parsed with the current culture when
     ''' the user leaves the box or presses Enter, and ValueChanged is raised when the value changes.
-    ''' Text that is not a number reverts to the last value.
+    ''' Text that is not a number reverts to the last value. With DropDownFormClassName set, a
+    ''' drop-down button at the right opens that form for this box.
     ''' </summary>
     Public Class C1NumericEdit
         Inherits TextBox
         Implements ISupportInitialize
 
         Private mValue As Object = 0.0R
+        Private mDropDownFormClassName As String
+        Private WithEvents mDropDown As New Button With {.Dock = DockStyle.Right, .Width = 16, .Visible = False, .TabStop = False}
 
         Public Event ValueChanged As EventHandler
 
         Public Sub New()
             TextAlign = HorizontalAlignment.Right
             MyBase.Text = FormatValue(mValue)
+            Controls.Add(mDropDown)
         End Sub
 
         Public ReadOnly Property Calculator As New CalculatorSettings
@@ -175,8 +179,30 @@ Namespace C1.Win.C1Input
         Public ReadOnly Property ParseInfo As New ParseInfo
         Public ReadOnly Property PostValidation As New PostValidation
         Public ReadOnly Property PreValidation As New PreValidation
-        ''' <summary>Class name of the drop-down form (stored; no drop-down is shown).</summary>
+        ''' <summary>Full name of the drop-down form's class, a Form whose constructor takes the box.</summary>
         Public Property DropDownFormClassName As String
+            Get
+                Return mDropDownFormClassName
+            End Get
+            Set(value As String)
+                mDropDownFormClassName = value
+                mDropDown.Visible = Not String.IsNullOrEmpty(value)
+                ' The button lies over the right end of the box: the text starts at the left.
+                If mDropDown.Visible Then TextAlign = HorizontalAlignment.Left
+            End Set
+        End Property
+
+        ''' <summary>Opens the drop-down form, found by its class name in the loaded assemblies.</summary>
+        Private Sub mDropDown_Click(sender As Object, e As EventArgs) Handles mDropDown.Click
+            Dim t As Type = AppDomain.CurrentDomain.GetAssemblies().Select(Function(a) a.GetType(mDropDownFormClassName)).FirstOrDefault(Function(x) x IsNot Nothing)
+            If t Is Nothing Then Return
+            CType(Activator.CreateInstance(t, Me), Form).Show(FindForm())
+        End Sub
+
+        Private Sub mDropDown_Paint(sender As Object, e As PaintEventArgs) Handles mDropDown.Paint
+            ControlPaint.DrawComboButton(e.Graphics, mDropDown.ClientRectangle, ButtonState.Normal)
+        End Sub
+
         Public Property ImagePadding As Padding
 
         <Bindable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>

@@ -167,6 +167,45 @@ Public Class PagesTests
     End Sub
 
     <Fact>
+    Public Sub IlTastierinoScriveLaSogliaNelCanale()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+            Dim grd = Trova(Of DataGridView)(c, "grd")
+            Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
+            grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+            ' Il pulsante a discesa della soglia Alto apre il tastierino; C, 6, 5, OK.
+            Dim campo As Object = Nothing, errore As Exception = Nothing
+            Ui.Modal(Sub(e)
+                         Try
+                             Dim alto = Trova(Of C1.Win.C1Input.C1NumericEdit)(e, "txtHigh")
+                             alto.Controls.OfType(Of Button)().Single().PerformClick()
+                             Dim k = Application.OpenForms.OfType(Of Finestre.KeyPadDropDown)().Single()
+                             For Each t In {"C", "6", "5", "OK"}
+                                 k.Controls.OfType(Of Button)().First(Function(b) b.Text = t).PerformClick()
+                             Next
+                             campo = alto.Value
+                             Trova(Of Button)(e, "btnOK").PerformClick()
+                         Catch ex As Exception
+                             errore = ex
+                         Finally
+                             For Each k In Application.OpenForms.OfType(Of Finestre.KeyPadDropDown)().ToList()
+                                 k.Close()
+                             Next
+                             If e.Visible Then e.Close()
+                         End Try
+                     End Sub)
+            Trova(Of Button)(c, "btnModifica").PerformClick()
+            Assert.Null(errore)
+            Assert.Equal(65.0, campo)
+            Assert.Equal(65.0, modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Temperatura").High)
+        Finally
+            f.Modificato = False
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CanaleCalcolatoConTSat()
         Dim f As frmMain = ApriEsempio()
         Try
