@@ -322,7 +322,7 @@ Partial Public Class TrendControl
 
 				Dim p = Chart.PointToClient(Control.MousePosition)
 
-				If Math.Abs(p.X - mMousePosition.X) > 50 AndAlso Math.Abs(p.Y - mMousePosition.Y) > 50 Then	'rettangolo > di 50 pixel
+				If Math.Abs(MousePosition.X - mMousePosition.X) > 50 AndAlso Math.Abs(MousePosition.Y - mMousePosition.Y) > 50 Then	'rettangolo > di 50 pixel
 
 					Chart.ChartGroups(0).CoordToDataCoord(p.X, p.Y, mEndPoint.X, mEndPoint.Y)
 

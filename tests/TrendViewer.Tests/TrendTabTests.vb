@@ -100,6 +100,25 @@ Public Class TrendTabTests
     End Sub
 
     <Fact>
+    Public Sub ADragAsTallAsTheChartsOffsetOnScreenZooms()
+        Dim tc = Tab("zoom")
+        Pen(tc, 1, "T1")
+        tc.FindForm().Location = New Point(100, 0)
+        Application.DoEvents()
+        ' The drag is as wide and tall as the chart's offset on the screen (over 50 px each way).
+        Dim o = tc.Chart.PointToScreen(Point.Empty)
+        Assert.True(o.X > 50 AndAlso o.Y > 50)
+        Dim start = tc.Chart.PointToScreen(tc.Chart.ChartArea.PlotArea.Location + New Size(100, 10))
+        Dim mouse = GetType(Control).GetMethods(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Cursor.Position = start
+        mouse.Single(Function(m) m.Name = "OnMouseDown").Invoke(tc.Chart, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Cursor.Position = start + New Size(o)
+        mouse.Single(Function(m) m.Name = "OnMouseUp").Invoke(tc.Chart, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Assert.True(tc.DateStart > TV.T0)
+        Assert.True(tc.DateEnd < TV.T0.AddSeconds(3590))
+    End Sub
+
+    <Fact>
     Public Sub TheTabExportsTheLoadedRowsOfItsCheckedPens()
         Dim tc = Tab("loaded")
         Pen(tc, 1, "T1")
