@@ -68,10 +68,6 @@ Public Class Penna
         Range = (EndScale - BeginScale) / 2
         ValoriReali = Nothing
         ValoriNormalizzati = Nothing
-        CursorValue = 0
-        Average = 0
-        Max = 0
-        Min = 0
     End Sub
 
     Public Property Range As Double

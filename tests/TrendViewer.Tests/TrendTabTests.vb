@@ -119,6 +119,18 @@ Public Class TrendTabTests
     End Sub
 
     <Fact>
+    Public Sub PenStatisticsStayAfterAddAll()
+        Dim tc = Tab("addall")
+        tc.btnAddAll.PerformClick()
+        Pen(tc, 3, "T1")
+        tc.btnAddAll.PerformClick()
+        Dim p = CType(tc.grdPenne.Rows(3).DataSource, EVLETIX.Penna)
+        Assert.Equal("T1", p.Canale)
+        Assert.Equal(55.9, p.Max, 6)
+        Assert.Equal(20, p.Min, 6)
+    End Sub
+
+    <Fact>
     Public Sub TheTabExportsTheLoadedRowsOfItsCheckedPens()
         Dim tc = Tab("loaded")
         Pen(tc, 1, "T1")
