@@ -685,7 +685,7 @@ Namespace C1.Win.C1Chart
         End Sub
 
         ''' <summary>Prints the chart on one page: fitted to the margins, at its screen size, or
-        ''' into the rectangle given (hundredths of an inch).</summary>
+        ''' into the rectangle given (hundredths of an inch; the margins when it has no area).</summary>
         Public Sub PrintChart(scale As PrintScaleEnum, bounds As Rectangle, pageSettings As PageSettings)
             Using doc As New PrintDocument
                 If pageSettings IsNot Nothing Then
@@ -709,8 +709,12 @@ Namespace C1.Win.C1Chart
                                 size = New Size(CInt(size.Width * f), CInt(size.Height * f))
                             End If
                             r = New Rectangle(e.MarginBounds.Location, size)
+                        ElseIf r.Width <= 0 OrElse r.Height <= 0 Then
+                            r = e.MarginBounds
                         End If
-                        Draw(e.Graphics, r)
+                        ' Drawn in points: Mono places text drawn in hundredths of an inch at 100/72 of its position.
+                        e.Graphics.PageUnit = GraphicsUnit.Point
+                        Draw(e.Graphics, New Rectangle(r.X * 72 \ 100, r.Y * 72 \ 100, r.Width * 72 \ 100, r.Height * 72 \ 100))
                         e.HasMorePages = False
                     End Sub
                 doc.Print()

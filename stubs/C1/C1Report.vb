@@ -55,8 +55,10 @@ Namespace C1.C1Report
         Public Property Size As Single = 9
         Public Property Bold As Boolean
 
+        ''' <summary>Sized in world units, which are points on the page (Mono draws a font sized in
+        ''' points 96/72 too large on a printer page).</summary>
         Friend Function ToFont() As Font
-            Return New Font(Name, Size, If(Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
+            Return New Font(Name, Size, If(Bold, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.World)
         End Function
     End Class
 
@@ -200,17 +202,19 @@ Namespace C1.C1Report
             Next
         End Sub
 
-        ' Twips to the page unit of PrintPage (hundredths of an inch).
+        ' Twips to points, the unit the page is drawn in (Mono places text drawn in hundredths
+        ' of an inch at 100/72 of its position on a printer page).
         Private Shared Function T(twips As Double) As Single
-            Return CSng(twips / 14.4)
+            Return CSng(twips / 20)
         End Function
 
         Private Sub printPage(sender As Object, e As PrintPageEventArgs)
             mPage += 1
             Dim g As Graphics = e.Graphics
-            Dim left As Single = e.PageBounds.Left + T(Layout.MarginLeft)
-            Dim top As Single = e.PageBounds.Top + T(Layout.MarginTop)
-            Dim bottom As Single = e.PageBounds.Bottom - T(Layout.MarginBottom)
+            g.PageUnit = GraphicsUnit.Point
+            Dim left As Single = e.PageBounds.Left * 0.72F + T(Layout.MarginLeft)
+            Dim top As Single = e.PageBounds.Top * 0.72F + T(Layout.MarginTop)
+            Dim bottom As Single = e.PageBounds.Bottom * 0.72F - T(Layout.MarginBottom)
             Dim y As Single = top
 
             If mPage = 1 Then y = printSection(g, SectionTypeEnum.Header, Nothing, left, y)
