@@ -1,7 +1,6 @@
 ' Stand-in for the OPC Foundation UA SDK (Opc.Ua): the nodes of a server's address space, held in
-' memory. A client's write goes through WriteAttribute: the access level is checked, then the
-' write handler the server code set on the node (OnWriteValue, else OnSimpleWriteValue) may
-' check, change or refuse the value, and then the value, status and timestamp are stored.
+' memory, with the write handlers (OnWriteValue, OnSimpleWriteValue) the server code sets on its
+' variables; there is no client, so nothing here reads or writes an attribute on a client's behalf.
 Namespace Opc.Ua
 
     Public Interface IReference
@@ -142,16 +141,6 @@ Namespace Opc.Ua
         ''' <summary>Adds the children the node's type requires (none here).</summary>
         Protected Overridable Sub CreateChildren(context As ISystemContext)
         End Sub
-
-        ''' <summary>Reads an attribute as a client would (this stand-in serves the Value attribute).</summary>
-        Public Overridable Function ReadAttribute(context As ISystemContext, attributeId As UInteger, value As DataValue) As ServiceResult
-            Return StatusCodes.BadAttributeIdInvalid
-        End Function
-
-        ''' <summary>Writes an attribute as a client would (this stand-in serves the Value attribute).</summary>
-        Public Overridable Function WriteAttribute(context As ISystemContext, attributeId As UInteger, indexRange As NumericRange, value As DataValue) As ServiceResult
-            Return StatusCodes.BadNotWritable
-        End Function
     End Class
 
     ''' <summary>A node that is an instance: it has a parent and a type definition.</summary>
@@ -254,49 +243,6 @@ Namespace Opc.Ua
                 Changed()
             End Set
         End Property
-
-        Public Overrides Function ReadAttribute(context As ISystemContext, attributeId As UInteger, value As DataValue) As ServiceResult
-            If attributeId <> Attributes.Value Then Return MyBase.ReadAttribute(context, attributeId, value)
-            If (AccessLevel And AccessLevels.CurrentRead) = 0 OrElse (UserAccessLevel And AccessLevels.CurrentRead) = 0 Then Return StatusCodes.BadNotReadable
-            value.Value = mValue
-            value.StatusCode = mStatusCode
-            value.SourceTimestamp = mTimestamp
-            value.ServerTimestamp = Date.UtcNow
-            Return ServiceResult.Good
-        End Function
-
-        Public Overrides Function WriteAttribute(context As ISystemContext, attributeId As UInteger, indexRange As NumericRange, value As DataValue) As ServiceResult
-            If attributeId <> Attributes.Value Then Return MyBase.WriteAttribute(context, attributeId, indexRange, value)
-            If (AccessLevel And AccessLevels.CurrentWrite) = 0 OrElse (UserAccessLevel And AccessLevels.CurrentWrite) = 0 Then Return StatusCodes.BadNotWritable
-            If indexRange Is Nothing Then indexRange = NumericRange.Empty
-
-            Dim v As Object = value.Value
-            Dim sc As StatusCode = value.StatusCode
-            Dim ts As Date = If(value.SourceTimestamp = Date.MinValue, Date.UtcNow, value.SourceTimestamp)
-            Dim result As ServiceResult
-
-            If OnWriteValue IsNot Nothing Then
-                ' the handler checks the type and the index range itself
-                result = OnWriteValue(context, Me, indexRange, Nothing, v, sc, ts)
-            Else
-                Dim ti As TypeInfo = TypeInfo.IsInstanceOfDataType(v, DataType, If(indexRange = NumericRange.Empty, ValueRank, ValueRanks.OneDimension), If(context Is Nothing, Nothing, context.NamespaceUris), If(context Is Nothing, Nothing, context.TypeTable))
-                If ti Is Nothing OrElse ti Is TypeInfo.Unknown Then Return StatusCodes.BadTypeMismatch
-                result = ServiceResult.Good
-                If indexRange <> NumericRange.Empty Then
-                    Dim target As Object = mValue
-                    result = indexRange.UpdateRange(target, v)
-                    v = target
-                End If
-                If Not ServiceResult.IsBad(result) AndAlso OnSimpleWriteValue IsNot Nothing Then result = OnSimpleWriteValue(context, Me, v)
-            End If
-            If ServiceResult.IsBad(result) Then Return result
-
-            Me.Value = v
-            Me.StatusCode = sc
-            Me.Timestamp = ts
-            ClearChangeMasks(context, False)
-            Return If(result, ServiceResult.Good)
-        End Function
     End Class
 
     Public Class BaseDataVariableState
@@ -349,27 +295,16 @@ Namespace Opc.Ua
         End Property
     End Class
 
-    ''' <summary>A data item (DataItemType): optional Definition and ValuePrecision.</summary>
+    ''' <summary>A data item (DataItemType): optional ValuePrecision.</summary>
     Public Class DataItemState
         Inherits BaseDataVariableState
 
-        Private mDefinition As PropertyState(Of String)
         Private mValuePrecision As PropertyState(Of Double)
 
         Public Sub New(parent As NodeState)
             MyBase.New(parent)
             TypeDefinitionId = VariableTypeIds.DataItemType
         End Sub
-
-        Public Property Definition As PropertyState(Of String)
-            Get
-                Return mDefinition
-            End Get
-            Set(value As PropertyState(Of String))
-                ReplaceChild(mDefinition, value, "Definition")
-                mDefinition = value
-            End Set
-        End Property
 
         Public Property ValuePrecision As PropertyState(Of Double)
             Get

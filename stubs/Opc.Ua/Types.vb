@@ -61,15 +61,6 @@ Namespace Opc.Ua
             Return New NodeId(value)
         End Operator
 
-        Public Shared Operator =(a As NodeId, b As NodeId) As Boolean
-            If a Is Nothing OrElse b Is Nothing Then Return a Is b
-            Return a.Equals(b)
-        End Operator
-
-        Public Shared Operator <>(a As NodeId, b As NodeId) As Boolean
-            Return Not a = b
-        End Operator
-
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim o As NodeId = TryCast(obj, NodeId)
             Return o IsNot Nothing AndAlso o.NamespaceIndex = NamespaceIndex AndAlso Object.Equals(o.Identifier, Identifier)
@@ -128,28 +119,12 @@ Namespace Opc.Ua
             Me.Code = code
         End Sub
 
-        Public Shared Function IsGood(code As StatusCode) As Boolean
-            Return (code.Code And &HC0000000UI) = 0UI
-        End Function
-
         Public Shared Function IsBad(code As StatusCode) As Boolean
             Return (code.Code And &H80000000UI) <> 0UI
         End Function
 
         Public Shared Widening Operator CType(code As UInteger) As StatusCode
             Return New StatusCode(code)
-        End Operator
-
-        Public Shared Widening Operator CType(code As StatusCode) As UInteger
-            Return code.Code
-        End Operator
-
-        Public Shared Operator =(a As StatusCode, b As StatusCode) As Boolean
-            Return a.Code = b.Code
-        End Operator
-
-        Public Shared Operator <>(a As StatusCode, b As StatusCode) As Boolean
-            Return a.Code <> b.Code
         End Operator
 
         Public Overrides Function ToString() As String
@@ -163,12 +138,8 @@ Namespace Opc.Ua
         Public Const UncertainLastUsableValue As UInteger = &H40900000UI
         Public Const Bad As UInteger = &H80000000UI
         Public Const BadCommunicationError As UInteger = &H80050000UI
-        Public Const BadNodeIdUnknown As UInteger = &H80340000UI
-        Public Const BadAttributeIdInvalid As UInteger = &H80350000UI
         Public Const BadIndexRangeInvalid As UInteger = &H80360000UI
         Public Const BadIndexRangeNoData As UInteger = &H80370000UI
-        Public Const BadNotReadable As UInteger = &H803A0000UI
-        Public Const BadNotWritable As UInteger = &H803B0000UI
         Public Const BadOutOfRange As UInteger = &H803C0000UI
         Public Const BadTypeMismatch As UInteger = &H80740000UI
         Public Const BadConfigurationError As UInteger = &H80890000UI
@@ -207,36 +178,9 @@ Namespace Opc.Ua
             Return New ServiceResult(code)
         End Operator
 
-        Public Shared Widening Operator CType(code As StatusCode) As ServiceResult
-            Return New ServiceResult(code)
-        End Operator
-
         Public Overrides Function ToString() As String
             Return StatusCode.ToString()
         End Function
-    End Class
-
-    ''' <summary>A value with its status and timestamps, as read or written.</summary>
-    Public Class DataValue
-        Public Property Value As Object
-        Public Property StatusCode As StatusCode
-        Public Property SourceTimestamp As Date
-        Public Property ServerTimestamp As Date
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(value As Object)
-            Me.Value = value
-        End Sub
-    End Class
-
-    ''' <summary>Ids of the node attributes.</summary>
-    Public NotInheritable Class Attributes
-        Public Const Value As UInteger = 13UI
-
-        Private Sub New()
-        End Sub
     End Class
 
     ''' <summary>A range with a high and a low limit.</summary>
@@ -315,7 +259,7 @@ Namespace Opc.Ua
             {GetType(Single), BuiltInType.Float}, {GetType(Double), BuiltInType.Double}, {GetType(String), BuiltInType.String},
             {GetType(Date), BuiltInType.DateTime}, {GetType(Guid), BuiltInType.Guid}, {GetType(Byte()), BuiltInType.ByteString},
             {GetType(Xml.XmlElement), BuiltInType.XmlElement}, {GetType(NodeId), BuiltInType.NodeId}, {GetType(StatusCode), BuiltInType.StatusCode},
-            {GetType(QualifiedName), BuiltInType.QualifiedName}, {GetType(LocalizedText), BuiltInType.LocalizedText}, {GetType(DataValue), BuiltInType.DataValue}
+            {GetType(QualifiedName), BuiltInType.QualifiedName}, {GetType(LocalizedText), BuiltInType.LocalizedText}
         }
 
         ''' <summary>The CLR type that holds a built-in type, Nothing for Null and the abstract types.</summary>
@@ -491,21 +435,8 @@ Namespace Opc.Ua
         End Sub
     End Class
 
-    ''' <summary>The namespace URIs of a server; the index of a URI is the NamespaceIndex of its nodes.</summary>
-    ''' <summary>The namespace URIs of a server; the index of a URI is the NamespaceIndex of its nodes.</summary>
+    ''' <summary>The namespace URIs of a server (the built-in type checks of this stand-in read none).</summary>
     Public Class NamespaceTable
-        Private ReadOnly mUris As New List(Of String) From {"http://opcfoundation.org/UA/"}
-
-        Public Function GetIndexOrAppend(uri As String) As UShort
-            SyncLock mUris
-                Dim i As Integer = mUris.IndexOf(uri)
-                If i < 0 Then
-                    mUris.Add(uri)
-                    i = mUris.Count - 1
-                End If
-                Return CUShort(i)
-            End SyncLock
-        End Function
     End Class
 
     ''' <summary>The type hierarchy a server knows (this stand-in checks built-in types only).</summary>

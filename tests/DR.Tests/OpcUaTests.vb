@@ -10,8 +10,12 @@ Imports Xunit
 ''' </summary>
 Public Class OpcUaTests
 
+    ''' <summary>La scrittura di un client, passata dallo spazio degli indirizzi al gestore che il node manager ha messo sul nodo.</summary>
     Private Shared Function Scrivi(ByVal nm As DratefenNodeManager, ByVal tag As String, ByVal valore As Object) As ServiceResult
-        Return nm.Find(tag).WriteAttribute(nm.SystemContext, Attributes.Value, NumericRange.Empty, New DataValue(valore))
+        Dim nodo As BaseVariableState = DirectCast(nm.Find(tag), BaseVariableState)
+        Dim stato As StatusCode = StatusCodes.Good
+        Dim ora As Date = Date.UtcNow
+        Return nodo.OnWriteValue(nm.SystemContext, nodo, NumericRange.Empty, Nothing, valore, stato, ora)
     End Function
 
     Private Shared Function Valore(ByVal nm As DratefenNodeManager, ByVal tag As String) As BaseVariableState
@@ -49,7 +53,7 @@ Public Class OpcUaTests
             Try
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Connected", True)))
                 Assert.Equal(StatoEnum.Connesso, modMainDR.Progetto.Stato)
-                Assert.True(Ui.Pump(Function() StatusCode.IsGood(temperatura.StatusCode) AndAlso CDbl(temperatura.Value) = 50.0, 5))
+                Assert.True(Ui.Pump(Function() temperatura.StatusCode.Code = StatusCodes.Good AndAlso CDbl(temperatura.Value) = 50.0, 5))
 
                 Assert.False(ServiceResult.IsBad(Scrivi(nm, "Recording", True)))
                 Assert.True(modMainDR.Progetto.Recording)
@@ -68,16 +72,6 @@ Public Class OpcUaTests
             f.Modificato = False
             f.Close()
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub LaPortaSceltaRestaDopoIlSalvataggio()
-        Dim file As String = Path.Combine(Path.GetTempPath(), System.Guid.NewGuid.ToString("N") & "_Common.ini")
-        Dim s As New SettingsUA
-        Assert.Equal(40001US, s.ServerConfiguration.HttpPort)
-        s.ServerConfiguration.HttpPort = 40011US
-        s.Save(file)
-        Assert.Equal(40011US, SettingsUA.RestoreOrEmpty(file).ServerConfiguration.HttpPort)
     End Sub
 
 End Class

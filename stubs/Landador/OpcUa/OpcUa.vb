@@ -142,11 +142,6 @@ Namespace Marcom.OPCUA.Server
         Protected Overridable Sub OnMonitoredItemDeleted(ByVal context As ServerSystemContext, ByVal handle As NodeHandle, ByVal monitoredItem As MonitoredItem)
         End Sub
 
-        ''' <summary>The node with this id, looked up as a client's request would (GetManagerHandle, then ValidateNode).</summary>
-        Public Function FindNode(ByVal nodeId As NodeId) As NodeState
-            Return ValidateNode(SystemContext, GetManagerHandle(SystemContext, nodeId, Nothing), Nothing)
-        End Function
-
         Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         End Sub
 
