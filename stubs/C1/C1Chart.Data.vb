@@ -16,13 +16,10 @@ Namespace C1.Win.C1Chart
 
     Public Enum FitTypeEnum
         Line = 0
-        Spline = 1
     End Enum
 
     Public Enum SymbolShapeEnum
         None = 0
-        Box = 1
-        Dot = 2
     End Enum
 
     ''' <summary>Something of the chart whose change is redrawn.</summary>
@@ -165,8 +162,6 @@ Namespace C1.Win.C1Chart
                 Touch()
             End Set
         End Property
-
-        Public Property Size As Integer = 5
     End Class
 
     ''' <summary>One series: X and Y values, drawn in its line style while Display is Show.</summary>
@@ -265,10 +260,6 @@ Namespace C1.Win.C1Chart
             Touch()
         End Sub
 
-        Friend Function IndexOf(series As ChartDataSeries) As Integer
-            Return mList.IndexOf(series)
-        End Function
-
         Public Function GetEnumerator() As IEnumerator(Of ChartDataSeries) Implements IEnumerable(Of ChartDataSeries).GetEnumerator
             Return mList.GetEnumerator
         End Function
@@ -342,10 +333,6 @@ Namespace C1.Win.C1Chart
             Return ok
         End Function
 
-        Public Function CoordToDataCoord(x As Integer, y As Integer, ByRef dataX As Double, ByRef dataY As Double) As Boolean
-            Return Chart.PixelToData(x, y, dataX, dataY)
-        End Function
-
         ''' <summary>Client coordinates of a point of a series; False when it is not drawn.</summary>
         Public Function DataIndexToCoord(series As Integer, point As Integer, ByRef x As Integer, ByRef y As Integer) As Boolean
             Return Chart.PointToPixel(Me, series, point, x, y)
@@ -384,10 +371,6 @@ Namespace C1.Win.C1Chart
         Private ReadOnly mValue As Double
 
         Public Sub New(value As Single)
-            mValue = value
-        End Sub
-
-        Public Sub New(value As Double)
             mValue = value
         End Sub
 

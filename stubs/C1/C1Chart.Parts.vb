@@ -10,19 +10,16 @@ Namespace C1.Win.C1Chart
         NumericGeneral = 0
         NumericFixed = 1
         NumericPercent = 2
-        DateGeneral = 3
     End Enum
 
     Public Enum LinePatternEnum
         Solid = 0
-        Dash = 1
         Dot = 2
         Blank = 3
     End Enum
 
     Public Enum BorderStyleEnum
         None = 0
-        Solid = 1
         RoundedEdge = 2
     End Enum
 
@@ -40,7 +37,6 @@ Namespace C1.Win.C1Chart
     Public Enum PlotElementEnum
         None = 0
         Series = 1
-        Points = 2
     End Enum
 
     Public Enum AttachMethodEnum
@@ -50,9 +46,6 @@ Namespace C1.Win.C1Chart
 
     Public Enum LabelCompassEnum
         North = 0
-        South = 1
-        East = 2
-        West = 3
     End Enum
 
     <Flags> Public Enum AutoLabelArrangementOptions

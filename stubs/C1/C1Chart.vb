@@ -370,7 +370,7 @@ Namespace C1.Win.C1Chart
             Dim hor As Boolean = horizontal(l, ax)
             Dim list = ticks(ax, lo, hi, If(hor, l.Plot.Width, l.Plot.Height))
             Using gp As New Pen(Color.LightGray), tp As New Pen(ax.ForeColor)
-                gp.DashStyle = If(ax.GridMajor.Pattern = LinePatternEnum.Dash, DashStyle.Dash, If(ax.GridMajor.Pattern = LinePatternEnum.Solid, DashStyle.Solid, DashStyle.Dot))
+                gp.DashStyle = If(ax.GridMajor.Pattern = LinePatternEnum.Solid, DashStyle.Solid, DashStyle.Dot)
                 For Each t In list
                     Dim pos As Single = along(l, ax, t.Key)
                     If hor Then
@@ -457,16 +457,6 @@ Namespace C1.Win.C1Chart
                                     run.Clear()
                                 End If
                             Next
-                            If s.SymbolStyle.Shape <> SymbolShapeEnum.None Then
-                                Using sb As New SolidBrush(s.SymbolStyle.Color)
-                                    Dim r As Single = s.SymbolStyle.Size / 2.0F
-                                    For i As Integer = 0 To n - 1
-                                        If Not usable(xs(i), hole) OrElse Not usable(ys(i), hole) Then Continue For
-                                        Dim pt As PointF = l.ToPixel(xs(i), ys(i))
-                                        If s.SymbolStyle.Shape = SymbolShapeEnum.Dot Then g.FillEllipse(sb, pt.X - r, pt.Y - r, 2 * r, 2 * r) Else g.FillRectangle(sb, pt.X - r, pt.Y - r, 2 * r, 2 * r)
-                                    Next
-                                End Using
-                            End If
                     End Select
                 End Using
             Next
@@ -508,13 +498,7 @@ Namespace C1.Win.C1Chart
                 Dim fnt As Font = lb.Style.Font
                 Dim sz As SizeF = g.MeasureString(lb.Text, fnt)
                 sz = New SizeF(sz.Width + 4, sz.Height + 2)
-                Dim r As RectangleF
-                Select Case lb.Compass
-                    Case LabelCompassEnum.South : r = New RectangleF(pt.X - sz.Width / 2, pt.Y + offset, sz.Width, sz.Height)
-                    Case LabelCompassEnum.East : r = New RectangleF(pt.X + offset, pt.Y - sz.Height / 2, sz.Width, sz.Height)
-                    Case LabelCompassEnum.West : r = New RectangleF(pt.X - offset - sz.Width, pt.Y - sz.Height / 2, sz.Width, sz.Height)
-                    Case Else : r = New RectangleF(pt.X - sz.Width / 2, pt.Y - offset - sz.Height, sz.Width, sz.Height)
-                End Select
+                Dim r As New RectangleF(pt.X - sz.Width / 2, pt.Y - offset - sz.Height, sz.Width, sz.Height)
                 If ChartLabels.AutoArrangement.Method = AutoLabelArrangementMethodEnum.SlideUp Then
                     Dim moved As Boolean = True
                     While moved

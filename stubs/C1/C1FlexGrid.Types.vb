@@ -6,27 +6,21 @@ Namespace C1.Win.C1FlexGrid
     Public Enum AllowDraggingEnum
         None = 0
         Columns = 1
-        Rows = 2
-        Both = 3
     End Enum
 
     Public Enum AllowResizingEnum
         None = 0
         Columns = 1
-        Rows = 2
-        Both = 3
     End Enum
 
     Public Enum AllowSortingEnum
         None = 0
         Free = 1
-        SingleColumn = 2
     End Enum
 
     Public Enum SelectionModeEnum
         [Default] = 0
         Cell = 1
-        CellRange = 2
         Row = 3
         RowRange = 4
     End Enum
@@ -38,31 +32,18 @@ Namespace C1.Win.C1FlexGrid
 
     Public Enum TextAlignEnum
         LeftTop = 0
-        LeftCenter = 1
-        LeftBottom = 2
-        CenterTop = 3
         CenterCenter = 4
-        CenterBottom = 5
-        RightTop = 6
-        RightCenter = 7
-        RightBottom = 8
-        GeneralTop = 9
         GeneralCenter = 10
-        GeneralBottom = 11
     End Enum
 
     Public Enum HitTestTypeEnum
         None = 0
         Cell = 1
-        ColumnHeader = 2
-        RowHeader = 3
     End Enum
 
     <Flags> Public Enum DrawCellFlags
         Background = 1
         Border = 2
-        Content = 4
-        All = 7
     End Enum
 
     <Flags> Public Enum SortFlags
@@ -151,7 +132,6 @@ Namespace C1.Win.C1FlexGrid
             Dim parts As DataGridViewPaintParts = DataGridViewPaintParts.None
             If (flags And DrawCellFlags.Background) <> 0 Then parts = parts Or DataGridViewPaintParts.Background Or DataGridViewPaintParts.SelectionBackground
             If (flags And DrawCellFlags.Border) <> 0 Then parts = parts Or DataGridViewPaintParts.Border
-            If (flags And DrawCellFlags.Content) <> 0 Then parts = parts Or DataGridViewPaintParts.ContentForeground Or DataGridViewPaintParts.ContentBackground
             mPaint.Paint(mPaint.ClipBounds, parts)
             Handled = True
         End Sub
@@ -244,15 +224,8 @@ Namespace C1.Win.C1FlexGrid
 
         Friend Function Alignment() As DataGridViewContentAlignment
             Select Case mTextAlign
-                Case TextAlignEnum.LeftTop : Return DataGridViewContentAlignment.TopLeft
-                Case TextAlignEnum.LeftCenter, TextAlignEnum.GeneralCenter : Return DataGridViewContentAlignment.MiddleLeft
-                Case TextAlignEnum.LeftBottom, TextAlignEnum.GeneralBottom : Return DataGridViewContentAlignment.BottomLeft
-                Case TextAlignEnum.CenterTop : Return DataGridViewContentAlignment.TopCenter
+                Case TextAlignEnum.GeneralCenter : Return DataGridViewContentAlignment.MiddleLeft
                 Case TextAlignEnum.CenterCenter : Return DataGridViewContentAlignment.MiddleCenter
-                Case TextAlignEnum.CenterBottom : Return DataGridViewContentAlignment.BottomCenter
-                Case TextAlignEnum.RightTop : Return DataGridViewContentAlignment.TopRight
-                Case TextAlignEnum.RightCenter : Return DataGridViewContentAlignment.MiddleRight
-                Case TextAlignEnum.RightBottom : Return DataGridViewContentAlignment.BottomRight
                 Case Else : Return DataGridViewContentAlignment.TopLeft
             End Select
         End Function

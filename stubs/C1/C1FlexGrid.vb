@@ -424,9 +424,9 @@ Namespace C1.Win.C1FlexGrid
                 Case DataGridViewHitTestType.Cell
                     Return New HitTestInfo(ht.RowIndex + mRows.Fixed, ht.ColumnIndex, HitTestTypeEnum.Cell)
                 Case DataGridViewHitTestType.ColumnHeader
-                    Return New HitTestInfo(0, ht.ColumnIndex, HitTestTypeEnum.ColumnHeader)
+                    Return New HitTestInfo(0, ht.ColumnIndex, HitTestTypeEnum.None)
                 Case DataGridViewHitTestType.RowHeader
-                    Return New HitTestInfo(ht.RowIndex + mRows.Fixed, -1, HitTestTypeEnum.RowHeader)
+                    Return New HitTestInfo(ht.RowIndex + mRows.Fixed, -1, HitTestTypeEnum.None)
                 Case Else
                     Return New HitTestInfo(-1, -1, HitTestTypeEnum.None)
             End Select

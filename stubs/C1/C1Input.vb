@@ -6,94 +6,46 @@ Namespace C1.Win.C1Input
 
     <Flags> Public Enum FormatInfoInheritFlags
         None = 0
-        FormatType = 1
-        CustomFormat = 2
-        NullText = 4
-        EmptyAsNull = 8
-        TrimStart = 16
-        TrimEnd = 32
-        All = 63
     End Enum
 
     <Flags> Public Enum MaskInfoInheritFlags
         None = 0
-        CaseSensitive = 1
-        PromptChar = 2
-        StoredEmptyChar = 4
-        ErrorMessage = 8
-        EmptyAsNull = 16
-        All = 31
     End Enum
 
     <Flags> Public Enum ParseInfoInheritFlags
         None = 0
-        FormatType = 1
-        CustomFormat = 2
-        NullText = 4
-        EmptyAsNull = 8
-        NumberStyle = 16
-        All = 31
     End Enum
 
     <Flags> Public Enum PostValidationInheritFlags
         None = 0
-        CaseSensitive = 1
-        ErrorMessage = 2
-        All = 3
     End Enum
 
     <Flags> Public Enum PreValidationInheritFlags
         None = 0
-        CaseSensitive = 1
-        ErrorMessage = 2
-        TrimStart = 4
-        TrimEnd = 8
-        All = 15
     End Enum
 
     <Flags> Public Enum NumberStyleFlags
         None = 0
-        AllowLeadingWhite = 1
-        AllowTrailingWhite = 2
-        AllowLeadingSign = 4
-        AllowTrailingSign = 8
-        AllowParentheses = 16
-        AllowDecimalPoint = 32
-        AllowThousands = 64
-        AllowExponent = 128
-        AllowCurrencySymbol = 256
-        AllowHexSpecifier = 512
     End Enum
 
     <Flags> Public Enum RegexOptionFlags
         None = 0
-        IgnoreCase = 1
-        Multiline = 2
-        ExplicitCapture = 4
-        Singleline = 16
-        IgnorePatternWhitespace = 32
     End Enum
 
     Public Enum PostValidationTypeEnum
         ValuesAndIntervals = 0
-        PostValidatingEvent = 1
     End Enum
 
     Public Enum PreValidationTypeEnum
         ExactList = 0
-        Wildcards = 1
-        RegularExpression = 2
-        PreValidatingEvent = 3
     End Enum
 
     Public Enum ShowLiteralsEnum
         DisplayOnly = 0
-        FreeFormatEntry = 1
-        WaitForInput = 2
     End Enum
 
     Public Class FormatInfo
-        Public Property Inherit As FormatInfoInheritFlags = FormatInfoInheritFlags.All
+        Public Property Inherit As FormatInfoInheritFlags
     End Class
 
     Public Class ErrorInfo
@@ -106,24 +58,24 @@ Namespace C1.Win.C1Input
     Public Class MaskInfo
         Public Property AutoTabWhenFilled As Boolean
         Public Property CopyWithLiterals As Boolean
-        Public Property Inherit As MaskInfoInheritFlags = MaskInfoInheritFlags.All
+        Public Property Inherit As MaskInfoInheritFlags
         Public Property PromptChar As Char = "_"c
         Public Property ShowLiterals As ShowLiteralsEnum
         Public Property StoredEmptyChar As Char = " "c
     End Class
 
     Public Class ParseInfo
-        Public Property Inherit As ParseInfoInheritFlags = ParseInfoInheritFlags.All
+        Public Property Inherit As ParseInfoInheritFlags
         Public Property NumberStyle As NumberStyleFlags
     End Class
 
     Public Class PostValidation
-        Public Property Inherit As PostValidationInheritFlags = PostValidationInheritFlags.All
+        Public Property Inherit As PostValidationInheritFlags
         Public Property Validation As PostValidationTypeEnum
     End Class
 
     Public Class PreValidation
-        Public Property Inherit As PreValidationInheritFlags = PreValidationInheritFlags.All
+        Public Property Inherit As PreValidationInheritFlags
         Public Property ItemSeparator As String = "|"
         Public Property PatternString As String = String.Empty
         Public Property RegexOptions As RegexOptionFlags

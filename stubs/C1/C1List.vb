@@ -5,15 +5,12 @@ Namespace C1.Win.C1List
 
     Public Enum ComboStyleEnum
         DropdownCombo = 0
-        SimpleCombo = 1
         DropdownList = 2
     End Enum
 
     Public Enum FlatModeEnum
         Standard = 0
         Flat = 1
-        Popup = 2
-        System = 3
     End Enum
 
     ''' <summary>
@@ -63,7 +60,6 @@ Namespace C1.Win.C1List
                 mComboStyle = value
                 Select Case value
                     Case ComboStyleEnum.DropdownList : DropDownStyle = ComboBoxStyle.DropDownList
-                    Case ComboStyleEnum.SimpleCombo : DropDownStyle = ComboBoxStyle.Simple
                     Case Else : DropDownStyle = ComboBoxStyle.DropDown
                 End Select
             End Set
@@ -77,8 +73,6 @@ Namespace C1.Win.C1List
                 mFlatStyle = value
                 Select Case value
                     Case FlatModeEnum.Flat : MyBase.FlatStyle = Windows.Forms.FlatStyle.Flat
-                    Case FlatModeEnum.Popup : MyBase.FlatStyle = Windows.Forms.FlatStyle.Popup
-                    Case FlatModeEnum.System : MyBase.FlatStyle = Windows.Forms.FlatStyle.System
                     Case Else : MyBase.FlatStyle = Windows.Forms.FlatStyle.Standard
                 End Select
             End Set

@@ -7,13 +7,11 @@ Namespace C1.C1Report
     Public Enum OrientationEnum
         [Default] = 0
         Portrait = 1
-        Landscape = 2
     End Enum
 
     Public Enum SectionTypeEnum
         Detail = 0
         Header = 1
-        Footer = 2
         PageHeader = 3
         PageFooter = 4
     End Enum
@@ -21,23 +19,11 @@ Namespace C1.C1Report
     Public Enum BorderStyleEnum
         Transparent = 0
         Solid = 1
-        Dash = 2
-        Dot = 3
     End Enum
 
     Public Enum FieldAlignEnum
         LeftTop = 0
-        CenterTop = 1
-        RightTop = 2
-        LeftMiddle = 3
-        CenterMiddle = 4
-        RightMiddle = 5
-        LeftBottom = 6
-        CenterBottom = 7
-        RightBottom = 8
-        JustTop = 9
         JustMiddle = 10
-        JustBottom = 11
     End Enum
 
     ''' <summary>Page layout; margins in twips (1/1440 inch).</summary>
@@ -135,7 +121,7 @@ Namespace C1.C1Report
     End Class
 
     ''' <summary>
-    ''' Report of a header, page header, detail (one per record), page footer and footer. Document
+    ''' Report of a header, page header, detail (one per record) and page footer, in portrait. Document
     ''' prints it on A4/Letter pages of the layout, flowing the detail over as many pages as needed.
     ''' </summary>
     Public Class C1Report
@@ -193,7 +179,7 @@ Namespace C1.C1Report
         End Sub
 
         Private Sub queryPageSettings(sender As Object, e As QueryPageSettingsEventArgs)
-            e.PageSettings.Landscape = (Layout.Orientation = OrientationEnum.Landscape)
+            e.PageSettings.Landscape = False
             For Each ps As PaperSize In e.PageSettings.PrinterSettings.PaperSizes
                 If ps.Kind = Layout.PaperSize Then
                     e.PageSettings.PaperSize = ps
@@ -235,7 +221,6 @@ Namespace C1.C1Report
                 mNextRecord = mRecords.Count
             End If
 
-            If mNextRecord >= mRecords.Count Then printSection(g, SectionTypeEnum.Footer, Nothing, left, y)
             printSection(g, SectionTypeEnum.PageFooter, Nothing, left, footerTop)
             e.HasMorePages = mNextRecord < mRecords.Count
         End Sub
@@ -262,8 +247,6 @@ Namespace C1.C1Report
                 End If
                 If f.BorderStyle <> BorderStyleEnum.Transparent Then
                     Using p As New Pen(f.BorderColor)
-                        If f.BorderStyle = BorderStyleEnum.Dash Then p.DashStyle = Drawing2D.DashStyle.Dash
-                        If f.BorderStyle = BorderStyleEnum.Dot Then p.DashStyle = Drawing2D.DashStyle.Dot
                         g.DrawRectangle(p, r.X, r.Y, r.Width, r.Height)
                     End Using
                 End If
@@ -287,12 +270,7 @@ Namespace C1.C1Report
         End Function
 
         Private Shared Function alignment(a As FieldAlignEnum) As StringFormat
-            Dim sf As New StringFormat
-            Dim i As Integer = a
-            If a >= FieldAlignEnum.JustTop Then i = a - FieldAlignEnum.JustTop
-            sf.Alignment = If(a >= FieldAlignEnum.JustTop, StringAlignment.Near, CType(i Mod 3, StringAlignment))
-            sf.LineAlignment = If(a >= FieldAlignEnum.JustTop, CType(i, StringAlignment), CType(i \ 3, StringAlignment))
-            Return sf
+            Return New StringFormat With {.LineAlignment = If(a = FieldAlignEnum.JustMiddle, StringAlignment.Center, StringAlignment.Near)}
         End Function
 
         Protected Overrides Sub Dispose(disposing As Boolean)

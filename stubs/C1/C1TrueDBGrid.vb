@@ -7,15 +7,11 @@ Namespace C1.Win.C1TrueDBGrid
     Public Enum MultiSelectEnum
         None = 0
         [Simple] = 1
-        Extended = 2
     End Enum
 
     Public Enum VisualStyle
         Custom = 0
-        System = 1
         Office2007Blue = 2
-        Office2007Silver = 3
-        Office2007Black = 4
     End Enum
 
     Public Class PreviewInfo

@@ -6,7 +6,6 @@ Namespace C1.C1Zip
 
     Public Enum CompressionLevelEnum
         NoCompression = 0
-        BestSpeed = 1
         DefaultCompression = 6
         BestCompression = 9
     End Enum
@@ -42,8 +41,6 @@ Namespace C1.C1Zip
                 Select Case CompressionLevel
                     Case CompressionLevelEnum.NoCompression
                         Return System.IO.Compression.CompressionLevel.NoCompression
-                    Case CompressionLevelEnum.BestSpeed
-                        Return System.IO.Compression.CompressionLevel.Fastest
                     Case Else
                         Return System.IO.Compression.CompressionLevel.Optimal
                 End Select
