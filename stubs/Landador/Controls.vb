@@ -329,21 +329,12 @@ Namespace Landador.Controlli
         BIF_NEWDIALOGSTYLE = &H40
     End Enum
 
-    ''' <summary>A folder chooser component, over FolderBrowserDialog.</summary>
+    ''' <summary>A folder chooser component (its settings are kept; the program opens no chooser with it).</summary>
     Public Class ShellFolderBrowser
         Inherits Component
 
         Public Property BrowseFlags As BrowseFlags
         Public Property Title As String
-        Public Property FolderPath As String = String.Empty
-
-        Public Function ShowDialog(ByVal owner As IWin32Window) As Boolean
-            Using dlg As New FolderBrowserDialog With {.Description = If(Title, String.Empty), .SelectedPath = FolderPath}
-                If dlg.ShowDialog(owner) <> DialogResult.OK Then Return False
-                FolderPath = dlg.SelectedPath
-                Return True
-            End Using
-        End Function
     End Class
 
 End Namespace
@@ -470,10 +461,6 @@ Namespace Marcom.Controlli
 
     Public Class LabelEx
         Inherits Landador.Controlli.LabelEx
-    End Class
-
-    Public Class ListViewEx
-        Inherits Landador.Controlli.ListViewEx
     End Class
 
     Public Class RegExTextBox2

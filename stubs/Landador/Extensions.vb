@@ -52,11 +52,6 @@ Namespace Marcom.Extensions
         End Function
 
         <Extension()>
-        Public Function IsEmptyOrWhiteSpace(ByVal s As String) As Boolean
-            Return Landador.Extensions.StringExtensions.IsEmptyOrWhiteSpace(s)
-        End Function
-
-        <Extension()>
         Public Function IsNotEmptyOrWhiteSpace(ByVal s As String) As Boolean
             Return Landador.Extensions.StringExtensions.IsNotEmptyOrWhiteSpace(s)
         End Function

@@ -45,84 +45,57 @@ Namespace Landador.Finestre
             End Try
         End Sub
 
-        Public Property LogoImage As Image
-            Get
-                Return picLogo.Image
-            End Get
+        Public WriteOnly Property LogoImage As Image
             Set(ByVal value As Image)
                 picLogo.Image = value
             End Set
         End Property
 
-        Public Property BorderStyleImage As BorderStyle
-            Get
-                Return picLogo.BorderStyle
-            End Get
+        Public WriteOnly Property BorderStyleImage As BorderStyle
             Set(ByVal value As BorderStyle)
                 picLogo.BorderStyle = value
             End Set
         End Property
 
-        Public Property ApplicationName As String
-            Get
-                Return lblApp.Text
-            End Get
+        Public WriteOnly Property ApplicationName As String
             Set(ByVal value As String)
                 lblApp.Text = value
                 Text = value
             End Set
         End Property
 
-        Public Property Version As String
-            Get
-                Return lblVersion.Text
-            End Get
+        Public WriteOnly Property Version As String
             Set(ByVal value As String)
                 lblVersion.Text = value
             End Set
         End Property
 
-        Public Property Company As String
-            Get
-                Return lblCompany.Text
-            End Get
+        Public WriteOnly Property Company As String
             Set(ByVal value As String)
                 lblCompany.Text = value
             End Set
         End Property
 
-        Public Property Copyright As String
-            Get
-                Return lblCopyright.Text
-            End Get
+        Public WriteOnly Property Copyright As String
             Set(ByVal value As String)
                 lblCopyright.Text = value
             End Set
         End Property
 
-        Public Property Web As String
-            Get
-                Return lnkWeb.Text
-            End Get
+        Public WriteOnly Property Web As String
             Set(ByVal value As String)
                 lnkWeb.Text = value
             End Set
         End Property
 
-        Public Property Email As String
-            Get
-                Return lnkEmail.Text
-            End Get
+        Public WriteOnly Property Email As String
             Set(ByVal value As String)
                 lnkEmail.Text = value
             End Set
         End Property
 
         ''' <summary>Shows the framework's "by Landador" line.</summary>
-        Public Property ByLandador As Boolean
-            Get
-                Return lblBy.Visible
-            End Get
+        Public WriteOnly Property ByLandador As Boolean
             Set(ByVal value As Boolean)
                 lblBy.Visible = value
             End Set

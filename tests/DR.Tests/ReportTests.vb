@@ -141,16 +141,15 @@ Public Class ReportTests
     <Fact>
     Public Sub InformazioniMostraNomeEVersione()
         Dim fm = Programma()
-        Dim about As Landador.Finestre.frmAbout = Nothing
-        Dim visto As String = Nothing
+        Dim visto As String = Nothing, logo As Image = Nothing
         Ui.Modal(Sub(d)
-                   about = CType(d, Landador.Finestre.frmAbout)
-                   visto = about.ApplicationName & "|" & about.Version
+                   visto = String.Join("|", d.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.Cast(Of Control)().Take(2).Select(Function(c) c.Text))
+                   logo = d.Controls.OfType(Of PictureBox)().Single().Image
                    d.Close()
                End Sub)
         fm.msHelpAbout.PerformClick()
         Assert.Equal("Z-NET4 Data Recorder|1.39", visto)
-        Assert.NotNull(about.LogoImage)
+        Assert.NotNull(logo)
     End Sub
 
     <Fact>

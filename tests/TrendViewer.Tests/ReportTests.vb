@@ -127,16 +127,13 @@ Public Class ReportTests
     <Fact>
     Public Sub AboutShowsTheNameAndVersion()
         Dim main = TV.Main()
-        Dim about As Landador.Finestre.frmAbout = Nothing
         Dim seen As String = Nothing
         Ui.Modal(Sub(d)
-                  about = CType(d, Landador.Finestre.frmAbout)
-                  seen = about.ApplicationName & "|" & about.Version
+                  seen = String.Join("|", d.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.Cast(Of Control)().Take(3).Select(Function(c) c.Text))
                   d.Close()
               End Sub)
         main.msHelpAbout.PerformClick()
-        Assert.Equal("Z-NET4 Trend Viewer|1.39", seen)
-        Assert.Equal("Dratefen S.r.l.", about.Company)
+        Assert.Equal("Z-NET4 Trend Viewer|1.39|Dratefen S.r.l.", seen)
     End Sub
 
 End Class
