@@ -53,17 +53,13 @@ Namespace CoolProp
 
         ''' <summary>
         ''' Output <paramref name="output"/> at the state fixed by two inputs. Only saturation temperature
-        ''' "T" from pressure "P" (Pa) and vapour quality "Q" (0 to 1) is served, in either order.
+        ''' "T" from pressure "P" (Pa) and vapour quality "Q" (0 to 1), in this order, is served.
         ''' </summary>
         Public Shared Function PropsSI(output As String, name1 As String, prop1 As Double, name2 As String, prop2 As Double, fluidName As String) As Double
-            If String.Equals(name1, "Q", StringComparison.OrdinalIgnoreCase) Then
-                Return PropsSI(output, name2, prop2, name1, prop1, fluidName)
-            End If
             If output <> "T" OrElse name1 <> "P" OrElse Not String.Equals(name2, "Q", StringComparison.OrdinalIgnoreCase) Then Return Double.PositiveInfinity
             If Double.IsNaN(prop1) OrElse prop2 < 0 OrElse prop2 > 1 OrElse fluidName Is Nothing Then Return Double.PositiveInfinity
 
             Dim nome As String = fluidName.Trim
-            If nome.StartsWith("HEOS::", StringComparison.OrdinalIgnoreCase) Then nome = nome.Substring(6)
             Dim altro As String = Nothing
             If mAlias.TryGetValue(nome, altro) Then nome = altro
 

@@ -27,38 +27,21 @@ Namespace TD.SandDock
         End Property
     End Class
 
-    ''' <summary>The arrangement of the windows of a container (kept as designed; each window fills its container).</summary>
+    ''' <summary>The arrangement of the windows of a container, as designed (not read: each window fills its container).</summary>
     Public MustInherit Class LayoutSystemBase
-        Public ReadOnly Property WorkingSize As Size
-
-        Protected Sub New(width As Integer, height As Integer)
-            WorkingSize = New Size(width, height)
-        End Sub
     End Class
 
     Public Class SplitLayoutSystem
         Inherits LayoutSystemBase
 
-        Public ReadOnly Property SplitMode As Orientation
-        Public ReadOnly Property LayoutSystems As LayoutSystemBase()
-
         Public Sub New(width As Integer, height As Integer, splitMode As Orientation, layoutSystems As LayoutSystemBase())
-            MyBase.New(width, height)
-            Me.SplitMode = splitMode
-            Me.LayoutSystems = layoutSystems
         End Sub
     End Class
 
     Public Class ControlLayoutSystem
         Inherits LayoutSystemBase
 
-        Public ReadOnly Property Controls As DockControl()
-        Public ReadOnly Property SelectedControl As DockControl
-
         Public Sub New(width As Integer, height As Integer, controls As DockControl(), selectedControl As DockControl)
-            MyBase.New(width, height)
-            Me.Controls = controls
-            Me.SelectedControl = selectedControl
         End Sub
     End Class
 

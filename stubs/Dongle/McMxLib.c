@@ -1,13 +1,9 @@
 /*
- * Stand-in for the licence dongle library McMxLib32.dll / McMxLib64.dll (USB dongle reader).
- * There is no dongle on this machine: no dongle is counted, none is found (FindDongle answers 0,
- * which LicenzaMx treats as "not found") and nothing is read. The licence check stays in force.
+ * Stand-in for the licence dongle library McMxLib32.dll / McMxLib64.dll (USB dongle reader): the
+ * two functions LicenzaMx calls. There is no dongle on this machine: none is found (FindDongle
+ * answers 0, which LicenzaMx treats as "not found") and nothing is read. The licence check stays
+ * in force.
  */
-short NumberOfDongles(void)
-{
-    return 0;
-}
-
 short FindDongle(short appId, short *number, short *port)
 {
     (void)appId;
