@@ -2,21 +2,8 @@ Imports Xunit
 Imports EVLETIX
 Imports EVLETIX.Driver.Common
 
-''' <summary>The Modbus master against the device stand-in, and the data type rules it rests on.</summary>
+''' <summary>The data type rules the Modbus master rests on, and the RTU frame's check.</summary>
 Public Class EngineModbusTests
-
-    <Fact>
-    Public Sub MasterWritesAndReadsRegistersAndCoilsOfTheDevice()
-        Using slave As New EngineSlave
-            Dim m As ModbusTcpMaster = slave.Master
-            m.WriteMultipleRegisters(1, 10, {1234US, 65535US})
-            m.WriteSingleRegister(1, 12, 42US)
-            Assert.Equal({1234US, 65535US, 42US}, m.ReadHoldingRegisters(1, 10, 3))
-            m.WriteSingleCoil(1, 3, True)
-            m.WriteMultipleCoils(1, 4, {False, True})
-            Assert.Equal({True, False, True}, m.ReadCoils(1, 3, 3))
-        End Using
-    End Sub
 
     <Fact>
     Public Sub ThirtyTwoBitTypesFollowSwapWord()

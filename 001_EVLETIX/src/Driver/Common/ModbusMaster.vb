@@ -1,7 +1,7 @@
 Namespace Driver.Common
 
     ''' <summary>
-    ''' Master Modbus: costruisce le richieste delle funzioni 1-6, 15 e 16 e ne controlla le
+    ''' Master Modbus: costruisce le richieste delle funzioni 1-6 e 16 e ne controlla le
     ''' risposte. Il trasporto (TCP o RTU su seriale) è nelle classi derivate.
     ''' </summary>
     Public MustInherit Class ModbusMaster
@@ -39,14 +39,6 @@ Namespace Driver.Common
             request(slave, 6, address, value, Nothing)
         End Sub
 
-        Public Sub WriteMultipleCoils(ByVal slave As Byte, ByVal start As UShort, ByVal values() As Boolean)
-            Dim data((values.Length + 7) \ 8 - 1) As Byte
-            For i As Integer = 0 To values.Length - 1
-                If values(i) Then data(i \ 8) = data(i \ 8) Or CByte(1 << (i Mod 8))
-            Next
-            request(slave, 15, start, CUShort(values.Length), data)
-        End Sub
-
         Public Sub WriteMultipleRegisters(ByVal slave As Byte, ByVal start As UShort, ByVal values() As UShort)
             Dim data(values.Length * 2 - 1) As Byte
             For i As Integer = 0 To values.Length - 1
@@ -81,7 +73,7 @@ Namespace Driver.Common
         End Function
 
         ''' <summary>
-        ''' PDU: funzione, indirizzo, quantità (o valore), e per 15 e 16 il numero di byte seguito dai
+        ''' PDU: funzione, indirizzo, quantità (o valore), e per 16 il numero di byte seguito dai
         ''' dati. Una risposta con il bit 0x80 sul codice funzione è un'eccezione dello slave.
         ''' </summary>
         Private Function request(ByVal slave As Byte, ByVal fc As Byte, ByVal address As UShort, ByVal qty As UShort, ByVal data() As Byte) As Byte()
