@@ -212,17 +212,17 @@ Public Class PagesTests
             Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
             AllaFinestra(Of Finestre.frmEditCanaleCalcolato)(Sub(e)
                                                                 Trova(Of TextBox)(e, "txtNome").Text = "Ebollizione"
-                                                                Trova(Of TextBox)(e, "txtEspressione").Text = "TSat(Temperatura * 1000, ""Water"") - 273.15"
+                                                                Trova(Of TextBox)(e, "txtEspressione").Text = "TSat(101325, ""Water"") - 273.15"
                                                                 Trova(Of Button)(e, "btnOK").PerformClick()
                                                             End Sub)
             Trova(Of Button)(c, "btnNuovoCalcolato").PerformClick()
 
-            Dim r = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Ebollizione")
-            Assert.True(r.ISFormula)
-            Dim v As Double
-            Assert.True(modMainDR.Progetto.ValoreCanaleCalcolato("TSat(101325, ""Water"") - 273.15", v))
-            Assert.InRange(v, 99.9, 100.1)
-            Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Ebollizione"))
+            Assert.True(modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Ebollizione").ISFormula)
+            ' Il progetto legge il canale come a ogni campionamento: a 101325 Pa l'acqua bolle a 100 °C.
+            Dim ebollizione As Channel = modMainDR.Progetto.Canali.GetChannelFromName("Ebollizione")
+            ebollizione.UpdateValue()
+            Assert.True(ebollizione.Valido)
+            Assert.InRange(ebollizione.ScaledValue, 99.9, 100.1)
 
             ' Il canale nuovo è tra quelli che il gruppo analogico può accogliere.
             Dim p As ctlPagine = Pagina(Of ctlPagine)(f, "msVisualizzaGruppiCanali")

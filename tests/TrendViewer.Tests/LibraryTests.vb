@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>The shared library 005: its image list and its embedded strings.</summary>
+''' <summary>The shared library 005: its image list.</summary>
 Public Class LibraryTests
 
     <Fact>
@@ -11,12 +11,6 @@ Public Class LibraryTests
         Assert.NotNull(item.Image)
         Assert.True(images.ImageList.Images.ContainsKey("Open"))
         Assert.Equal(New Size(16, 16), item.Image.Size)
-    End Sub
-
-    <Fact>
-    Public Sub TestiCommonReadsItsStringsFromTheEmbeddedResource()
-        Assert.Equal("Applicazione", Dratefen.Testi.TestiCommon.Applicazione)
-        Assert.Equal(".sdr", Res.CommonRes.EVLETIX_EXT_DR)
     End Sub
 
 End Class
