@@ -37,14 +37,6 @@ Public Class EngineProjectTests
         Return dr
     End Function
 
-    Friend Shared Sub Attendi(ByVal condizione As Func(Of Boolean), ByVal secondi As Integer)
-        Dim limite As DateTime = DateTime.Now.AddSeconds(secondi)
-        Do Until condizione() OrElse DateTime.Now > limite
-            Threading.Thread.Sleep(100)
-        Loop
-        Assert.True(condizione())
-    End Sub
-
     <Fact>
     Public Sub ConnectsReadsRecordsAnAlarmAndANoteAndStops()
         Using slave As New EngineSlave
@@ -55,16 +47,16 @@ Public Class EngineProjectTests
             prj.Connetti()
             Try
                 Assert.Equal(StatoEnum.Connesso, prj.Stato)
-                Attendi(Function() temp.Valido AndAlso temp.ScaledValue = 50.0, 5)
-                Attendi(Function() CBool(prj.Canali.GetChannelFromName("Pompa").Value), 5)
-                Attendi(Function() prj.Canali.GetChannelFromName("Doppio").ScaledValue = 100.0, 5)
+                Assert.True(Ui.Pump(Function() temp.Valido AndAlso temp.ScaledValue = 50.0, 5))
+                Assert.True(Ui.Pump(Function() CBool(prj.Canali.GetChannelFromName("Pompa").Value), 5))
+                Assert.True(Ui.Pump(Function() prj.Canali.GetChannelFromName("Doppio").ScaledValue = 100.0, 5))
                 ' The graph page plots TimePoints against each channel's DataPoints.
-                Attendi(Function() prj.TimePoints.Count > 0 AndAlso temp.DataPoints.Count = prj.TimePoints.Count AndAlso temp.DataPoints.Last() = 50.0F, 5)
+                Assert.True(Ui.Pump(Function() prj.TimePoints.Count > 0 AndAlso temp.DataPoints.Count = prj.TimePoints.Count AndAlso temp.DataPoints.Last() = 50.0F, 5))
 
                 prj.StartRecording()
                 Assert.True(prj.Recording)
                 slave.Master.WriteSingleRegister(1, 0, 700US)
-                Attendi(Function() temp.AlarmType = AlarmTypes.H, 5)
+                Assert.True(Ui.Pump(Function() temp.AlarmType = AlarmTypes.H, 5))
                 prj.AddNota(DateTime.Now, "Nota di prova", "N1")
                 Threading.Thread.Sleep(3500)
                 prj.StopRecording()

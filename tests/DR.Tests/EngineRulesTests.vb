@@ -54,7 +54,7 @@ Public Class EngineRulesTests
         Assert.True(c.AlarmWrite)
         Assert.Equal(True, pompa.ValoreDaScrivere)
         Assert.False(pompa.Scrivi)
-        EngineProjectTests.Attendi(Function() pompa.Scrivi, 3)
+        Assert.True(Ui.Pump(Function() pompa.Scrivi, 3))
     End Sub
 
     <Fact>
@@ -67,7 +67,7 @@ Public Class EngineRulesTests
                                  End SyncLock
                              End Sub
         t.Start()
-        EngineProjectTests.Attendi(Function() ticks.Count >= 5, 10)
+        Assert.True(Ui.Pump(Function() ticks.Count >= 5, 10))
         t.Stop()
         Assert.Equal({False, True, True, True, True}, ticks.Take(5).Select(Function(e) e.Sampling))
         Assert.Equal({False, False, True, False, True}, ticks.Take(5).Select(Function(e) e.Saving))

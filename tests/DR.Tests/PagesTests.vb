@@ -12,27 +12,6 @@ Public Class PagesTests
         Return CType(c.Controls.Find(nome, True)(0), T)
     End Function
 
-    ''' <summary>Esegue azione sulla finestra di tipo T appena si apre (modale).</summary>
-    Private Shared Sub AllaFinestra(Of T As Form)(ByVal azione As Action(Of T), Optional ByVal pronta As Func(Of T, Boolean) = Nothing)
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If f IsNot Nothing AndAlso f.Visible AndAlso (pronta Is Nothing OrElse pronta(f)) Then
-                                     tmr.Stop()
-                                     azione(f)
-                                 End If
-                             End Sub
-        tmr.Start()
-    End Sub
-
-    Private Shared mVolte As Integer
-
-    ''' <summary>Vero quando la condizione regge da alcuni giri del timer (la finestra ha finito di caricarsi).</summary>
-    Private Shared Function Pronta(ByVal condizione As Boolean) As Boolean
-        mVolte = If(condizione, mVolte + 1, 0)
-        Return mVolte > 4
-    End Function
-
     ''' <summary>Avvia il programma e apre una copia del progetto d'esempio.</summary>
     Private Shared Function ApriEsempio() As frmMain
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
@@ -99,16 +78,20 @@ Public Class PagesTests
         Try
             Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
 
-            ' Canale nuovo: il selettore si apre da solo; si sceglie Portata del secondo modulo.
-            AllaFinestra(Of Finestre.frmSceltaVarDR_IO)(Sub(s)
-                                                           Trova(Of ListBox)(s, "lbModuli").SelectedIndex = 1
-                                                           Dim grd = Trova(Of Control)(s, "grd")
-                                                           CallByName(grd, "Row", CallType.Let, 1)
-                                                           GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
-                                                           Trova(Of Button)(s, "btnOK").PerformClick()
-                                                           AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick(),
-                                                                                                   Function(e) Pronta(Trova(Of Button)(e, "btnOK").Enabled))
-                                                       End Sub)
+            ' Canale nuovo: l'editor apre da solo il selettore sopra di sé; si sceglie Portata del secondo modulo.
+            Ui.Modal(Sub(editor)
+                         Dim s = Application.OpenForms.OfType(Of Finestre.frmSceltaVarDR_IO)().FirstOrDefault()
+                         If s Is Nothing Then editor.Close() : Return
+                         Trova(Of ListBox)(s, "lbModuli").SelectedIndex = 1
+                         Dim grd = Trova(Of Control)(s, "grd")
+                         CallByName(grd, "Row", CallType.Let, 1)
+                         GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
+                         Trova(Of Button)(s, "btnOK").PerformClick()
+                         Ui.Modal(Sub(e)
+                                      Dim ok = Trova(Of Button)(e, "btnOK")
+                                      If Ui.Pump(Function() ok.Enabled) Then ok.PerformClick() Else e.Close()
+                                  End Sub)
+                     End Sub)
             Trova(Of Button)(c, "btnNuovo").PerformClick()
             Dim portata = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Portata")
             Assert.Equal(2S, portata.SlaveNumber)
@@ -116,12 +99,12 @@ Public Class PagesTests
             Assert.Equal(CInt(Modbus.TipoVariabiliModbus.modbusOutputRegister), portata.IDRegisterType)
             Assert.NotNull(modMainDR.Progetto.Canali.GetChannelFromName("Portata"))
 
-            AllaFinestra(Of Finestre.frmAddChannels)(Sub(a)
-                                                        Dim lb = Trova(Of ListBox)(a, "lbModuli")
-                                                        lb.ClearSelected()
-                                                        lb.SelectedIndex = 1
-                                                        Trova(Of Button)(a, "btnOK").PerformClick()
-                                                    End Sub)
+            Ui.Modal(Sub(a)
+                         Dim lb = Trova(Of ListBox)(a, "lbModuli")
+                         lb.ClearSelected()
+                         lb.SelectedIndex = 1
+                         Trova(Of Button)(a, "btnOK").PerformClick()
+                     End Sub)
             Trova(Of Button)(c, "btnAggiungiModuli").PerformClick()
             Assert.True(f.Modificato)
 
@@ -154,8 +137,10 @@ Public Class PagesTests
             Dim grd = Trova(Of DataGridView)(c, "grd")
             Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
             grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
-            AllaFinestra(Of Finestre.frmEditCanale)(Sub(e) Trova(Of Button)(e, "btnOK").PerformClick(),
-                                                    Function(e) Pronta(Trova(Of Button)(e, "btnOK").Enabled))
+            Ui.Modal(Sub(e)
+                         Dim ok = Trova(Of Button)(e, "btnOK")
+                         If Ui.Pump(Function() ok.Enabled) Then ok.PerformClick() Else e.Close()
+                     End Sub)
             Trova(Of Button)(c, "btnModifica").PerformClick()
             Dim t = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Temperatura")
             Assert.Equal(CShort(-1), t.Bit)
@@ -210,11 +195,11 @@ Public Class PagesTests
         Dim f As frmMain = ApriEsempio()
         Try
             Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
-            AllaFinestra(Of Finestre.frmEditCanaleCalcolato)(Sub(e)
-                                                                Trova(Of TextBox)(e, "txtNome").Text = "Ebollizione"
-                                                                Trova(Of TextBox)(e, "txtEspressione").Text = "TSat(101325, ""Water"") - 273.15"
-                                                                Trova(Of Button)(e, "btnOK").PerformClick()
-                                                            End Sub)
+            Ui.Modal(Sub(e)
+                         Trova(Of TextBox)(e, "txtNome").Text = "Ebollizione"
+                         Trova(Of TextBox)(e, "txtEspressione").Text = "TSat(101325, ""Water"") - 273.15"
+                         Trova(Of Button)(e, "btnOK").PerformClick()
+                     End Sub)
             Trova(Of Button)(c, "btnNuovoCalcolato").PerformClick()
 
             Assert.True(modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Ebollizione").ISFormula)

@@ -139,29 +139,17 @@ Public Class SmtpSink
         Return Convert.FromBase64String(message.Substring(start, ending - start).Replace(vbCrLf, ""))
     End Function
 
-    ''' <summary>The entries of a zip file (local headers), with their inflated content.</summary>
+    ''' <summary>The entries of a zip file, with their content.</summary>
     Public Shared Function Entries(zip As Byte()) As Dictionary(Of String, Byte())
-        Dim found As New Dictionary(Of String, Byte())
-        Dim pos = 0
-        Do While BitConverter.ToInt32(zip, pos) = &H4034B50
-            Dim method = BitConverter.ToInt16(zip, pos + 8)
-            Dim size = BitConverter.ToInt32(zip, pos + 18)
-            Dim nameLen = BitConverter.ToInt16(zip, pos + 26)
-            Dim start = pos + 30 + nameLen + BitConverter.ToInt16(zip, pos + 28)
-            Dim name = Text.Encoding.UTF8.GetString(zip, pos + 30, nameLen)
-            Using m As New MemoryStream
-                If method = 0 Then
-                    m.Write(zip, start, size)
-                Else
-                    Using d As New DeflateStream(New MemoryStream(zip, start, size), CompressionMode.Decompress)
-                        d.CopyTo(m)
-                    End Using
-                End If
-                found(name) = m.ToArray()
-            End Using
-            pos = start + size
-        Loop
-        Return found
+        Using archive As New ZipArchive(New MemoryStream(zip))
+            Return archive.Entries.ToDictionary(Function(e) e.FullName,
+                                                Function(e)
+                                                    Using s = e.Open(), m As New MemoryStream
+                                                        s.CopyTo(m)
+                                                        Return m.ToArray()
+                                                    End Using
+                                                End Function)
+        End Using
     End Function
 
 End Class

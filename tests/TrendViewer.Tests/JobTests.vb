@@ -92,27 +92,35 @@ Public Class JobTests
     Public Sub CsvHoldsTheRowsOfTheChosenRange()
         Dim o = Opened("csv")
         ' File > CSV with no dates chosen: every row of every data table.
-        TV.OnDialog(Sub(d)
-                        TV.OnDialog(Sub(m) m.Close())
-                        CType(d, EVLETIX.frmEsportaDate).btnOK.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     Ui.Modal(Sub(m) m.Close())
+                     CType(d, EVLETIX.frmEsportaDate).btnOK.PerformClick()
+                 End Sub)
         o.f.tbCSV.PerformClick()
         Dim lines = File.ReadAllLines(TV.Dir & "\csv1.csv")
         Assert.Equal("TimeStamp;T1;P1;D1;Flow_rate", lines(0))
         Assert.Equal(361, lines.Length)
         ' Between two dates (both included).
-        Dim msg = TV.OnDialog(Sub(d) d.Close())
+        Dim msg As String = Nothing
+        Ui.Modal(Sub(d)
+                     msg = Ui.Texts(d)
+                     d.Close()
+                 End Sub)
         o.f.TC.ExportToCSV(True, TV.T0.AddMinutes(10), TV.T0.AddMinutes(20))
-        Assert.Contains(TV.Dir & "\csv2.csv", msg())
+        Assert.Contains(TV.Dir & "\csv2.csv", msg)
         Assert.Equal(62, File.ReadAllLines(TV.Dir & "\csv2.csv").Length)
     End Sub
 
     <Fact>
     Public Sub ReportPrintWithoutAPrinterGivesTheProgramsMessage()
         Dim o = Opened("print")
-        Dim msg = TV.OnDialog(Sub(d) d.Close())
+        Dim msg As String = Nothing
+        Ui.Modal(Sub(d)
+                     msg = Ui.Texts(d)
+                     d.Close()
+                 End Sub)
         o.f.msStampaReportStampa.PerformClick()
-        Assert.Contains(EVLETIX.TestiLoc.ErroreStampante, msg())
+        Assert.Contains(EVLETIX.TestiLoc.ErroreStampante, msg)
     End Sub
 
     <Fact>
@@ -131,19 +139,19 @@ Public Class JobTests
         Dim o = Opened("notes")
         Dim n = o.f.Note
         o.f.TabControl.SelectedTab = o.f.tpNote
-        TV.OnDialog(Sub(d)
-                        CType(d, EVLETIX.frmNote).txtDescription.Text = "Avvio 'forno'"
-                        CType(d, EVLETIX.frmNote).btnOK.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     CType(d, EVLETIX.frmNote).txtDescription.Text = "Avvio 'forno'"
+                     CType(d, EVLETIX.frmNote).btnOK.PerformClick()
+                 End Sub)
         n.btnAdd.PerformClick()
         Assert.Equal("Avvio 'forno'", TV.Query(o.db, "SELECT [Description] FROM [Notes]").Rows(0)(0))
         Assert.Equal("Avvio 'forno'", CType(n.mDsDR.Notes.Rows(0), EVLETIX.dsDR.NotesRow).Description)
 
         n.grd.Select(1, 1)
-        TV.OnDialog(Sub(d)
-                        CType(d, EVLETIX.frmNote).txtCode.Text = "C7"
-                        CType(d, EVLETIX.frmNote).btnOK.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     CType(d, EVLETIX.frmNote).txtCode.Text = "C7"
+                     CType(d, EVLETIX.frmNote).btnOK.PerformClick()
+                 End Sub)
         n.btnModify.PerformClick()
         Assert.Equal("C7", TV.Query(o.db, "SELECT [Code] FROM [Notes]").Rows(0)(0))
 

@@ -8,10 +8,10 @@ Imports Xunit
 Public Class OptionsTests
 
     Private Shared Sub Options(action As Action(Of EVLETIX.frmOpzioni))
-        TV.OnDialog(Sub(d)
-                        action(CType(d, EVLETIX.frmOpzioni))
-                        CType(d, EVLETIX.frmOpzioni).btnOK.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     action(CType(d, EVLETIX.frmOpzioni))
+                     CType(d, EVLETIX.frmOpzioni).btnOK.PerformClick()
+                 End Sub)
         TV.Main().msStrumentiOpzioni.PerformClick()
     End Sub
 
@@ -74,12 +74,12 @@ Public Class OptionsTests
         Dim f = TV.Main()
         TV.Open(f, TV.MakeDb("report"))
         f.TabControl.SelectedIndex = 0
-        TV.OnDialog(Sub(d)
-                        Dim r = CType(d, EVLETIX.frmReportSettings)
-                        r.txtNomeAzienda.Text = "ACME"
-                        r.chkTabella.Checked = True
-                        r.btnOK.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     Dim r = CType(d, EVLETIX.frmReportSettings)
+                     r.txtNomeAzienda.Text = "ACME"
+                     r.chkTabella.Checked = True
+                     r.btnOK.PerformClick()
+                 End Sub)
         f.msStampaReportImpostazioni.PerformClick()
         Dim ini = Path.Combine(TV.Dir, "report.ini")
         f.GetType().GetMethod("salvaImpostazioni", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {ini})
@@ -90,12 +90,12 @@ Public Class OptionsTests
         f.FileConfigRecenti = New List(Of String) From {ini}
         f.msFileConfigurazioniRecenti.DropDownItems(0).PerformClick()
         Dim nome As String = Nothing, elementi As String = Nothing
-        TV.OnDialog(Sub(d)
-                        Dim r = CType(d, EVLETIX.frmReportSettings)
-                        nome = r.txtNomeAzienda.Text
-                        elementi = r.chkGrafico.Checked & r.chkTabella.Checked & r.chkAllarmi.Checked
-                        r.btnAnnulla.PerformClick()
-                    End Sub)
+        Ui.Modal(Sub(d)
+                     Dim r = CType(d, EVLETIX.frmReportSettings)
+                     nome = r.txtNomeAzienda.Text
+                     elementi = r.chkGrafico.Checked & r.chkTabella.Checked & r.chkAllarmi.Checked
+                     r.btnAnnulla.PerformClick()
+                 End Sub)
         f.msStampaReportImpostazioni.PerformClick()
         Assert.Equal("ACME", nome)
         Assert.Equal("TrueTrueTrue", elementi)

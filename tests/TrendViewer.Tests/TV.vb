@@ -2,8 +2,8 @@ Imports System.Data.SQLite
 Imports System.IO
 
 ''' <summary>
-''' Test helpers for the TrendViewer: a recording database made here, the program started once
-''' through modMain.Init, and a hand for the modal dialogs the program opens.
+''' Test helpers for the TrendViewer: a recording database made here, and the program started
+''' once through modMain.Init.
 ''' </summary>
 Module TV
 
@@ -125,42 +125,5 @@ Module TV
         EVLETIX.modMain.FormMain.Close()
         EVLETIX.modMain.Logger.Dispose()
     End Sub
-
-    ''' <summary>
-    ''' Runs the action on the next dialog the program shows (a form other than the main one,
-    ''' e.g. a message box) while it is modal, then returns its text. Call before the click that
-    ''' opens it.
-    ''' </summary>
-    Public Function OnDialog(action As Action(Of Form)) As Func(Of String)
-        Dim seen As String = Nothing
-        mDialogTimer?.Stop()
-        Dim t As New Timer With {.Interval = 100}
-        mDialogTimer = t
-        AddHandler t.Tick, Sub()
-                               For Each frm As Form In Application.OpenForms
-                                   If frm IsNot EVLETIX.modMain.FormMain AndAlso frm.Visible AndAlso frm.Modal Then
-                                       t.Stop()
-                                       seen = frm.Text & "|" & String.Join("|", AllText(frm)) & "|" & String.Join("|",
-                                           frm.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                                           Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) fi.GetValue(frm)))
-                                       action(frm)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return Function() seen
-    End Function
-
-    Private mDialogTimer As Timer
-
-    Private Iterator Function AllText(c As Control) As IEnumerable(Of String)
-        For Each x As Control In c.Controls
-            If x.Text <> "" Then Yield x.Text
-            For Each s In AllText(x)
-                Yield s
-            Next
-        Next
-    End Function
 
 End Module

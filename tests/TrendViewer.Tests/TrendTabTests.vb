@@ -134,7 +134,7 @@ Public Class TrendTabTests
     Public Sub TheTabExportsTheLoadedRowsOfItsCheckedPens()
         Dim tc = Tab("loaded")
         Pen(tc, 1, "T1")
-        TV.OnDialog(Sub(d) d.Close())
+        Ui.Modal(Sub(d) d.Close())
         tc.btnEsporta1.PerformClick()
         Dim lines = File.ReadAllLines(TV.Dir & "\loaded_1_1.csv")
         Assert.Equal("TimeStamp;T1", lines(0))
@@ -152,7 +152,7 @@ Public Class TrendTabTests
         Dim frm = Application.OpenForms.OfType(Of EVLETIX.frmEsporta).Single
         frm.txtNumeroCampioniPrima.Value = 3
         frm.txtNumeroCampioniDopo.Value = 0
-        TV.OnDialog(Sub(d) d.Close())
+        Ui.Modal(Sub(d) d.Close())
         frm.btnOK.PerformClick()
         Dim lines = File.ReadAllLines(TV.Dir & "\live_2_1.csv")
         Assert.Equal("TimeStamp;T1", lines(0))
