@@ -168,15 +168,10 @@ Namespace C1.Win.C1TrueDBGrid
         End Property
 
         ''' <summary>The current record, or -1 when there is none.</summary>
-        Public Property Row As Integer
+        Public ReadOnly Property Row As Integer
             Get
                 Return If(mView.CurrentCell Is Nothing, -1, mView.CurrentCell.RowIndex)
             End Get
-            Set(value As Integer)
-                If value >= 0 AndAlso value < mView.Rows.Count AndAlso mView.ColumnCount > 0 Then
-                    mView.CurrentCell = mView.Rows(value).Cells(Math.Max(0, If(mView.CurrentCell Is Nothing, FirstVisibleColumn(), mView.CurrentCell.ColumnIndex)))
-                End If
-            End Set
         End Property
 
         ''' <summary>Record and column under the point (client coordinates); False outside the cells.</summary>
@@ -185,13 +180,6 @@ Namespace C1.Win.C1TrueDBGrid
             rowAt = ht.RowIndex
             colAt = ht.ColumnIndex
             Return ht.Type = DataGridViewHitTestType.Cell
-        End Function
-
-        Private Function FirstVisibleColumn() As Integer
-            For Each c As DataGridViewColumn In mView.Columns
-                If c.Visible Then Return c.Index
-            Next
-            Return 0
         End Function
 
         Friend Function FindColumn(name As String) As DataGridViewColumn

@@ -14,15 +14,6 @@ Public Class EngineCalibrazioneTests
         Return o.GetType().GetProperty(nome, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
     End Function
 
-    Private Shared Sub pompa(ByVal condizione As Func(Of Boolean), ByVal secondi As Integer)
-        Dim limite As DateTime = DateTime.Now.AddSeconds(secondi)
-        Do Until condizione() OrElse DateTime.Now > limite
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Assert.True(condizione())
-    End Sub
-
     ''' <summary>Raw register values (tenths of the scaled value) and the references typed for them.</summary>
     Private Shared Function calibra(ByVal grezzi() As UShort, ByVal riferimenti() As Integer) As DataRecDS.ChannelsRow
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N")))
@@ -46,16 +37,16 @@ Public Class EngineCalibrazioneTests
                 Dim bottom As ctlCalibBottom = CType(membro(f, "ctlCalibBottom"), ctlCalibBottom)
                 For i As Integer = 0 To grezzi.Length - 1
                     slave.Master.WriteSingleRegister(1, 0, grezzi(i))
-                    pompa(Function() temp.Valido AndAlso temp.RowValue = grezzi(i) / 10.0, 5)
+                    Assert.True(Ui.Pump(Function() temp.Valido AndAlso temp.RowValue = grezzi(i) / 10.0, 5))
                     ' one more tick of the form's 1 s timer, so the one-sample average holds the new reading
                     Dim t As DateTime = DateTime.Now.AddSeconds(1.5)
-                    pompa(Function() DateTime.Now > t, 3)
+                    Assert.True(Ui.Pump(Function() DateTime.Now > t, 3))
                     CType(membro(top.CtlCalibIntestazioni(i), "txtValore"), TextBox).Text = riferimenti(i).ToString
-                    pompa(Function() bottom.Buttons(i).Enabled, 5)
+                    Assert.True(Ui.Pump(Function() bottom.Buttons(i).Enabled, 5))
                     bottom.Buttons(i).PerformClick()
                 Next
                 Dim ok As Button = CType(membro(f, "cmdOK"), Button)
-                pompa(Function() ok.Enabled, 3)
+                Assert.True(Ui.Pump(Function() ok.Enabled, 3))
                 ok.PerformClick()
             Finally
                 f.Dispose()

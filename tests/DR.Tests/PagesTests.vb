@@ -84,7 +84,8 @@ Public Class PagesTests
                          If s Is Nothing Then editor.Close() : Return
                          Trova(Of ListBox)(s, "lbModuli").SelectedIndex = 1
                          Dim grd = Trova(Of Control)(s, "grd")
-                         CallByName(grd, "Row", CallType.Let, 1)
+                         Dim righe = grd.Controls.OfType(Of DataGridView)().Single()
+                         righe.CurrentCell = righe.Rows(1).Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
                          GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
                          Trova(Of Button)(s, "btnOK").PerformClick()
                          Ui.Modal(Sub(e)

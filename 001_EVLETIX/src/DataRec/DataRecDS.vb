@@ -230,10 +230,6 @@ Partial Public Class DataRecDS
             Rows.Remove(row)
         End Sub
 
-        Public Function FindByIDChannel(ByVal id As Integer) As ChannelsRow
-            Return Trova(id)
-        End Function
-
         ''' <summary>
         ''' Primo canale con il nome dato, Nothing se non c'è.
         ''' </summary>
