@@ -623,7 +623,7 @@ Namespace C1.Win.C1FlexGrid
             If c.DataMap Is Nothing AndAlso t Is GetType(Boolean) Then
                 vc = New DataGridViewCheckBoxColumn
             Else
-                vc = New DataGridViewTextBoxColumn
+                vc = New DataGridViewTextBoxColumn With {.CellTemplate = New BoundTextCell}
             End If
             vc.Tag = c
             vc.Name = c.Name
@@ -1184,6 +1184,20 @@ Namespace C1.Win.C1FlexGrid
             mInit = False
             ApplyLayout()
         End Sub
+    End Class
+
+    ''' <summary>A text cell that shows empty where the bound item cannot give its field (a typed row's
+    ''' null field throws), as the grid lets a value that cannot be shown be (see mView_DataError).</summary>
+    Friend Class BoundTextCell
+        Inherits DataGridViewTextBoxCell
+
+        Protected Overrides Function GetValue(rowIndex As Integer) As Object
+            Try
+                Return MyBase.GetValue(rowIndex)
+            Catch ex As Reflection.TargetInvocationException
+                Return Nothing
+            End Try
+        End Function
     End Class
 
     ''' <summary>The DataGridView the grid hosts; it asks the grid before acting on a double click.</summary>
