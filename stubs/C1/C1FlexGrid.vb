@@ -621,7 +621,7 @@ Namespace C1.Win.C1FlexGrid
             ' A DataMap column is a text column: CellFormatting shows the mapped text and the map
             ' editor (a drop-down list of the map's texts) writes the chosen key.
             If c.DataMap Is Nothing AndAlso t Is GetType(Boolean) Then
-                vc = New DataGridViewCheckBoxColumn
+                vc = New DataGridViewCheckBoxColumn With {.CellTemplate = New UnboundCheckCell}
             Else
                 vc = New DataGridViewTextBoxColumn With {.CellTemplate = New BoundTextCell}
             End If
@@ -738,7 +738,7 @@ Namespace C1.Win.C1FlexGrid
             Dim c As Column = TryCast(mView.Columns(e.ColumnIndex).Tag, Column)
             If c Is Nothing OrElse boundProperty(c) IsNot Nothing Then Exit Sub
             Dim cell As DataGridViewCell = mView.Rows(e.RowIndex).Cells(e.ColumnIndex)
-            Dim u As New UnboundValueEventArgs(e.RowIndex + mRows.Fixed, e.ColumnIndex, cell.Value)
+            Dim u As New UnboundValueEventArgs(e.RowIndex + mRows.Fixed, e.ColumnIndex, If(TypeOf cell Is UnboundCheckCell, DirectCast(cell, UnboundCheckCell).Stored, cell.Value))
             RaiseEvent SetUnboundValue(Me, u)
             mSettingCell = True
             cell.Value = u.Value
@@ -752,6 +752,21 @@ Namespace C1.Win.C1FlexGrid
                 mView.EndEdit()
             End If
         End Sub
+
+        Private Sub mView_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles mView.CellContentClick
+            ' Mono raises no CurrentCellDirtyStateChanged for a check box: its click ends the edit here.
+            If TypeOf mView.CurrentCell Is DataGridViewCheckBoxCell AndAlso mView.IsCurrentCellInEditMode Then mView.EndEdit()
+        End Sub
+
+        ''' <summary>What a cell of a column with no field of the bound items shows: the value
+        ''' GetUnboundValue gives for it (viewRow is the view's row index).</summary>
+        Friend Function UnboundCellValue(viewRow As Integer, col As Integer, v As Object) As Object
+            Dim c As Column = TryCast(mView.Columns(col).Tag, Column)
+            If c Is Nothing OrElse mProps Is Nothing OrElse boundProperty(c) IsNot Nothing OrElse viewRow < 0 OrElse viewRow >= DataRowCount Then Return v
+            Dim u As New UnboundValueEventArgs(viewRow + mRows.Fixed, col, v)
+            RaiseEvent GetUnboundValue(Me, u)
+            Return u.Value
+        End Function
 
         Private Sub mView_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles mView.CellEndEdit
             raiseAfterEdit(e.RowIndex + mRows.Fixed, e.ColumnIndex)
@@ -1198,6 +1213,25 @@ Namespace C1.Win.C1FlexGrid
                 Return Nothing
             End Try
         End Function
+    End Class
+
+    ''' <summary>A check box cell that shows the value the program gives (Mono paints a check box from
+    ''' its value, not from CellFormatting).</summary>
+    Friend Class UnboundCheckCell
+        Inherits DataGridViewCheckBoxCell
+
+        Protected Overrides Function GetValue(rowIndex As Integer) As Object
+            Dim v As Object = MyBase.GetValue(rowIndex)
+            Dim g As C1FlexGrid = If(DataGridView Is Nothing, Nothing, TryCast(DataGridView.Parent, C1FlexGrid))
+            Return If(g Is Nothing OrElse ColumnIndex < 0, v, g.UnboundCellValue(rowIndex, ColumnIndex, v))
+        End Function
+
+        ''' <summary>The value the cell was given (the user's click), before the program is asked.</summary>
+        Friend ReadOnly Property Stored As Object
+            Get
+                Return MyBase.GetValue(RowIndex)
+            End Get
+        End Property
     End Class
 
     ''' <summary>The DataGridView the grid hosts; it asks the grid before acting on a double click.</summary>
