@@ -147,7 +147,9 @@ Friend Class frmCalibration
     Private Sub btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlCalibBottom.TextChanged
         mStep += 1
         ' Each point averages only its own samples, so the button waits for a full new window.
-        mMedie.ForEach(Sub(m) m.Reset())
+        SyncLock mMedie
+            mMedie.ForEach(Sub(m) m.Reset())
+        End SyncLock
         updateUI()
         If mStep > mCalibrazione.CalibRow.Punti - 1 Then
             Me.calcolaCalibrazione()
