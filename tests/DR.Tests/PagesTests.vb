@@ -246,4 +246,48 @@ Public Class PagesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CanaliMaiCalibratiSiEsportanoESiReimportano()
+        Dim f As frmMain = ApriEsempio()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N") & ".calib")
+        ' Nella finestra di scelta del file si scrive il nome e si conferma.
+        Dim scegli As Action(Of Form) = Sub(d)
+                                            d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                            CType(d.AcceptButton, Button).PerformClick()
+                                        End Sub
+        Try
+            Dim p As ctlCanaliCalibrati = Pagina(Of ctlCanaliCalibrati)(f, "msVisualizzaCanaliCalibrati")
+            Dim vista = Trova(Of Control)(p, "grd").Controls.OfType(Of DataGridView)().First(Function(d) d.ColumnHeadersVisible)
+            ' Solo i canali analogici, ognuno ancora senza data di calibrazione.
+            Assert.Equal({"Temperatura", "Livello"}, vista.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).FormattedValue)))
+            Assert.All(vista.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("", r.Cells(6).FormattedValue))
+
+            vista.Rows(0).Cells(1).Value = True
+            Ui.Modal(scegli)
+            Trova(Of Button)(p, "btnCalibExport").PerformClick()
+            Dim t As Calib.Tag = Calib.FileTags.Restore(file).GetTagFromName("Temperatura")
+            Assert.Equal(1.0, t.M)
+
+            Dim temp = modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Temperatura")
+            temp.CalibM = 2.5
+            temp.CalibQ = -1.0
+            Ui.Modal(Sub(d)
+                         scegli(d)
+                         Ui.Modal(Sub(i)
+                                      Dim grd As Object = Trova(Of Control)(i, "grd")
+                                      grd.SetData(1, 1, "Temperatura")
+                                      Trova(Of Button)(i, "btnOK").PerformClick()
+                                  End Sub)
+                     End Sub)
+            Trova(Of Button)(p, "btnCalibImport").PerformClick()
+            Assert.Equal(1.0, temp.CalibM)
+            Assert.Equal(0.0, temp.CalibQ)
+            Assert.Equal(t.Data, temp.DataCalibrazione)
+            Assert.NotEqual("", vista.Rows(0).Cells(6).FormattedValue)
+        Finally
+            f.Modificato = False
+            f.Close()
+        End Try
+    End Sub
+
 End Class
