@@ -130,14 +130,20 @@ Public Class PagesTests
         End Try
     End Sub
 
+    ''' <summary>La pagina dei canali con Temperatura scelta, che Modifica apre nel suo editor.</summary>
+    Private Shared Function CanaliSuTemperatura(ByVal f As frmMain) As ctlCanali
+        Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
+        Dim grd = Trova(Of DataGridView)(c, "grd")
+        Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
+        grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+        Return c
+    End Function
+
     <Fact>
     Public Sub UnCanaleDelProgettoSiModificaERestaSulSuoRegistro()
         Dim f As frmMain = ApriEsempio()
         Try
-            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
-            Dim grd = Trova(Of DataGridView)(c, "grd")
-            Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
-            grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+            Dim c As ctlCanali = CanaliSuTemperatura(f)
             Ui.Modal(Sub(e)
                          Dim ok = Trova(Of Button)(e, "btnOK")
                          If Ui.Pump(Function() ok.Enabled) Then ok.PerformClick() Else e.Close()
@@ -156,10 +162,7 @@ Public Class PagesTests
     Public Sub IlTastierinoScriveLaSogliaNelCanale()
         Dim f As frmMain = ApriEsempio()
         Try
-            Dim c As ctlCanali = Pagina(Of ctlCanali)(f, "msVisualizzaCanali")
-            Dim grd = Trova(Of DataGridView)(c, "grd")
-            Dim riga = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(CType(r.DataBoundItem, DataRowView).Row, DataRec.DataRecDS.ChannelsRow).Name = "Temperatura")
-            grd.CurrentCell = riga.Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+            Dim c As ctlCanali = CanaliSuTemperatura(f)
             ' Il pulsante a discesa della soglia Alto apre il tastierino; C, 6, 5, OK.
             Dim campo As Object = Nothing, errore As Exception = Nothing
             Ui.Modal(Sub(e)
