@@ -31,18 +31,6 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub IlRapportoDaDataApplicazioneVersioneSistemaEdEccezione()
-        Dim f = NuovoRapporto("rapporto-testo")
-        Dim t = f.txtError.Text
-        Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, t)
-        Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Data Recorder" & vbNewLine, t)
-        Assert.Contains(vbTab & "1.39" & vbNewLine, t)
-        Assert.Contains("O.S.:         " & vbTab & Environment.OSVersion.VersionString, t)
-        Assert.Contains("System.InvalidOperationException: rapporto-testo" & vbLf & "  at DR.Tests.ReportTests.NuovoRapporto", t.Replace(vbCrLf, vbLf))
-        f.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub UnEccezioneSulThreadDellInterfacciaMostraIlRapporto()
         Programma()
         Dim app As New EVLETIX.My.MyApp()
@@ -67,6 +55,11 @@ Public Class ReportTests
         Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
         app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
         Assert.Contains("System.ApplicationException: sul-thread-ui", mostrato)
+        ' The report gives date, application, version and system.
+        Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, mostrato)
+        Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Data Recorder" & vbNewLine, mostrato)
+        Assert.Contains(vbTab & "1.39" & vbNewLine, mostrato)
+        Assert.Contains("O.S.:         " & vbTab & Environment.OSVersion.VersionString, mostrato)
     End Sub
 
     <Fact>

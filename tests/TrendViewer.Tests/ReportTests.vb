@@ -18,18 +18,6 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub TheReportGivesDateApplicationVersionOsAndException()
-        Dim f = NewReport("report-text")
-        Dim t = f.txtError.Text
-        Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, t)
-        Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Trend Viewer" & vbCrLf, t)
-        Assert.Contains(vbTab & "1.39" & vbCrLf, t)
-        Assert.Contains("O.S.:         " & vbTab & Environment.OSVersion.VersionString, t)
-        Assert.Contains("System.InvalidOperationException: report-text" & vbLf & "  at TrendViewer.Tests.ReportTests.NewReport", t.Replace(vbCrLf, vbLf))
-        f.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub AnExceptionOnTheUIThreadShowsTheReport()
         TV.Main()
         Dim app As New EVLETIX.My.MyApp()
@@ -54,6 +42,11 @@ Public Class ReportTests
         Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
         app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
         Assert.Contains("System.ApplicationException: on-ui-thread", shown)
+        ' The report gives date, application, version and system.
+        Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, shown)
+        Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Trend Viewer" & vbCrLf, shown)
+        Assert.Contains(vbTab & "1.39" & vbCrLf, shown)
+        Assert.Contains("O.S.:         " & vbTab & Environment.OSVersion.VersionString, shown)
     End Sub
 
     <Fact>
