@@ -35,9 +35,7 @@ Public Class AvvioTests
         Assert.True(f.msVisualizza.Visible)
         Assert.True(f.dwForm.IsOpen)
 
-        ' Chiusa senza la domanda di salvataggio, che in una prova resterebbe aperta.
-        f.Modificato = False
-        f.Close()
+        ChiudiFinestraPrincipale(f)
         Assert.True(IO.File.Exists(modMainDR.FileImpostazioni))
     End Sub
 
@@ -49,8 +47,7 @@ Public Class AvvioTests
         f.Show()
         Application.DoEvents()
         f.msStrumentiAvviaRidotto.PerformClick()
-        f.Modificato = False
-        f.Close()
+        ChiudiFinestraPrincipale(f)
 
         ' L'avvio successivo legge la spunta salvata in DR.ini.
         modMainDR.Init()
@@ -64,8 +61,7 @@ Public Class AvvioTests
             ' Le prove che seguono leggono lo stesso DR.ini: vi torna la finestra normale, senza spunta.
             f.msStrumentiAvviaRidotto.Checked = False
             f.WindowState = FormWindowState.Normal
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 

@@ -68,9 +68,7 @@ Public Class OpcUaTests
             End Try
             Assert.Equal(StatoEnum.Disconnesso, modMainDR.Progetto.Stato)
             Assert.False(CBool(Valore(nm, "Connected").Value))
-            ' Chiusa senza la domanda di salvataggio, che in una prova resterebbe aperta.
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Using
     End Sub
 

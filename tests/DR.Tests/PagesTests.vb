@@ -67,8 +67,7 @@ Public Class PagesTests
             Assert.Equal(Modbus.Protocollo.ModbusRTU, dr.Protocollo)
             Assert.Equal(60, dr.TempoSalvataggio)
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -125,8 +124,7 @@ Public Class PagesTests
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
             Assert.Equal(9, dr.Tabelle.Channels.Count)
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -153,8 +151,7 @@ Public Class PagesTests
             Assert.Equal(CShort(-1), t.Bit)
             Assert.Equal(0S, t.Address)
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -189,8 +186,7 @@ Public Class PagesTests
             Assert.Equal(65.0, campo)
             Assert.Equal(65.0, modMainDR.Progetto.DR.Tabelle.Channels.FindChannelByName("Temperatura").High)
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -218,8 +214,7 @@ Public Class PagesTests
             Dim lv = Trova(Of ListView)(p, "lvCanaliNonSelezionati")
             Assert.Contains(lv.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Ebollizione")
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -269,8 +264,7 @@ Public Class PagesTests
             Assert.Single(dr.Tabelle.Pages(1).GetChannelPageRows())
             Assert.Single(dr.Tabelle.UdM.Rows.Cast(Of DataRow)(), Function(r) "bar".Equals(r("Name")) AndAlso "Bar unit".Equals(r("Description")))
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 
@@ -313,8 +307,7 @@ Public Class PagesTests
             Assert.Equal(t.Data, temp.DataCalibrazione)
             Assert.NotEqual("", vista.Rows(0).Cells(6).FormattedValue)
         Finally
-            f.Modificato = False
-            f.Close()
+            ChiudiFinestraPrincipale(f)
         End Try
     End Sub
 

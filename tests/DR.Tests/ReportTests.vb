@@ -7,10 +7,11 @@ Imports Xunit
 ''' col progetto), la guida, le informazioni sul programma e lo splash all'avvio.
 ''' </summary>
 Public Class ReportTests
+    Implements IDisposable
 
     Private Shared ReadOnly Cartella As String = Path.Combine(Path.GetTempPath(), "DR.Tests", "report" & Process.GetCurrentProcess().Id)
 
-    ''' <summary>Il programma avviato (Init e la finestra principale), una volta per esecuzione.</summary>
+    ''' <summary>Il programma avviato (Init e la finestra principale), chiuso dopo ogni prova.</summary>
     Private Shared Function Programma() As frmMain
         If modMainDR.FormMain Is Nothing OrElse modMainDR.FormMain.IsDisposed OrElse Not modMainDR.FormMain.Visible Then
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Cartella, "config"))
@@ -20,6 +21,10 @@ Public Class ReportTests
         End If
         Return modMainDR.FormMain
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If modMainDR.FormMain IsNot Nothing AndAlso modMainDR.FormMain.Visible Then ChiudiFinestraPrincipale(modMainDR.FormMain)
+    End Sub
 
     Private Shared Function NuovoRapporto(msg As String) As Finestre.frmInviaException
         Programma()
