@@ -38,29 +38,10 @@ Public Class ReportTests
     <Fact>
     Public Sub UnEccezioneSulThreadDellInterfacciaMostraIlRapporto()
         Programma()
-        Dim app As New EVLETIX.My.MyApp()
-        Dim mostrato As String = Nothing
-        Ui.Modal(Sub(d)
-                   mostrato = CType(d, Finestre.frmInviaException).txtError.Text
-                   d.Close()
-               End Sub)
-        ' Una finestra il cui primo disegno fallisce: il ciclo dei messaggi passa l'eccezione al programma.
-        Using host As New Form With {.ShowInTaskbar = False}
-            Dim fallito As Boolean
-            AddHandler host.Paint, Sub()
-                                       If fallito Then Return
-                                       fallito = True
-                                       Throw New ApplicationException("sul-thread-ui")
-                                   End Sub
-            host.Show()
-            host.Invalidate()
-            Assert.True(Ui.Pump(Function() mostrato IsNot Nothing))
-        End Using
-        ' Altrimenti il gestore aggiunto da My.MyApp resterebbe per il resto dell'esecuzione.
-        Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
-        app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
+        Dim mostrato = Ui.ReportOfAUiThreadException(New EVLETIX.My.MyApp(), "sul-thread-ui")
+        Assert.NotNull(mostrato)
         Assert.Contains("System.ApplicationException: sul-thread-ui", mostrato)
-        ' The report gives date, application, version and system.
+        ' Il rapporto dà data, applicazione, versione e sistema.
         Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, mostrato)
         Assert.Contains(Dratefen.Testi.TestiCommon.Applicazione & ": " & vbTab & "Z-NET4 Data Recorder" & vbNewLine, mostrato)
         Assert.Contains(vbTab & "1.39" & vbNewLine, mostrato)

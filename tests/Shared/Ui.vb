@@ -32,6 +32,33 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Raises an exception on the UI thread (a window whose first paint fails, so the message loop hands it
+    ''' to the program's My.MyApp given) and returns the text of the report the program shows (Nothing if
+    ''' none showed). The handler MyApp added is removed after, or it would stay for the rest of the run.
+    ''' </summary>
+    Public Function ReportOfAUiThreadException(app As ApplicationServices.WindowsFormsApplicationBase, message As String) As String
+        Dim shown As String = Nothing
+        Modal(Sub(d)
+                  shown = d.Controls.Find("txtError", True)(0).Text
+                  d.Close()
+              End Sub)
+        Using host As New Form With {.ShowInTaskbar = False}
+            Dim failed As Boolean
+            AddHandler host.Paint, Sub()
+                                       If failed Then Return
+                                       failed = True
+                                       Throw New ApplicationException(message)
+                                   End Sub
+            host.Show()
+            host.Invalidate()
+            Pump(Function() shown IsNot Nothing)
+        End Using
+        Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
+        app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
+        Return shown
+    End Function
+
+    ''' <summary>
     ''' Runs the action with a viewer on the PATH (in folder) that records what it is asked to open, and returns
     ''' that file.
     ''' </summary>

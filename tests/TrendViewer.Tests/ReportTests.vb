@@ -20,27 +20,8 @@ Public Class ReportTests
     <Fact>
     Public Sub AnExceptionOnTheUIThreadShowsTheReport()
         TV.Main()
-        Dim app As New EVLETIX.My.MyApp()
-        Dim shown As String = Nothing
-        Ui.Modal(Sub(d)
-                  shown = CType(d, EVLETIX.Finestre.frmInviaException).txtError.Text
-                  d.Close()
-              End Sub)
-        ' A window whose first paint fails: the message loop hands the exception to the program.
-        Using host As New Form With {.ShowInTaskbar = False}
-            Dim failed As Boolean
-            AddHandler host.Paint, Sub()
-                                       If failed Then Return
-                                       failed = True
-                                       Throw New ApplicationException("on-ui-thread")
-                                   End Sub
-            host.Show()
-            host.Invalidate()
-            Assert.True(Ui.Pump(Function() shown IsNot Nothing))
-        End Using
-        ' The handler My.MyApp added stays for the rest of the run otherwise.
-        Dim h = [Delegate].CreateDelegate(GetType(ApplicationServices.UnhandledExceptionEventHandler), app, "MyApp_UnhandledException")
-        app.GetType().GetEvent("UnhandledException").RemoveEventHandler(app, h)
+        Dim shown = Ui.ReportOfAUiThreadException(New EVLETIX.My.MyApp(), "on-ui-thread")
+        Assert.NotNull(shown)
         Assert.Contains("System.ApplicationException: on-ui-thread", shown)
         ' The report gives date, application, version and system.
         Assert.Contains(Dratefen.Testi.TestiCommon.DataOra & ": " & vbTab & Now.ToLongDateString, shown)
