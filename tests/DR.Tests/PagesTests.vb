@@ -272,8 +272,13 @@ Public Class PagesTests
     Public Sub CanaliMaiCalibratiSiEsportanoESiReimportano()
         Dim f As frmMain = ApriEsempio()
         Dim file As String = Path.Combine(Path.GetTempPath(), "DR.Tests", System.Guid.NewGuid.ToString("N") & ".calib")
-        ' Nella finestra di scelta del file si scrive il nome e si conferma.
+        ' Nella finestra di scelta del file si scrive il nome e si conferma. La finestra parte dall'ultima cartella
+        ' usata su questa macchina, che può non esserci più (Mono allora rifiuta il nome): prima si va nella
+        ' cartella personale, dal pulsante sul lato.
         Dim scegli As Action(Of Form) = Sub(d)
+                                            Dim tutti As Func(Of Control, IEnumerable(Of Control)) = Nothing
+                                            tutti = Function(c) c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(tutti(x)))
+                                            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tutti(d).First(Function(x) x.Text = "Personal"), {EventArgs.Empty})
                                             d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                                             CType(d.AcceptButton, Button).PerformClick()
                                         End Sub
