@@ -294,6 +294,7 @@ Public Class ServerOPC
                         mOnRemoveDynamicItem.Invoke(tmp)
                     End If
                 Catch ex As Exception
+                    mLogger.WriteError("Could not remove dynamic item: " & ex.Message)
                 End Try
             End If
         End Sub

@@ -422,8 +422,11 @@ Public Class ServerOPC
     Private Sub ItemRemovedCallback(ByVal itemHandle As Int32, ByVal pathName As String, ByVal itemName As String)
         Dim Msg As String = Risorse.Testi.OPC_Removed_Item
 
-        If mOPCItemsHandle.ContainsKey(itemHandle) Then
-            Dim item As IVariable = mOPCItemsHandle(itemHandle)
+        Dim item As IVariable = Nothing
+        SyncLock mOPCItemsHandle
+            mOPCItemsHandle.TryGetValue(itemHandle, item)
+        End SyncLock
+        If item IsNot Nothing Then
 
             ' Suspended again so no updates are pushed for an item no client uses. The tag stays
             ' registered and in both dictionaries.
