@@ -512,7 +512,7 @@ Friend Class frmConfigServer
             If String.IsNullOrEmpty(lblReservedUrl.Text) Then
                 ok = True
             Else
-                ok = Not lblReservedUrl.Text.StartsWith("http://+:" & txtHttpPort.Value.ToString)
+                ok = Not lblReservedUrl.Text.StartsWith("http://+:" & txtHttpPort.Value.ToString & "/")
             End If
         Else
             ' With HTTP disabled, any reservation still present is flagged.
