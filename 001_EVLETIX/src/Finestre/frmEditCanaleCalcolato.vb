@@ -211,11 +211,11 @@ Public Class frmEditCanaleCalcolato
         End With
 
         If mNuovo Then
-            ' Cleared before adding so a second OK on the same form updates the row instead of
-            ' adding it again.
-            mNuovo = False
-            Me.mDS.Channels.AddChannelsRow(Me.mRow)
+            ' Cleared only once the row is added and registered, so a second OK on the same form
+            ' updates the row instead of adding it again.
+            If Me.mRow.RowState = System.Data.DataRowState.Detached Then Me.mDS.Channels.AddChannelsRow(Me.mRow)
             Progetto.AddChannel(Me.mRow)
+            mNuovo = False
         End If
     End Sub
 
