@@ -94,9 +94,9 @@ Public Class frmSceltaVarDR_IO
     Public ReadOnly Property IndiceVariabile() As Integer
         Get
             If Me.grd.SelectedRows.Count > 0 Then
-                ' The selected grid row number is used as the row number in SceltaVar, so the grid
-                ' order must match the table order.
-                Dim drv As DS.DsVariabili.SceltaVarRow = Me.DsVar.SceltaVar.Item(Me.grd.SelectedRows(0))
+                ' The selected grid row is looked up in the list the grid is bound to, so any
+                ' sorting applied by the grid is taken into account.
+                Dim drv As DS.DsVariabili.SceltaVarRow = rigaSelezionata()
                 Return drv.Index
             End If
             Return -1
@@ -106,7 +106,7 @@ Public Class frmSceltaVarDR_IO
     Public ReadOnly Property Bit() As Integer
         Get
             If Me.grd.SelectedRows.Count > 0 Then
-                Dim drv As DS.DsVariabili.SceltaVarRow = Me.DsVar.SceltaVar.Item(Me.grd.SelectedRows(0))
+                Dim drv As DS.DsVariabili.SceltaVarRow = rigaSelezionata()
                 ' The Enabled column holds the bit-row flag, so an analog variable gives -1 here.
                 If drv.Enabled Then
                     Return mTWS.Moduli(Me.lbModuli.SelectedIndex).Bits().Item(drv.Index).Bit
@@ -119,12 +119,18 @@ Public Class frmSceltaVarDR_IO
     Public ReadOnly Property NomeVariabile() As String
         Get
             If Me.grd.SelectedRows.Count > 0 Then
-                Dim drv As DS.DsVariabili.SceltaVarRow = Me.DsVar.SceltaVar.Item(Me.grd.SelectedRows(0))
+                Dim drv As DS.DsVariabili.SceltaVarRow = rigaSelezionata()
                 Return drv.Nome
             End If
             Return String.Empty
         End Get
     End Property
+
+    Private Function rigaSelezionata() As DS.DsVariabili.SceltaVarRow
+        Dim cm As System.Windows.Forms.CurrencyManager = CType(Me.BindingContext(Me.grd.DataSource, Me.grd.DataMember), System.Windows.Forms.CurrencyManager)
+        Dim rv As System.Data.DataRowView = CType(cm.List(Me.grd.SelectedRows(0)), System.Data.DataRowView)
+        Return CType(rv.Row, DS.DsVariabili.SceltaVarRow)
+    End Function
 
 #Region " GRD SELECT ONE ROW "
     Private Sub grd_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grd.MouseUp
