@@ -42,13 +42,14 @@ Public Class FunzioniDB
     ''' The connection must already be open. The affected row count is discarded.
     ''' </summary>
     Public Shared Sub EseguiComando(ByVal c As SQLiteConnection, ByVal query As String)
-        Dim sqCmd As New SQLiteCommand
+        Using sqCmd As New SQLiteCommand
 
         With sqCmd
             .CommandText = query
             .Connection = c
             .ExecuteNonQuery()
         End With
+        End Using
     End Sub
 
     ''' <summary>
@@ -64,8 +65,9 @@ Public Class FunzioniDB
         Dim ds As New DataTable
 
         'creazione adattatore dati per esecuzione query
-        Dim da As SQLiteDataAdapter = New SQLiteDataAdapter(strQuery, conn)
-        da.Fill(ds)
+        Using da As SQLiteDataAdapter = New SQLiteDataAdapter(strQuery, conn)
+            da.Fill(ds)
+        End Using
         Return ds
     End Function
 
