@@ -74,7 +74,7 @@ Public Class NumericalDisplay2
 
     Private p As Point
     Private Sub DoppioClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim f As New frmEditProperties(mCanale)
+        Using f As New frmEditProperties(mCanale)
 
         ' Keeps the editor on screen: a 1920-wide screen, a 400-wide editor and X 1700 give X
         ' 1515.
@@ -87,6 +87,7 @@ Public Class NumericalDisplay2
             ' Raises TextChanged so listeners learn the channel was edited.
             Me.OnTextChanged(System.EventArgs.Empty)
         End If
+        End Using
     End Sub
 
     Private Sub NumericalDisplay_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
