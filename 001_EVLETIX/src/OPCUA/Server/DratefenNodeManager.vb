@@ -482,7 +482,7 @@ Namespace OPCUA.Server
         'Remove empty folders
         Dim elements As New List(Of BaseInstanceState)
         parent.GetChildren(Me.SystemContext, elements)
-        If elements.Count = 0 Then
+        If elements.Count = 0 AndAlso parent IsNot Me.mRoot Then
           ' Every ancestor in the chain was made by createFolder, so the cast holds.
           node = DirectCast(parent, BaseInstanceState)
         Else
@@ -611,6 +611,8 @@ Namespace OPCUA.Server
               If Not Me.PredefinedNodes.TryGetValue(nodeId, predefinedNode) Then
                 Return Nothing
               End If
+            Else
+              Return Nothing
             End If
           Else
             Return Nothing
