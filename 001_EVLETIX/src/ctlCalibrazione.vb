@@ -167,11 +167,11 @@ Public Class ctlCalibrazione
         If items.Count > 0 Then
             ' The last item cannot move down.
             If items(0).Index < lvCanaliSelezionati.Items.Count - 1 Then
-                items(0).Text = (items(0).Index + 1).ToString
-                CType(items(0).Tag, DataRecDS.ChannelCalibRow).Ordine = items(0).Index + 1
+                items(0).Text = (items(0).Index + 2).ToString
+                CType(items(0).Tag, DataRecDS.ChannelCalibRow).Ordine = items(0).Index + 2
                 Dim item As ListViewItem = lvCanaliSelezionati.Items(items(0).Index + 1)
-                item.Text = items(0).Index.ToString
-                CType(item.Tag, DataRecDS.ChannelCalibRow).Ordine = items(0).Index
+                item.Text = (items(0).Index + 1).ToString
+                CType(item.Tag, DataRecDS.ChannelCalibRow).Ordine = items(0).Index + 1
                 lvCanaliSelezionati.Sort()
             End If
         End If
@@ -226,6 +226,7 @@ Public Class ctlCalibrazione
     Private Sub btnDoCalibration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDoCalibration.Click
         Dim frm As New frmCalibration(mPrj, mCalibrazioneSelezionta)
         frm.ShowDialog(ParentForm)
+        frm.Dispose()
         ' Reload the list so that the new gain and offset values are shown.
         Call grd_SelChange(Nothing, Nothing)
     End Sub
