@@ -104,6 +104,7 @@ Public Class ctlReport
                 ' Oversized images are rejected, not scaled. For example, 200×201 is refused.
                 If bmp.Width > MAX_IMAGE_WIDTH OrElse bmp.Height > MAX_IMAGE_HEIGHT Then
                     MsgBox(Risorse.Testi.ctlReportImageTooBig, MsgBoxStyle.Information)
+                    bmp.Dispose()
                 Else
                     Me.pbLogo.Image = bmp
                     ctl2DR(e)
