@@ -6,7 +6,7 @@ Partial Class ctlStatoOPCUA
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
-            Me.pnl.Controls.RemoveAt(0)
+            If Me.pnl.Controls.Count > 0 Then Me.pnl.Controls.RemoveAt(0)
             If components IsNot Nothing Then
                 components.Dispose()
             End If
