@@ -37,8 +37,7 @@ Public Class ctlUdm
     Private WithEvents mUdMDataTable As DataRecDS.UdMDataTable
 
     Private Sub enableButtons()
-        ' Before the handle exists nothing is applied; the state is set on the next Init or
-        ' StateChanged.
+        ' Before the handle exists nothing is applied; Load sets the state once it exists.
         If Me.IsHandleCreated Then
             ' Name and Description are editable only with a project loaded and not recording.
             Dim ed As Boolean = (mPrj IsNot Nothing AndAlso Not mPrj.Recording)
@@ -58,6 +57,8 @@ Public Class ctlUdm
 #End Region
 
     Private Sub btnChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChiudi.Click
+        mPrj = Nothing
+        mUdMDataTable = Nothing
         MyBase.Dispose()
     End Sub
 
@@ -71,6 +72,7 @@ Public Class ctlUdm
             .Styles("Fixed").BackColor = modMainDR.GradientColor1
         End With
         setHeaderText()
+        enableButtons()
     End Sub
 
     Private Sub setHeaderText()
