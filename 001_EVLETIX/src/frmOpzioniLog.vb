@@ -89,7 +89,7 @@ Friend Class frmOpzioniLog
     End Sub
 
     Private Sub btnCartellaProgetti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCartellaProgetti.Click
-        Dim fVis As New FolderBrowserDialog
+        Using fVis As New FolderBrowserDialog
 
         With fVis
             .Description = grpCartella.Text
@@ -100,6 +100,7 @@ Friend Class frmOpzioniLog
                 lblCartellaProgetti.Text = .SelectedPath
             End If
         End With
+        End Using
     End Sub
 
 End Class
