@@ -439,7 +439,8 @@ Public Module modMainDR
             If container.Controls(i).Visible Then
                 container.Controls(i).Left = left
                 container.Controls(i).Top = top
-                If (i = totcontrVisibili - 1) Then
+                totcontrVisibili -= 1
+                If (totcontrVisibili = 0) Then
                     Exit For
                 Else
                     'questa parte esegue l'incremento sia degli elementi che lo spaziatore
