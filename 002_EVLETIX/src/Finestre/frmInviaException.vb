@@ -71,8 +71,8 @@ Public Class frmInviaException
     End Function
 
     Private Shared Function getDirectorySize(p As String) As Long
-        ' Only files directly in the folder are counted, not those in subfolders.
-        Dim strFiles As String() = System.IO.Directory.GetFiles(p, "*.*")
+        ' Files in the folder and in all its subfolders are counted, as the zip includes them.
+        Dim strFiles As String() = System.IO.Directory.GetFiles(p, "*.*", SearchOption.AllDirectories)
         Dim lngSize As Long
         For Each strItem As String In strFiles
             Dim finfo As New System.IO.FileInfo(strItem)
@@ -82,8 +82,9 @@ Public Class frmInviaException
     End Function
 
     Public Shared Sub GetFormInviaException(ByVal e As Exception)
-        Dim f As New frmInviaException(e)
-        f.ShowDialog()
+        Using f As New frmInviaException(e)
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub frm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -124,13 +125,14 @@ Public Class frmInviaException
             If File.Exists(tempfname) Then
                 File.Delete(tempfname)
             End If
-            Dim fs As New FileStream(tempfname, FileMode.Create)
+            Using fs As New FileStream(tempfname, FileMode.Create)
             Dim z As New C1ZipFile(fs, True)
             z.CompressionLevel = CompressionLevelEnum.BestCompression
             z.Entries.AddFolder(percorso, "*.*", True)
             z.Close()
             fs.Close()
             fs.Dispose()
+            End Using
             Return tempfname
         Catch
             ' On any failure the mail is still sent, just without the attachment.
@@ -178,7 +180,7 @@ Public Class frmInviaException
 
     Private Sub mMailer_SendCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs) Handles mMailer.SendCompleted
         Dim messaggio As String = String.Empty
-        If e.Cancelled Then
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
             messaggio = Dratefen.Testi.TestiCommon.EmailNonInviata
             If e.Error IsNot Nothing Then
                 messaggio &= vbNewLine & Marcom.Testi.TestiComuni.Errore & ": {0}".FormatWith(e.Error.Message)
