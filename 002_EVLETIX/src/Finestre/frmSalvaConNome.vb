@@ -61,7 +61,7 @@ Public Class frmSalvaConNome
     Dim exists As Boolean = False
     For i As Integer = 0 To files.Count - 1
       nome = System.IO.Path.GetFileNameWithoutExtension(files(i))
-      If nome = txtNomeProgetto.Text Then
+      If String.Equals(nome, txtNomeProgetto.Text, StringComparison.OrdinalIgnoreCase) Then
         exists = True
         Exit For
       End If
