@@ -289,7 +289,9 @@ Public Class ServerOPC
                     SuspendTagUpdates(.Handle, -1)
                     ' Dictionary.Add throws if the handle or ItemID is already present. In that
                     ' case the native tag has already been created.
-                    mOPCItemsHandle.Add(.Handle, item)
+                    SyncLock mOPCItemsHandle
+                        mOPCItemsHandle.Add(.Handle, item)
+                    End SyncLock
                     mOPCItemsID.Add(.ItemID, item)
                 Else
                     mLogger.WriteError("Add Var NOT OK: " & item.ItemID)
@@ -305,7 +307,9 @@ Public Class ServerOPC
         With item   ' IVariable
             ' Handle 0 means not registered, so removing twice does nothing.
             If .Handle > 0 Then
-                mOPCItemsHandle.Remove(.Handle)
+                SyncLock mOPCItemsHandle
+                    mOPCItemsHandle.Remove(.Handle)
+                End SyncLock
                 mOPCItemsID.Remove(.ItemID)
                 RemoveTag(.Handle)
                 ' Resetting Handle to 0 lets a later AddTag create the tag again and stops the
@@ -364,7 +368,9 @@ Public Class ServerOPC
         ' Cleared first so the library sees success unless the write is rejected below.
         deviceError = 0
 
-        Item = mOPCItemsHandle(itemHandle)
+        SyncLock mOPCItemsHandle
+            mOPCItemsHandle.TryGetValue(itemHandle, Item)
+        End SyncLock
 
         If Item IsNot Nothing Then
             Msg &= Item.ItemID & ">>: "
