@@ -188,11 +188,11 @@ Public Class ctlCalibrazione
                 Dim cc As ChannelCalibRow = CType(lItems(0).Tag, ChannelCalibRow)
                 ' Swaps order with the item below. Example: the selected item at index 1 (Ordine
                 ' 2) becomes 3, and the one at index 2 becomes 2.
-                lItems(0).Text = (lItems(0).Index + 1).ToString
-                cc.Ordine = lItems(0).Index + 1
+                lItems(0).Text = (lItems(0).Index + 2).ToString
+                cc.Ordine = lItems(0).Index + 2
                 Dim ii As ListViewItem = Me.lvCanaliSelezionati.Items(lItems(0).Index + 1)
-                ii.Text = lItems(0).Index.ToString
-                CType(ii.Tag, ChannelCalibRow).Ordine = lItems(0).Index
+                ii.Text = (lItems(0).Index + 1).ToString
+                CType(ii.Tag, ChannelCalibRow).Ordine = lItems(0).Index + 1
                 Me.lvCanaliSelezionati.Sort()
             End If
         End If
@@ -248,6 +248,7 @@ Public Class ctlCalibrazione
         Dim l As New frmCalibration(mPrj, mCalibrazioneSelezionta)
 
         l.ShowDialog(Me.ParentForm)
+        l.Dispose()
         ' Reloads the lists so the M and Q values written by the dialog are shown.
         grd_SelChange(Nothing, Nothing)
     End Sub
