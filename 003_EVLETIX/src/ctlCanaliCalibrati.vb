@@ -76,6 +76,7 @@ Public Class ctlCanaliCalibrati
     End Sub
     Private Sub btnChiudi_Click(sender As Object, e As EventArgs) Handles btnChiudi.Click
         ' Closing disposes the control itself, so it can't be shown again afterwards.
+        mPrj = Nothing
         Me.Dispose()
     End Sub
     Private Sub ctl_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -263,7 +264,7 @@ Public Class ctlCanaliCalibrati
             Calib.ComparaTag.Default.OrdinaPer(Calib.ComparaTag.TipoComparazione.Nome)
             tf.Tags.Sort(Calib.ComparaTag.Default)
             Logger.WriteInfo("Letto file calibrazione: " & importDlg.FileName)
-            Dim importCalib As New frmImportCalib(mCanali, tf)
+            Using importCalib As New frmImportCalib(mCanali, tf)
             If (importCalib.ShowDialog = DialogResult.OK) Then
                 ' Unbinding first makes the grid reread mCanali after the dialog changed it.
                 grd.SetDataBinding(Nothing, String.Empty, True)
@@ -273,6 +274,7 @@ Public Class ctlCanaliCalibrati
                 CheckDuplicate()
 
             End If
+            End Using
         End If
     End Sub
 
