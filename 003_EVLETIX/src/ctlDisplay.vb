@@ -104,7 +104,7 @@ Public Class ctlDisplay
         i = 0
         For Each riga As ChannelPageRow In r
 
-            Dim p_Ok As Boolean = (modMainDR.ChannelIsDigital(riga.ChannelsRow) = p_Analogici)
+            Dim p_Ok As Boolean = (modMainDR.ChannelIsDigital(riga.ChannelsRow) <> p_Analogici)
 
             If p_Ok Then
 
