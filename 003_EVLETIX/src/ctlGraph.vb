@@ -378,7 +378,7 @@ Public Class ctlGraph
         For i As Integer = 0 To Math.Min(cpRow.Length, chartgroup.ChartData.SeriesList.Count) - 1
             ' A label is drawn only when the chart returns a coordinate for that point. The number
             ' i + 1 matches the display order.
-            If chartgroup.DataIndexToCoord(i, 599, x, y) Then
+            If chartgroup.ChartData.SeriesList(i).Display = SeriesDisplayEnum.Show AndAlso chartgroup.DataIndexToCoord(i, 599, x, y) Then
                 If g.ChartArea.Inverted Then
                     DrawVerticalLabel(e.Graphics, x, y, chartgroup.ChartData.SeriesList(i).LineStyle.Color, i + 1)
                 Else
@@ -411,7 +411,9 @@ Public Class ctlGraph
 
             Dim fnt As New Font(Me.Font, FontStyle.Bold)
 
-            g.DrawString(num.ToString, fnt, New SolidBrush(pen.Color), x - 15, y + 1)
+            Using tbr As New SolidBrush(pen.Color)
+                g.DrawString(num.ToString, fnt, tbr, x - 15, y + 1)
+            End Using
 
             fnt.Dispose()
             pen.Dispose()
@@ -444,7 +446,9 @@ Public Class ctlGraph
 
             Dim fnt As New Font(Me.Font, FontStyle.Bold)
 
-            g.DrawString(num.ToString, fnt, New SolidBrush(pen.Color), x + LARG \ 4 - 1, y + 5)
+            Using tbr As New SolidBrush(pen.Color)
+                g.DrawString(num.ToString, fnt, tbr, x + LARG \ 4 - 1, y + 5)
+            End Using
 
             fnt.Dispose()
             pen.Dispose()
