@@ -89,6 +89,8 @@ Public Class ctlUdm
 
         setHeaderText()
 
+        enableButtons()
+
     End Sub
 
     Private Sub setHeaderText()
