@@ -153,6 +153,8 @@ Partial Public Class frmMain
                     Exit Sub
                 Case MsgBoxResult.Yes
                     fileSalva()
+                Case MsgBoxResult.No
+                    Modificato = False
             End Select
         End If
 
@@ -161,8 +163,9 @@ Partial Public Class frmMain
         Try
             apriProgetto(f)
         Catch ex As Exception
+            Logger.WriteError(ex.Message)
         Finally
-            Modificato = False
+            If mPrj Is Nothing Then Modificato = False
         End Try
     End Sub
 #End Region
@@ -423,7 +426,7 @@ Partial Public Class frmMain
 
         conn = ServerOPC.ClientConnections
 
-        If conn > 0 Then
+        If conn > 0 AndAlso mTimerChiusura Is Nothing Then
             mTimerChiusura = New Timer
             mTimerChiusura.Interval = IntervalTimerChiusura
             Chiusura = True
@@ -431,6 +434,7 @@ Partial Public Class frmMain
             ServerOPC.Server.Stop()
             e.Cancel = True
             mTimerChiusura.Start()
+            Exit Sub
         End If
 
 
@@ -441,6 +445,8 @@ Partial Public Class frmMain
                     Exit Sub
                 Case MsgBoxResult.Yes
                     fileSalva()
+                Case MsgBoxResult.No
+                    Modificato = False
             End Select
         End If
 
