@@ -96,7 +96,7 @@ Public Class AlarmControl
             ' effectively no lower limit.
             Dim st As String = DbStrDate(DateStart.MinDate.Date)
             If cbDataStart.Checked Then
-                st = DbStrDate(DateStart.Value)
+                st = DbStrDate(DateStart.Value.Date)
             End If
             ' With the end box unchecked, MaxDate serves the same purpose for the upper limit.
             Dim en As String = DbStrDate(DateEnd.MaxDate.Date)
@@ -104,7 +104,7 @@ Public Class AlarmControl
                 ' One day is added so alarms logged during the chosen end day are still listed.
                 ' For example, an end of 10 March at midnight gives a bound of 11 March at
                 ' midnight.
-                en = DbStrDate(DateEnd.Value.AddHours(24))
+                en = DbStrDate(DateEnd.Value.Date.AddHours(24))
             End If
 
             ' The date bounds are put in as text from DbStrDate, while channel names go through
@@ -243,6 +243,7 @@ Public Class AlarmControl
         End If
         mReport = New C1.C1Report.C1Report
         Dim dlg As New PageSetupDialog()
+        Try
         dlg.PrinterSettings = mReportSettings.SettingsStampante
         dlg.PageSettings = mReportSettings.SettingsStampante.DefaultPageSettings
         dlg.PageSettings.Landscape = False
@@ -260,7 +261,10 @@ Public Class AlarmControl
             stErrore += TestiLoc.ErroreStringaQuery & vbCrLf
         End If
 
-        mReport.Dispose()
+        Finally
+            dlg.Dispose()
+            mReport.Dispose()
+        End Try
         Return stErrore
     End Function
 
