@@ -98,9 +98,10 @@ Public Class frmInviaException
     End Function
 
     Public Shared Sub GetFormInviaException(ByVal e As Exception)
-        Dim frm As New frmInviaException(e)
-        ' Modal: the caller waits until the dialog is closed.
-        frm.ShowDialog()
+        Using frm As New frmInviaException(e)
+            ' Modal: the caller waits until the dialog is closed.
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub frm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
@@ -143,15 +144,16 @@ Public Class frmInviaException
                 IO.File.Delete(zipFileFullPath)
             End If
 
-            Dim myStream As New FileStream(zipFileFullPath, FileMode.Create)
+            Using myStream As New FileStream(zipFileFullPath, FileMode.Create)
 
-            Dim zip As New C1.C1Zip.C1ZipFile(myStream, True)
+                Dim zip As New C1.C1Zip.C1ZipFile(myStream, True)
 
-            zip.CompressionLevel = C1.C1Zip.CompressionLevelEnum.BestCompression
-            zip.Entries.Add(projectFile)
-            zip.Close()
-            myStream.Close()
-            myStream.Dispose()
+                zip.CompressionLevel = C1.C1Zip.CompressionLevelEnum.BestCompression
+                zip.Entries.Add(projectFile)
+                zip.Close()
+                myStream.Close()
+                myStream.Dispose()
+            End Using
 
             Return zipFileFullPath
         Catch ex As Exception
@@ -198,7 +200,7 @@ Public Class frmInviaException
 
     Private Sub mMailer_SendCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles mMailer.SendCompleted
         Dim text As String = String.Empty
-        If e.Cancelled Then
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
             text = Dratefen.Testi.TestiCommon.EmailNonInviata
             If Not e.Error Is Nothing Then
                 text &= vbNewLine & Landador.Testi.TestiComuni.Errore & ": {0}".FormatWith(e.Error.Message)
