@@ -256,7 +256,7 @@ Public Class frmMain
     End Sub
 
     Private Sub apri(ByVal file As String)
-        ' The path is stored before opening, so it stays set even when opening fails below.
+        ' The path is stored before opening and cleared again if opening fails below.
         mFile = file
         'Mi collego all'MDB
         'Uso handled per tappare lo slittamento degli errori
@@ -292,6 +292,8 @@ Public Class frmMain
                 tc.File = Nothing
             Next
             AC.File = Nothing
+            mFile = Nothing
+            mDBopened = False
             WriteOnLogger(TestiLoc.MDBErrore, TipoLog.Errore)
             WriteOnLogger(ex.ToString, TipoLog.Dettagli)
             msStampaReport.Enabled = False
@@ -319,10 +321,10 @@ Public Class frmMain
 
     Private runningAggiorna As Boolean
     Private Sub aggiornaDati()
+        ' Application.DoEvents below can run a timer tick or a button click mid-update; this
+        ' flag makes those nested calls return at once.
+        If runningAggiorna Then Exit Sub 'control re-entrant
         Try
-            ' Application.DoEvents below can run a timer tick or a button click mid-update; this
-            ' flag makes those nested calls return at once.
-            If runningAggiorna Then Exit Sub 'control re-entrant
 
             runningAggiorna = True
 
@@ -384,8 +386,9 @@ Public Class frmMain
         Dim trend = getTrendControl()
         If Not trend Is Nothing Then
             ' The export dialog is bounded by the oldest and newest dates of the selected trend.
-            Dim frmEsporta = New frmEsportaDate(trend.MinDate, trend.MaxDate)
-            If frmEsporta.ShowDialog = DialogResult.OK Then trend.ExportToCSV(frmEsporta.SelezionaDate, frmEsporta.DataIniziale, frmEsporta.DataFinale)
+            Using frmEsporta = New frmEsportaDate(trend.MinDate, trend.MaxDate)
+                If frmEsporta.ShowDialog = DialogResult.OK Then trend.ExportToCSV(frmEsporta.SelezionaDate, frmEsporta.DataIniziale, frmEsporta.DataFinale)
+            End Using
         End If
     End Sub
 
