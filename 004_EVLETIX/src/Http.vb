@@ -239,6 +239,9 @@ Public Class Http
 
     Private Function getHttpStream(ByVal url As String) As Stream
         mRes = Nothing
+        SyncLock Me
+            mReading = False
+        End SyncLock
 
         mReq = WebRequest.Create(url)
         With mReq
@@ -257,7 +260,9 @@ Public Class Http
             ' that answer, giving for example "Protocol Error: 404 - Not Found".
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 mRes = CType(ex.Response, HttpWebResponse)
-                Throw New Exception("Protocol Error: " & mRes.StatusCode & " - " & mRes.StatusDescription)
+                Dim msg As String = "Protocol Error: " & mRes.StatusCode & " - " & mRes.StatusDescription
+                mRes.Close()
+                Throw New Exception(msg)
             ElseIf ex.Status = WebExceptionStatus.Timeout Then
                 Throw New Exception(TestiLoc.Timeout)
             ElseIf ex.Status = WebExceptionStatus.RequestCanceled Then
