@@ -71,7 +71,7 @@ Partial Public Class TrendControl
             If channelToDataTable.ContainsKey(name) Then
                 table_name = channelToDataTable(name)
             Else
-                Stop
+                table_name = String.Empty
             End If
             Dim c As New Channel
             With c
@@ -182,6 +182,7 @@ Partial Public Class TrendControl
     Public Sub ExportToCSV(selezionaDate As Boolean, ByVal dataIniziale As DateTime, ByVal dataFinale As DateTime)
 
         Dim conn As New SQLiteConnection(Funzioni.GetConnectionString(mFile))
+        Try
 
         Dim tables As New List(Of DataTable)
         Dim table As DataTable
@@ -262,6 +263,9 @@ Partial Public Class TrendControl
             modMain.Logger.WriteError(TestiLoc.CSVErrore)
             MsgBox(TestiLoc.CSVErrore, MsgBoxStyle.Critical)
         End If
+        Finally
+            conn.Dispose()
+        End Try
     End Sub
 
 #End Region
@@ -362,9 +366,7 @@ Partial Public Class TrendControl
         For Each s In canaliSelezionati
             penna = getPennaFromName(s)
             If (penna Is Nothing) Then
-                penna.Average = 0
-                penna.Min = 0
-                penna.Max = 0
+                Continue For
             Else
                 ' ValoriCalcolati returns max, average and min, in that order.
                 Dim valori As Double() = ValoriCalcolati(s, mDati)
