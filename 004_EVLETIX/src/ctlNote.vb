@@ -126,11 +126,18 @@ Public Class ctlNote
     Private Sub ctl_Load(sender As Object, e As EventArgs) Handles Me.Load
         setHeaderText()
     End Sub
-    Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
-        Dim f As New EVLETIX.frmNote(Me.mConn)
-        If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            loadNotes()
+    Private Sub ctl_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If Me.mConn IsNot Nothing Then
+            Me.mConn.Dispose()
+            Me.mConn = Nothing
         End If
+    End Sub
+    Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
+        Using f As New EVLETIX.frmNote(Me.mConn)
+            If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                loadNotes()
+            End If
+        End Using
     End Sub
 
     Private Sub btnAggiorna_Click(sender As Object, e As EventArgs) Handles btnAggiorna.Click
@@ -156,10 +163,11 @@ Public Class ctlNote
             ' Opens one edit dialog per selected row, starting from the bottom.
             For index As Integer = sel.BottomRow To sel.TopRow Step -1
                 Dim dr As dsDR.NotesRow = CType(CType(Me.grd.Rows(index).DataSource, DataRowView).Row, dsDR.NotesRow)
-                Dim f As New frmNote(Me.mConn, dr)
-                If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    loadNotes()
-                End If
+                Using f As New frmNote(Me.mConn, dr)
+                    If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        loadNotes()
+                    End If
+                End Using
 
             Next
         End If
@@ -174,10 +182,11 @@ Public Class ctlNote
             e.Cancel = True
             If g Is Me.grd Then
                 Dim dr As dsDR.NotesRow = CType(CType(Me.grd.Rows(ht.Row).DataSource, DataRowView).Row, dsDR.NotesRow)
-                Dim f As New EVLETIX.frmNote(Me.mConn, dr)
-                If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    loadNotes()
-                End If
+                Using f As New EVLETIX.frmNote(Me.mConn, dr)
+                    If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        loadNotes()
+                    End If
+                End Using
             End If
         End If
     End Sub
