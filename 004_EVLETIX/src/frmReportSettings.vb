@@ -87,6 +87,7 @@ Public Class frmReportSettings
 				' An image over 200 pixels in either dimension leaves the logo empty, which
 				' replaces any logo shown before.
 				If img.Width > 200 Or img.Height > 200 Then
+					img.Dispose()
 					img = Nothing
 					MsgBox(TestiLoc.LogoTroppoGrande.FormatWith(200, 200))
 				End If
@@ -113,10 +114,11 @@ Public Class frmReportSettings
 
 #Region "Metodi Setting della Stampante"
 	Private Sub btnPrinterSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrinterSettings.Click
-		Dim frmSett As frmStampante = New frmStampante(mSettings.SettingsStampante)
-		If frmSett.ShowDialog() = Windows.Forms.DialogResult.OK Then
-			ps.PrinterSettings = frmSett.Settings
-		End If
+		Using frmSett As frmStampante = New frmStampante(mSettings.SettingsStampante)
+			If frmSett.ShowDialog() = Windows.Forms.DialogResult.OK Then
+				ps.PrinterSettings = frmSett.Settings
+			End If
+		End Using
 	End Sub
 
 #End Region
