@@ -180,6 +180,7 @@ Public Class ctlCalibrazione
 
     Private Sub btnChiudi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChiudi.Click
         ' Disposing the panel removes it from its parent.
+        mPrj = Nothing
         Call MyBase.Dispose()
     End Sub
 

@@ -97,6 +97,7 @@ Public Class ctlCanali
     End Sub
 
     Private Sub btnChiudi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnChiudi.Click
+        mPrj = Nothing
         Me.Dispose()
     End Sub
 

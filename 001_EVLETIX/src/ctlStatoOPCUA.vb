@@ -30,6 +30,7 @@ Public Class ctlStatoOPCUA
     Private Sub btnChiudi_Click(sender As System.Object, e As System.EventArgs) Handles btnChiudi.Click
         ' Disposing detaches the server control from pnl first, so it is not disposed along with
         ' this panel.
+        mPrj = Nothing
         Me.Dispose()
     End Sub
 

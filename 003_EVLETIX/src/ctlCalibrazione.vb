@@ -201,6 +201,7 @@ Public Class ctlCalibrazione
     End Sub
 
     Private Sub btnChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChiudi.Click
+        mPrj = Nothing
         Me.Dispose()
     End Sub
 

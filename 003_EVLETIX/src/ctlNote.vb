@@ -67,6 +67,7 @@ Public Class ctlNote
     End Sub
 
     Private Sub btnChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChiudi.Click
+        mPrj = Nothing
         Me.Dispose()
     End Sub
 

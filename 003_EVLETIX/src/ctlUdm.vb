@@ -69,6 +69,8 @@ Public Class ctlUdm
 
     Private Sub btnChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChiudi.Click
 
+        mPrj = Nothing
+        mUdMDataTable = Nothing
         MyBase.Dispose()
 
     End Sub
