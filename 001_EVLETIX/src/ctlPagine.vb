@@ -185,11 +185,11 @@ Public Class ctlPagine
         If selectedItems.Count > 0 Then
             ' The last item cannot move down; the swap mirrors btnSU_Click.
             If selectedItems(0).Index < Me.lvCanaliSelezionati.Items.Count - 1 Then
-                selectedItems(0).Text = (selectedItems(0).Index + 1).ToString
-                CType(selectedItems(0).Tag, DataRecDS.ChannelPageRow).Ordine = selectedItems(0).Index + 1
+                selectedItems(0).Text = (selectedItems(0).Index + 2).ToString
+                CType(selectedItems(0).Tag, DataRecDS.ChannelPageRow).Ordine = selectedItems(0).Index + 2
                 lv = Me.lvCanaliSelezionati.Items(selectedItems(0).Index + 1)
-                lv.Text = selectedItems(0).Index.ToString
-                CType(lv.Tag, DataRecDS.ChannelPageRow).Ordine = selectedItems(0).Index
+                lv.Text = (selectedItems(0).Index + 1).ToString
+                CType(lv.Tag, DataRecDS.ChannelPageRow).Ordine = selectedItems(0).Index + 1
                 Me.lvCanaliSelezionati.Sort()
             End If
         End If
