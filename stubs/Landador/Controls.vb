@@ -192,11 +192,26 @@ Namespace Landador.Controlli
         Lines
     End Enum
 
-    ''' <summary>A ListView whose column headers are drawn on HeaderBackColor (when OwnerDraw is on).</summary>
+    ''' <summary>
+    ''' A ListView whose column headers are drawn on HeaderBackColor (when OwnerDraw is on), and whose
+    ''' items sort by the number they show first (the order the code renumbers, then calls Sort for).
+    ''' </summary>
     Public Class ListViewEx
         Inherits ListView
 
         Private mHeaderBackColor As Color = SystemColors.Control
+
+        Public Sub New()
+            ListViewItemSorter = New NumberOrder()
+        End Sub
+
+        Private Class NumberOrder
+            Implements IComparer
+
+            Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+                Return Val(CType(x, ListViewItem).Text).CompareTo(Val(CType(y, ListViewItem).Text))
+            End Function
+        End Class
 
         Public Property HeaderBackColor As Color
             Get
