@@ -84,7 +84,9 @@ Public Class PagesTests
                          Trova(Of ListBox)(s, "lbModuli").SelectedIndex = 1
                          Dim grd = Trova(Of Control)(s, "grd")
                          Dim righe = grd.Controls.OfType(Of DataGridView)().Single()
-                         righe.CurrentCell = righe.Rows(1).Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
+                         ' Ordinata per nome, Portata passa al terzo posto (dove la tabella ha Stato).
+                         righe.Sort(righe.Columns("Nome"), System.ComponentModel.ListSortDirection.Ascending)
+                         righe.CurrentCell = righe.Rows(2).Cells.Cast(Of DataGridViewCell)().First(Function(x) x.Visible)
                          GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {New KeyEventArgs(Keys.Down)})
                          Trova(Of Button)(s, "btnOK").PerformClick()
                          Ui.Modal(Sub(e)
@@ -123,6 +125,42 @@ Public Class PagesTests
             Menu(f, "msFileSalva").PerformClick()
             Dim dr As DataRec.DataRecorder = DataRec.DataRecorder.Restore(modMainDR.Progetto.DR.File)
             Assert.Equal(9, dr.Tabelle.Channels.Count)
+        Finally
+            ChiudiFinestraPrincipale(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IlDisplayMostraICanaliDellaPagina()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim d As ctlDisplay = Pagina(Of ctlDisplay)(f, "msVisualizzaDisplay")
+            Dim riquadri = Trova(Of Control)(d, "dispContainer").Controls.OfType(Of NumericalDisplay)()
+            Assert.Equal({"Temperatura", "Livello"}, riquadri.Select(Function(n) n.Canale.ChannelRow.Name))
+        Finally
+            ChiudiFinestraPrincipale(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnGruppoDiCalibrazioneRiordinaISuoiCanali()
+        Dim f As frmMain = ApriEsempio()
+        Try
+            Dim c As ctlCalibrazione = Pagina(Of ctlCalibrazione)(f, "msVisualizzaCalibrazione")
+            Trova(Of Button)(c, "btnAdd").PerformClick()
+            Trova(Of C1.Win.C1FlexGrid.C1FlexGrid)(c, "grd").Select(1, 1)
+            Dim fuori = Trova(Of ListView)(c, "lvCanaliNonSelezionati")
+            For Each i As ListViewItem In fuori.Items
+                i.Selected = True
+            Next
+            Trova(Of Button)(c, "btnSX").PerformClick()
+            Dim dentro = Trova(Of ListView)(c, "lvCanaliSelezionati")
+            Dim righe = Function() dentro.Items.Cast(Of ListViewItem)().Select(Function(i) CType(i.Tag, DataRec.DataRecDS.ChannelCalibRow)).ToArray()
+            Dim prima = righe().Select(Function(r) r.ChannelsRow.Name).ToArray()
+            dentro.Items(0).Selected = True
+            Trova(Of Button)(c, "btnGiu").PerformClick()
+            Assert.Equal(prima.Reverse(), righe().Select(Function(r) r.ChannelsRow.Name))
+            Assert.Equal({1, 2}, righe().Select(Function(r) r.Ordine))
         Finally
             ChiudiFinestraPrincipale(f)
         End Try

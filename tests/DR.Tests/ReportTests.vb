@@ -82,6 +82,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub UnInvioNonRiuscitoLoDice()
+        SmtpSink.Refusing("mail.support.example",
+                          Sub()
+                              Dim f = NuovoRapporto("rapporto-non-inviato")
+                              f.Show()
+                              Dim esito As String = Nothing
+                              Ui.Modal(Sub(d)
+                                         esito = Ui.Texts(d)
+                                         d.Close()
+                                     End Sub)
+                              f.btnSend.PerformClick()
+                              Assert.True(Ui.Pump(Function() esito IsNot Nothing))
+                              Assert.Contains(Dratefen.Testi.TestiCommon.EmailNonInviata, esito)
+                              f.Close()
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub InviaColProgettoAllegaLaCartellaCompressaEPoiLaCancella()
         Dim fm = Programma()
         Dim file = ProgettoTests.CopiaEsempio()

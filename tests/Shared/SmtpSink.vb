@@ -110,6 +110,19 @@ Public Class SmtpSink
         Loop
     End Sub
 
+    ''' <summary>Runs the action with the server's name pointed at a loopback port where nothing listens.</summary>
+    Public Shared Sub Refusing(server As String, action As Action)
+        Dim closed As New TcpListener(IPAddress.Loopback, 0)
+        closed.Start()
+        Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", server & "=127.0.0.1:" & CType(closed.LocalEndpoint, IPEndPoint).Port)
+        closed.Stop()
+        Try
+            action()
+        Finally
+            Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", Nothing)
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         mListener.Stop()
         Environment.SetEnvironmentVariable("LANDADOR_MAIL_HOSTS", Nothing)

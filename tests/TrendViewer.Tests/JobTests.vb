@@ -132,6 +132,19 @@ Public Class JobTests
         ac.btnAggiornaLista.PerformClick()
         Dim t = CType(ac.FlexGrid.DataSource, DataTable)
         Assert.Equal({"HI", "OK"}, t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Event"))).ToArray)
+
+        ' The pickers show the day only, while their value carries a time (the current one at first):
+        ' a day's bounds take all of it, and no more.
+        ac.cbDataStart.Checked = True
+        ac.cbDataEnd.Checked = True
+        ac.DateStart.Value = TV.T0.AddHours(4)
+        ac.DateEnd.Value = TV.T0.AddHours(4)
+        ac.btnAggiornaLista.PerformClick()
+        Assert.Equal(2, CType(ac.FlexGrid.DataSource, DataTable).Rows.Count)
+        ac.DateStart.Value = TV.T0.AddDays(-1)
+        ac.DateEnd.Value = TV.T0.AddDays(-1).AddHours(4)
+        ac.btnAggiornaLista.PerformClick()
+        Assert.Equal(0, CType(ac.FlexGrid.DataSource, DataTable).Rows.Count)
     End Sub
 
     <Fact>

@@ -64,6 +64,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub AFailedSendSaysSo()
+        SmtpSink.Refusing("mail.vendor.example",
+                          Sub()
+                              Dim f = NewReport("report-not-sent")
+                              f.Show()
+                              Dim result As String = Nothing
+                              Ui.Modal(Sub(d)
+                                           result = Ui.Texts(d)
+                                           d.Close()
+                                       End Sub)
+                              f.btnSend.PerformClick()
+                              Assert.True(Ui.Pump(Function() result IsNot Nothing))
+                              Assert.Contains(Dratefen.Testi.TestiCommon.EmailNonInviata, result)
+                              f.Close()
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SendWithTheRecordingAttachesItZippedAndRemovesTheZip()
         Dim main = TV.Main()
         Dim db = TV.MakeDb("report")
