@@ -44,8 +44,8 @@ Namespace Landador.Mail
 
     ''' <summary>
     ''' Sends messages through an SMTP server. SendMailAsync returns at once; SendCompleted follows
-    ''' on the thread that called it (when that has a message loop): a failure is reported as
-    ''' cancelled, with its Error.
+    ''' on the thread that called it (when that has a message loop): a failure is reported by its
+    ''' Error.
     ''' </summary>
     Public Class MimeMailer
         Inherits Component
@@ -81,7 +81,7 @@ Namespace Landador.Mail
                 End If
             Catch ex As Exception
                 If msg IsNot Nothing Then msg.Dispose()
-                op.PostOperationCompleted(Sub(s) RaiseEvent SendCompleted(Me, DirectCast(s, AsyncCompletedEventArgs)), New AsyncCompletedEventArgs(ex, True, Nothing))
+                op.PostOperationCompleted(Sub(s) RaiseEvent SendCompleted(Me, DirectCast(s, AsyncCompletedEventArgs)), New AsyncCompletedEventArgs(ex, False, Nothing))
                 Return
             End Try
             Threading.ThreadPool.QueueUserWorkItem(
@@ -95,7 +95,7 @@ Namespace Landador.Mail
                         msg.Dispose()
                         client.Dispose()
                     End Try
-                    op.PostOperationCompleted(Sub(s) RaiseEvent SendCompleted(Me, DirectCast(s, AsyncCompletedEventArgs)), New AsyncCompletedEventArgs(err, err IsNot Nothing, Nothing))
+                    op.PostOperationCompleted(Sub(s) RaiseEvent SendCompleted(Me, DirectCast(s, AsyncCompletedEventArgs)), New AsyncCompletedEventArgs(err, False, Nothing))
                 End Sub)
         End Sub
 
