@@ -223,8 +223,8 @@ Friend Module Funzioni
             canale = canale.Replace(" "c, "_"c)
 
             'inizializzo
-            Dim minimo As Double = Double.NegativeInfinity
-            Dim massimo As Double = Double.PositiveInfinity
+            Dim massimo As Double = Double.NegativeInfinity
+            Dim minimo As Double = Double.PositiveInfinity
             Dim media As Double = 0
             Dim count As Integer = 0
 
@@ -235,8 +235,8 @@ Friend Module Funzioni
             For Each _r As DataRow In dati.Rows
                 If Not _r(canale) Is DBNull.Value Then
                     Dim valore As Double = CDbl(_r(canale))
-                    If valore > minimo Then minimo = valore
-                    If valore < massimo Then massimo = valore
+                    If valore > massimo Then massimo = valore
+                    If valore < minimo Then minimo = valore
                     media += valore
                     count += 1
                 End If
@@ -257,9 +257,9 @@ Friend Module Funzioni
                 varianza = Math.Sqrt(varianza)
             End If
 
-            myArray(0) = minimo
+            myArray(0) = massimo
             myArray(1) = media
-            myArray(2) = massimo
+            myArray(2) = minimo
             myArray(3) = varianza
             myArray(4) = 0
         End If
@@ -277,8 +277,8 @@ Friend Module Funzioni
             canale = canale.Replace(" "c, "_"c)
 
             'inizializzo
-            Dim minimo As Double = Double.NegativeInfinity
-            Dim massimo As Double = Double.PositiveInfinity
+            Dim massimo As Double = Double.NegativeInfinity
+            Dim minimo As Double = Double.PositiveInfinity
             Dim media As Double = 0
             Dim count As Integer = 0
 
@@ -288,8 +288,8 @@ Friend Module Funzioni
             'scorro due volte tabella
             For Each r As DataRow In tDati.Rows
                 If Not r(canale) Is DBNull.Value Then
-                    If CDbl(r(canale)) > minimo Then minimo = CDbl(r(canale))
-                    If CDbl(r(canale)) < massimo Then massimo = CDbl(r(canale))
+                    If CDbl(r(canale)) > massimo Then massimo = CDbl(r(canale))
+                    If CDbl(r(canale)) < minimo Then minimo = CDbl(r(canale))
                     media += CDbl(r(canale))
                     count += 1
                 End If
@@ -308,9 +308,9 @@ Friend Module Funzioni
                 varianza = Math.Sqrt(varianza)
             End If
 
-            myArray(0) = String.Format("{0:#.######}", minimo)
+            myArray(0) = String.Format("{0:#.######}", massimo)
             myArray(1) = String.Format("{0:#.######}", media)
-            myArray(2) = String.Format("{0:#.######}", massimo)
+            myArray(2) = String.Format("{0:#.######}", minimo)
             myArray(3) = String.Format("{0:#.######}", varianza)
             myArray(4) = 0.ToString
         Else
