@@ -506,20 +506,20 @@ Friend Class frmConfigServer
     Private Sub checkReserverdUrl()
         ' Se ho abilitato HTTP allora l'URL riservato deve corrispondere alla porta impostata dall'utente
         ' Se ho disabilitato HTTP, l'URL riservato deve essere vuoto
-        Dim ok As Boolean
+        Dim urlErrato As Boolean
 
         If chkHttpEnable.Checked Then
             If String.IsNullOrEmpty(lblReservedUrl.Text) Then
-                ok = True
+                urlErrato = True
             Else
-                ok = Not lblReservedUrl.Text.StartsWith("http://+:" & txtHttpPort.Value.ToString & "/")
+                urlErrato = Not lblReservedUrl.Text.StartsWith("http://+:" & txtHttpPort.Value.ToString & "/")
             End If
         Else
             ' With HTTP disabled, any reservation still present is flagged.
-            ok = Not String.IsNullOrEmpty(lblReservedUrl.Text)
+            urlErrato = Not String.IsNullOrEmpty(lblReservedUrl.Text)
         End If
 
-        If ok Then
+        If urlErrato Then
             lblReservedUrl.BackColor = mErrorColor
         Else
             lblReservedUrl.BackColor = SystemColors.Control
