@@ -22,9 +22,9 @@ Public Class ctlDisplay
         mTables = mProgetto.DR.Tabelle
 
         ' True when at least one page exists; the combo stays disabled otherwise.
-        Dim vuoto As Boolean = (mTables.Pages.Count > 0)
+        Dim ciSonoPagine As Boolean = (mTables.Pages.Count > 0)
 
-        cmbPagine.Enabled = vuoto
+        cmbPagine.Enabled = ciSonoPagine
 
         With cmbPagine
             .DisplayMember = "Name"
