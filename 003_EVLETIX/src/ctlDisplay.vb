@@ -114,7 +114,7 @@ Public Class ctlDisplay
                 ' are needed.
                 If i >= dispContainer.Controls.Count Then
                     cp = New NumericalDisplay()
-                    cp.BackColor = Global.System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+                    cp.BackColor = Global.System.Drawing.Color.FromArgb(224, 224, 224)
                     cp.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                     cp.Size = New Size(LARG, ALT)
                     cp.Name = "disp" & i
