@@ -295,24 +295,23 @@ Partial Public Class TrendControl
             Exit Sub
         End If
 
-        Static mCanaliPrecedenti As New List(Of String)
+        Static canaliPrecedenti As New List(Of String)
         ' These Static locals keep the last loaded channels and range per control instance between
-        ' calls. Inside this method they hide the mDataStart and mDataEnd fields that share their
-        ' names.
-        Static mDataStart As Date
-        Static mDataEnd As DateTime
+        ' calls.
+        Static startPrecedente As Date
+        Static endPrecedente As DateTime
 
         Dim daPrendere As Boolean = False
         Dim datePrec As Boolean
 
         ' The cache is valid only for the same channels in the same order. Any change in count or
         ' position forces a full reload.
-        If (mCanaliPrecedenti.Count = 0 OrElse mCanaliPrecedenti.Count <> canaliSelezionati.Count) Then
+        If (canaliPrecedenti.Count = 0 OrElse canaliPrecedenti.Count <> canaliSelezionati.Count) Then
             daPrendere = True
         Else
             ' verifica quali canali sono da prendere
             For i As Integer = 0 To canaliSelezionati.Count - 1
-                If (mCanaliPrecedenti(i) <> canaliSelezionati(i)) Then
+                If (canaliPrecedenti(i) <> canaliSelezionati(i)) Then
                     daPrendere = True
                     Exit For
                 End If
@@ -323,12 +322,12 @@ Partial Public Class TrendControl
             ' part. Any other change, including a narrower range, reloads everything.
             If (daPrendere = False) Then
                 ' verifica quali date sono da prendere
-                If mDataStart = dataStart AndAlso mDataEnd = dataEnd Then
+                If startPrecedente = dataStart AndAlso endPrecedente = dataEnd Then
                     Exit Sub
-                ElseIf (mDataStart = dataStart AndAlso
-                        dataEnd > mDataEnd) Then
+                ElseIf (startPrecedente = dataStart AndAlso
+                        dataEnd > endPrecedente) Then
                     datePrec = False
-                ElseIf (dataStart < mDataStart AndAlso mDataEnd = dataEnd) Then
+                ElseIf (dataStart < startPrecedente AndAlso endPrecedente = dataEnd) Then
                     datePrec = True
                 Else
                     daPrendere = True
@@ -345,7 +344,7 @@ Partial Public Class TrendControl
             Dim DataTAppoggio As DataTable
             ' le date di quella prima
             If (datePrec) Then
-                DataTAppoggio = Me.getDati(dataStart, mDataStart, canaliSelezionati)
+                DataTAppoggio = Me.getDati(dataStart, startPrecedente, canaliSelezionati)
                 ' The cached rows are merged into the newly read earlier block, not the other way
                 ' round, so rows stay in ascending time order; generaDati and generaTempi scan
                 ' mDati from front to back and rely on that.
@@ -353,7 +352,7 @@ Partial Public Class TrendControl
                 mDati.Dispose()
                 mDati = DataTAppoggio
             Else
-                DataTAppoggio = Me.getDati(mDataEnd, dataEnd, canaliSelezionati)
+                DataTAppoggio = Me.getDati(endPrecedente, dataEnd, canaliSelezionati)
                 ' A later block is merged onto the cache. The boundary timestamp is read twice,
                 ' and the primary key on column 0 lets Merge fold it into one row.
                 mDati.Merge(DataTAppoggio)
@@ -379,11 +378,11 @@ Partial Public Class TrendControl
         Next
 
         ' aggiorna le date
-        mCanaliPrecedenti.Clear()
+        canaliPrecedenti.Clear()
         ' The cache is updated only after the data and statistics have been loaded.
-        mCanaliPrecedenti.AddRange(canaliSelezionati)
-        mDataStart = dataStart
-        mDataEnd = dataEnd
+        canaliPrecedenti.AddRange(canaliSelezionati)
+        startPrecedente = dataStart
+        endPrecedente = dataEnd
     End Sub
 
     Private Function getDati(ByVal dataStart As DateTime,
@@ -453,7 +452,6 @@ Partial Public Class TrendControl
 
     Private Sub istogrammaUpdate()
         If rbIstogramma.Checked Then
-            ' These set the fields, not the Static copies inside fillDati.
             mDataStart = dtpIstDateStart.Value
             mDataEnd = IstDataFine
             If (chkAggiornamentoAuto.Checked) Then
