@@ -420,14 +420,14 @@ Partial Public Class TrendControl
 
     Private Property dataSeriesTooltipText As String
         Get
-            Return mDstt
+            Return mDataSeriesTooltipText
         End Get
         Set(ByVal value As String)
             ' Series are updated only when the text actually changes.
-            If mDstt <> value Then
-                mDstt = value
+            If mDataSeriesTooltipText <> value Then
+                mDataSeriesTooltipText = value
                 For Each s As C1.Win.C1Chart.ChartDataSeries In Chart.ChartGroups(0).ChartData.SeriesList
-                    s.TooltipText = mDstt
+                    s.TooltipText = mDataSeriesTooltipText
                 Next s
             End If
         End Set

@@ -83,7 +83,7 @@ Partial Public Class TrendControl
     Private mNumeroPenne As Integer
     Private mReport As C1.C1Report.C1Report
     Private mDataTableNames As New List(Of String)
-    Private mDstt As String
+    Private mDataSeriesTooltipText As String
     Private mSeriesList As ChartDataSeriesCollection
 
     Private mUpdateCtl As Boolean
