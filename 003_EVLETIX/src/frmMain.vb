@@ -1017,49 +1017,49 @@ Partial Public Class frmMain
             If mPrj Is Nothing Then
                 newVal = False
             Else
-                Dim oldVal As Boolean = newVal
+                Dim richiesto As Boolean = newVal
 
-                If msOnlineConnetti.Enabled AndAlso oldVal Then
+                If msOnlineConnetti.Enabled AndAlso richiesto Then
                     msOnlineConnetti_Click(Nothing, Nothing)
                 End If
 
-                If msOnlineDisconnetti.Enabled AndAlso Not oldVal Then
+                If msOnlineDisconnetti.Enabled AndAlso Not richiesto Then
                     msOnlineDisconnetti_Click(Nothing, Nothing)
                 End If
 
-                newVal = oldVal
+                newVal = richiesto
             End If
         ElseIf var Is VariableRecording Then
             If mPrj Is Nothing Then
                 newVal = False
             Else
-                Dim oldVal As Boolean = newVal
+                Dim richiesto As Boolean = newVal
 
-                If msOnlinePlay.Enabled AndAlso oldVal Then
+                If msOnlinePlay.Enabled AndAlso richiesto Then
                     msOnlinePlay_Click(Nothing, Nothing)
                 End If
 
-                If msOnlineStop.Enabled AndAlso Not oldVal Then
+                If msOnlineStop.Enabled AndAlso Not richiesto Then
                     msOnlineStop_Click(Nothing, Nothing)
                 End If
 
-                newVal = oldVal
+                newVal = richiesto
             End If
         ElseIf var Is VariablePause Then
             If mPrj Is Nothing Then
                 newVal = False
             Else
-                Dim oldVal As Boolean = newVal
+                Dim richiesto As Boolean = newVal
 
-                If msOnlinePause.Enabled AndAlso oldVal Then
+                If msOnlinePause.Enabled AndAlso richiesto Then
                     msOnlinePause_Click(Nothing, Nothing)
                 End If
 
-                If Not msOnlinePause.Enabled AndAlso msOnlineStop.Enabled AndAlso Not oldVal Then
+                If Not msOnlinePause.Enabled AndAlso msOnlineStop.Enabled AndAlso Not richiesto Then
                     msOnlinePlay_Click(Nothing, Nothing)
                 End If
 
-                newVal = oldVal
+                newVal = richiesto
             End If
         End If
 
