@@ -37,7 +37,7 @@ Partial Public Class TrendControl
             Dim firstData As Date
             ' Stays False unless a file opens and its last record is recent, so the second export
             ' button stays disabled otherwise.
-            Dim frsRestore As Boolean = False
+            Dim fileVivo As Boolean = False
 
             ' An empty or missing path changes nothing here; only the checkbox visibility and the
             ' export buttons below are refreshed.
@@ -75,7 +75,7 @@ Partial Public Class TrendControl
                 End If
                 getChannels(rbAnalog.Checked)
                 firstData = GetFirstDate(mConn, mDataTableNames(0))
-                frsRestore = False
+                fileVivo = False
                 ' GetFirstDate returns Date.MinValue for an empty table; a five-second span from
                 ' now keeps the axis range non-empty.
                 If firstData = Date.MinValue Then 'no dates MinValue = 01/01/0001
@@ -87,7 +87,7 @@ Partial Public Class TrendControl
                     ' periods ago, in seconds. For example, with mSampling = 10 the last record
                     ' must be under 20 seconds old.
                     If lastData > Now.AddSeconds(-2 * mSampling) Then   'last record within two sampling periods
-                        frsRestore = True
+                        fileVivo = True
                     End If
                 End If
 
@@ -115,7 +115,7 @@ Partial Public Class TrendControl
             setChkVisible()
             ' The first export follows the restore button; the second needs a live file.
             btnEsporta1.Enabled = btnRipristina.Enabled
-            btnEsporta2.Enabled = frsRestore
+            btnEsporta2.Enabled = fileVivo
         End Set
     End Property
 
