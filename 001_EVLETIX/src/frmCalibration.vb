@@ -144,7 +144,7 @@ Friend Class frmCalibration
     ''' Each event freezes the current column's average as that point's reading and moves to the
     ''' next point. After the last point the fit is computed.
     ''' </summary>
-    Private Sub btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlCalibBottom.TextChanged
+    Private Sub ctlCalibBottom_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlCalibBottom.TextChanged
         mStep += 1
         ' Each point averages only its own samples, so the button waits for a full new window.
         SyncLock mMedie
@@ -197,14 +197,14 @@ Friend Class frmCalibration
             Else
                 ' sumx accumulates reference values and sumy raw readings. Here x is the reference
                 ' and y the raw input.
-                Dim sumx, sumy As Double, sumx2, sumxy As Double
+                Dim sumx, sumy As Double, sumyy, sumxy As Double
                 Dim xbar, ybar, m, q As Double
                 np = .CalibRow.Punti
                 For j = 0 To .ChannelCalib.Count - 1
                     With .ChannelCalib(j)
                         sumx = 0
                         sumy = 0
-                        sumx2 = 0
+                        sumyy = 0
                         sumxy = 0
                         For i = 0 To np - 1
                             sumx += mCalibrazione.ValoriCalibrazione(i)
@@ -213,13 +213,13 @@ Friend Class frmCalibration
                         xbar = sumx / np
                         ybar = sumy / np
                         For i = 0 To np - 1
-                            sumx2 += (.Misure(i).ValoreRow - ybar) ^ 2
+                            sumyy += (.Misure(i).ValoreRow - ybar) ^ 2
                             sumxy += (mCalibrazione.ValoriCalibrazione(i) - xbar) * (.Misure(i).ValoreRow - ybar)
                         Next
                         ' Dividing both sums by np leaves the ratio m unchanged.
-                        sumx2 /= np
+                        sumyy /= np
                         sumxy /= np
-                        m = sumxy / sumx2
+                        m = sumxy / sumyy
                         ' Raw 1, 2, 3 with references 2, 4, 6 gives m = 2 and q = 0.
                         q = xbar - m * ybar
                         .LT = New Marcom.Utils.LinearTransformation(q, m)
