@@ -49,7 +49,7 @@ Friend Class frmCalibration
 
         'Setto le label e disabilito tutti i campi di testo
         For j = 0 To 4
-            CType(Me.ctlCalibTop.CtlCalibIntestazioni(j).Titolo, Label).Text = "Punto " & j + 1
+            Me.ctlCalibTop.CtlCalibIntestazioni(j).Titolo.Text = "Punto " & j + 1
             ' Every value box starts disabled. updateUI enables only the box of the current step.
             Me.ctlCalibTop.CtlCalibIntestazioni(j).txtValore.Enabled = False
         Next
@@ -78,7 +78,7 @@ Friend Class frmCalibration
 
         'Setto le label con i nomi dei canali
         For j = 0 To mCalibrazione.ChannelCalib.Count - 1
-            CType(mCtlCalibRows(j).ctlDescrizione.Titolo, Label).Text = mCalibrazione.ChannelCalib(j).Canale.ChannelRow.Name
+            mCtlCalibRows(j).ctlDescrizione.Titolo.Text = mCalibrazione.ChannelCalib(j).Canale.ChannelRow.Name
         Next
 
         'Disabilito gli altri campi
@@ -130,10 +130,10 @@ Friend Class frmCalibration
                 Dim m As Media = mMedie(j)
                 ' One sample is added per timer tick, every 1000 ms.
                 m.Add(mCalibrazione.ChannelCalib(j).Canale.RowValue)
-                CType(mCtlCalibRows(j).Misure(mStep).lblRow, Label).Text = m.Valore.ToString("0.00")
+                mCtlCalibRows(j).Misure(mStep).lblRow.Text = m.Valore.ToString("0.00")
                 ' Tag keeps the full-precision Double while the label shows two decimals.
                 ' calcolaCalibrazione reads Tag back with DirectCast, so it must hold a Double.
-                CType(mCtlCalibRows(j).Misure(mStep).lblRow, Label).Tag = m.Valore
+                mCtlCalibRows(j).Misure(mStep).lblRow.Tag = m.Valore
                 m = Nothing
             Next
         End SyncLock
@@ -158,16 +158,13 @@ Friend Class frmCalibration
     Private Sub calcolaCalibrazione()
         Dim i As Int32
         Dim j, np As Int32
-        Dim vals(mCalibrazione.ChannelCalib.Count - 1) As List(Of Double)
-        Dim l As List(Of Double)
         For j = 0 To mCalibrazione.ChannelCalib.Count - 1
-            l = New List(Of Double)
             For i = 0 To mCalibrazione.CalibRow.Punti - 1
-                mCalibrazione.ChannelCalib(j).Misure(i).ValoreRow = DirectCast(CType(mCtlCalibRows(j).Misure(i).lblRow, Label).Tag, Double)
+                mCalibrazione.ChannelCalib(j).Misure(i).ValoreRow = DirectCast(mCtlCalibRows(j).Misure(i).lblRow.Tag, Double)
             Next
         Next
         For j = 0 To mCalibrazione.CalibRow.Punti - 1
-            mCalibrazione.ValoriCalibrazione(j) = CType(Me.ctlCalibTop.CtlCalibIntestazioni(j).txtValore, TextBox).Text
+            mCalibrazione.ValoriCalibrazione(j) = Me.ctlCalibTop.CtlCalibIntestazioni(j).txtValore.Text
         Next
         'comincio a ciclare sugli n canali                           
         With mCalibrazione
@@ -235,8 +232,8 @@ Friend Class frmCalibration
             For j = 0 To .ChannelCalib.Count - 1
                 For i = 0 To .CalibRow.Punti - 1
                     With mCalibrazione.ChannelCalib(j).Misure(i)
-                        CType(mCtlCalibRows(j).Misure(i).lblCalib, Label).Text = .ValoreCalibrato.ToString("0.00")
-                        CType(mCtlCalibRows(j).Misure(i).lblErr, Label).Text = .Errore.ToString("0.00")
+                        mCtlCalibRows(j).Misure(i).lblCalib.Text = .ValoreCalibrato.ToString("0.00")
+                        mCtlCalibRows(j).Misure(i).lblErr.Text = .Errore.ToString("0.00")
                     End With
                 Next
             Next
