@@ -528,8 +528,8 @@ Partial Public Class TrendControl
                 While (timeSoglia <= mDataEnd AndAlso
                        idx < mDati.Rows.Count)
 
-                    Dim valoreSoglia As Double = Double.NegativeInfinity
-                    Dim valoreSoglia2 As Double = Double.PositiveInfinity
+                    Dim massimoSoglia As Double = Double.NegativeInfinity
+                    Dim minimoSoglia As Double = Double.PositiveInfinity
 
                     With mDati
                         ' Each threshold with no row gets the hole value, so the line breaks over
@@ -545,16 +545,16 @@ Partial Public Class TrendControl
                             ' Null cells are skipped; the bucket keeps the largest and the
                             ' smallest value seen.
                             If .Rows(idx).Item(nomeCol) IsNot DBNull.Value Then
-                                If (valoreSoglia < CDbl(.Rows(idx).Item(nomeCol))) Then valoreSoglia = .Rows(idx).Item(nomeCol)
-                                If (valoreSoglia2 > CDbl(.Rows(idx).Item(nomeCol))) Then valoreSoglia2 = .Rows(idx).Item(nomeCol)
+                                If (massimoSoglia < CDbl(.Rows(idx).Item(nomeCol))) Then massimoSoglia = .Rows(idx).Item(nomeCol)
+                                If (minimoSoglia > CDbl(.Rows(idx).Item(nomeCol))) Then minimoSoglia = .Rows(idx).Item(nomeCol)
                             End If
                             idx = idx + 1
                         End While
 
                         If rbMax.Checked Then
-                            Values.Add(valoreSoglia)
+                            Values.Add(massimoSoglia)
                         Else
-                            Values.Add(valoreSoglia2)
+                            Values.Add(minimoSoglia)
                         End If
                         timeSoglia = timeSoglia.AddSeconds(sampling)
                     End With
