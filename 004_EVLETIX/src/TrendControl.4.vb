@@ -586,22 +586,22 @@ Partial Public Class TrendControl
 	Private Sub btnAvantiVeloce_Click(sender As Object, e As EventArgs) Handles btnAvantiVeloce.Click, btnAvanti.Click
 
 		Dim diff = dtpDateEnd.Value.Subtract(dtpDateStart.Value)
-		Dim halfSec As Double = diff.TotalSeconds / 2
+		Dim passoSec As Double = diff.TotalSeconds / 2
 		Dim intervallo As Integer = CInt(cmbIntervallo.SelectedValue)
 
-		If sender Is btnAvanti Then halfSec = halfSec / 2
-		If halfSec < 2 Then halfSec = 2
-		If dtpTimeEnd.Value.AddSeconds(halfSec) >= mMaxDate Then halfSec = (mMaxDate - dtpTimeEnd.Value).TotalSeconds
-		If halfSec = 0 Then Exit Sub
+		If sender Is btnAvanti Then passoSec = passoSec / 2
+		If passoSec < 2 Then passoSec = 2
+		If dtpTimeEnd.Value.AddSeconds(passoSec) >= mMaxDate Then passoSec = (mMaxDate - dtpTimeEnd.Value).TotalSeconds
+		If passoSec = 0 Then Exit Sub
 
 		' With the flag set, the pickers' ValueChanged handlers still recompute
 		' mDataStart/mDataEnd, but their doUpdateCtl calls return at once. The single doUpdateCtl
 		' below then syncs everything.
 		mUpdateCtl = True
-		Funzioni.SetDateTimePikerValue(dtpTimeStart, dtpTimeStart.Value.AddSeconds(halfSec))
+		Funzioni.SetDateTimePikerValue(dtpTimeStart, dtpTimeStart.Value.AddSeconds(passoSec))
 		' For interval 5, nuovaData would keep the old end when the gap is wide, so the end is
 		' moved explicitly. Other intervals get their end from the start handler.
-		If intervallo = 5 Then Funzioni.SetDateTimePikerValue(dtpTimeEnd, dtpTimeEnd.Value.AddSeconds(halfSec))
+		If intervallo = 5 Then Funzioni.SetDateTimePikerValue(dtpTimeEnd, dtpTimeEnd.Value.AddSeconds(passoSec))
 
 		mUpdateCtl = False
 		doUpdateCtl()
@@ -611,17 +611,17 @@ Partial Public Class TrendControl
 	Private Sub btnIndietro_Click(sender As Object, e As EventArgs) Handles btnIndietro.Click, btnIndietroVeloce.Click
 
 		Dim diff = dtpDateEnd.Value.Subtract(dtpDateStart.Value)
-		Dim halfSec As Double = diff.TotalSeconds / 2
+		Dim passoSec As Double = diff.TotalSeconds / 2
 		Dim intervallo As Integer = CInt(cmbIntervallo.SelectedValue)
 
-		If sender Is btnIndietro Then halfSec = halfSec / 2
-		If halfSec < 2 Then halfSec = 2
-		If dtpTimeStart.Value.AddSeconds(-halfSec) <= mMinDate Then halfSec = (dtpTimeStart.Value - mMinDate).TotalSeconds
-		If halfSec = 0 Then Exit Sub
+		If sender Is btnIndietro Then passoSec = passoSec / 2
+		If passoSec < 2 Then passoSec = 2
+		If dtpTimeStart.Value.AddSeconds(-passoSec) <= mMinDate Then passoSec = (dtpTimeStart.Value - mMinDate).TotalSeconds
+		If passoSec = 0 Then Exit Sub
 
 		mUpdateCtl = True
-		Funzioni.SetDateTimePikerValue(dtpTimeStart, dtpTimeStart.Value.AddSeconds(-halfSec))
-		If intervallo = 5 Then Funzioni.SetDateTimePikerValue(dtpTimeEnd, dtpTimeEnd.Value.AddSeconds(-halfSec))
+		Funzioni.SetDateTimePikerValue(dtpTimeStart, dtpTimeStart.Value.AddSeconds(-passoSec))
+		If intervallo = 5 Then Funzioni.SetDateTimePikerValue(dtpTimeEnd, dtpTimeEnd.Value.AddSeconds(-passoSec))
 
 		mUpdateCtl = False
 		doUpdateCtl()
