@@ -65,13 +65,13 @@ Partial Public Class TrendControl
             ' is written.
             Dim campiValues(campi.Count - 1) As Double
             Dim campiCount As Integer = 0
-            Dim tStart As DateTime = DateTime.MinValue
+            Dim tUltimo As DateTime = DateTime.MinValue
             For j = 0 To mDati.Rows.Count - 1
                 Dim rTime As DateTime = CType(mDati.Rows(j)(0), DateTime)
                 If rTime > dataIniziale AndAlso rTime < dataFinale Then
-                    ' tStart ends up as the latest timestamp inside the range, not the first one.
-                    If tStart < rTime Then
-                        tStart = rTime
+                    ' tUltimo ends up as the latest timestamp inside the range.
+                    If tUltimo < rTime Then
+                        tUltimo = rTime
                     End If
                     campiCount += 1
                     For i = 0 To campi.Count - 1
@@ -87,10 +87,10 @@ Partial Public Class TrendControl
             Else
                 ' With no rows in range a single line is still written: dataIniziale followed by
                 ' zeros.
-                tStart = dataIniziale
+                tUltimo = dataIniziale
             End If
 
-            sb.Append(tStart.ToString())
+            sb.Append(tUltimo.ToString())
             For i = 0 To campi.Count - 1
                 sb.Append(";" & campiValues(i).ToString())
             Next
