@@ -150,7 +150,7 @@ Public Class VarInternal
         Return mParent.WriteVarInternal(Me, newValue)
     End Function
 
-    Private Function write1(ByRef newValue As Object) As Boolean Implements IVariable.WriteValue
+    Private Function IVariable_WriteValue(ByRef newValue As Object) As Boolean Implements IVariable.WriteValue
         Return WriteValue(newValue)
     End Function
 
