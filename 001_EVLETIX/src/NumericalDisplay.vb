@@ -137,13 +137,13 @@ Public Class NumericalDisplay
             f = New frmEditProperties(mCanale)
 
             'Correzione controllo spazio 
-            If p.X + f.Width > My.Computer.Screen.Bounds.Width Then
+            If mPosizioneEditor.X + f.Width > My.Computer.Screen.Bounds.Width Then
                 ' Keeps the editor 5 px inside the primary screen's right edge. For example, with
-                ' a 1920 px screen, a 400 px form and p.X at 1700, p.X becomes 1515.
-                p.X = My.Computer.Screen.Bounds.Width - f.Width - 5
+                ' a 1920 px screen, a 400 px form and X at 1700, X becomes 1515.
+                mPosizioneEditor.X = My.Computer.Screen.Bounds.Width - f.Width - 5
             End If
 
-            f.Location = p
+            f.Location = mPosizioneEditor
 
             If f.ShowDialog = DialogResult.OK Then
                 ' A successful edit is reported to the host through TextChanged.
@@ -152,15 +152,15 @@ Public Class NumericalDisplay
         End If
     End Sub
 
-    Private p As Point
+    Private mPosizioneEditor As Point
 
     ''' <summary>
-    ''' The first click's MouseUp fires before DoubleClick, so p already holds the point 5 px below
-    ''' the tile's bottom-left when the editor opens.
+    ''' The first click's MouseUp fires before DoubleClick, so mPosizioneEditor already holds the
+    ''' point 5 px below the tile's bottom-left when the editor opens.
     ''' </summary>
     Private Sub NumericalDisplay_MouseUp(sender As Object, e As MouseEventArgs)
         'ControlPoint...
-        p = Me.PointToScreen(New Point(0, Me.Height + 5))
+        mPosizioneEditor = Me.PointToScreen(New Point(0, Me.Height + 5))
     End Sub
 
     ''' <summary>

@@ -72,16 +72,16 @@ Public Class NumericalDisplay2
         Me.Height = lblRett.Height
     End Sub
 
-    Private p As Point
+    Private mPosizioneEditor As Point
     Private Sub DoppioClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Using f As New frmEditProperties(mCanale)
 
         ' Keeps the editor on screen: a 1920-wide screen, a 400-wide editor and X 1700 give X
         ' 1515.
-        If p.X + f.Width > My.Computer.Screen.Bounds.Width Then
-            p.X = My.Computer.Screen.Bounds.Width - f.Width - 5
+        If mPosizioneEditor.X + f.Width > My.Computer.Screen.Bounds.Width Then
+            mPosizioneEditor.X = My.Computer.Screen.Bounds.Width - f.Width - 5
         End If
-        f.Location = p
+        f.Location = mPosizioneEditor
         If f.ShowDialog = DialogResult.OK Then
             Me.BackColor = mCanale.PenColor
             ' Raises TextChanged so listeners learn the channel was edited.
@@ -93,7 +93,7 @@ Public Class NumericalDisplay2
     Private Sub NumericalDisplay_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' Remembers a screen point 5 pixels below the panel, where the editor opens on the next
         ' double-click.
-        p = Me.PointToScreen(New Point(0, Me.Height + 5))
+        mPosizioneEditor = Me.PointToScreen(New Point(0, Me.Height + 5))
     End Sub
 
     Private Sub NumericalDisplay_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
