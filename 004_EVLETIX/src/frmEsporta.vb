@@ -26,13 +26,13 @@ Friend Class frmEsporta
 
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        Dim mDataAdesso = Now
+        Dim dataAdesso = Now
         ' Dropping the fraction of a second aligns both ends on whole seconds, e.g. 10:15:30.742
         ' becomes 10:15:30.
-        mDataAdesso = New DateTime(mDataAdesso.Year, mDataAdesso.Month, mDataAdesso.Day, mDataAdesso.Hour, mDataAdesso.Minute, mDataAdesso.Second)
+        dataAdesso = New DateTime(dataAdesso.Year, dataAdesso.Month, dataAdesso.Day, dataAdesso.Hour, dataAdesso.Minute, dataAdesso.Second)
         ' With Sampling 2 and 5 samples before, the window starts 10 seconds before that moment.
-        mDataIniziale = mDataAdesso.AddSeconds(-mTC.Sampling * txtNumeroCampioniPrima.Value)
-        mDataFinale = mDataAdesso.AddSeconds(mTC.Sampling * txtNumeroCampioniDopo.Value)
+        mDataIniziale = dataAdesso.AddSeconds(-mTC.Sampling * txtNumeroCampioniPrima.Value)
+        mDataFinale = dataAdesso.AddSeconds(mTC.Sampling * txtNumeroCampioniDopo.Value)
         lblDataIniziale.Text = mDataIniziale.ToString("G")
         lblDataFinale.Text = mDataFinale.ToString("G")
         ' Locking the inputs keeps the Tutti and Media choices the tick passes to Esporta2 as they
