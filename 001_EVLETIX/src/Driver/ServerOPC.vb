@@ -304,11 +304,7 @@ Public Class ServerOPC
 
             'assumo solo ID numerici
             If nodeID.NamespaceIndex = 1 Then
-                Dim tmHandle As String
-                tmHandle = nodeID.Identifier.ToString
-                Dim tmVariable As Driver.IVariable = mOnAddDynamicItem.Invoke(tmHandle)
-
-                Return tmVariable IsNot Nothing
+                Return mOnAddDynamicItem.Invoke(nodeID.Identifier.ToString) IsNot Nothing
             Else
                 Return False
             End If
