@@ -117,7 +117,7 @@ Public Class frmEditCanale
     Private Sub row2Form()
         fillOutputChannel()
 
-        Dim cr As DataRecDS.ChannelsRow = CType(mRow, DataRecDS.ChannelsRow)
+        Dim cr As DataRecDS.ChannelsRow = mRow
         txtNome.Enabled = True
         txtDescrizione.Enabled = True
         cmbUdM.Enabled = True
@@ -295,7 +295,7 @@ Public Class frmEditCanale
     End Sub
 
     Private Sub form2Row()
-        Dim cr As DataRecDS.ChannelsRow = CType(mRow, DataRecDS.ChannelsRow)
+        Dim cr As DataRecDS.ChannelsRow = mRow
 
         ''-----------------------------------------------------
         ''   PARTE RELATIVA AD ACQUISIZIONE VARIABILE
@@ -411,10 +411,8 @@ Public Class frmEditCanale
     Private Sub setModificato(ByVal modificato As Boolean)
         mModificato = modificato
 
-        Dim OK As Boolean = isOK()
-
         ' OK depends only on isOK, not on whether anything changed.
-        btnOK.Enabled = OK
+        btnOK.Enabled = isOK()
     End Sub
 
     Private Sub changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNome.TextChanged, txtDescrizione.TextChanged, chkEnabled.CheckedChanged, _
