@@ -58,7 +58,7 @@ Public Class frmInviaException
             ' Any failure, such as a missing folder or a DR that is not a DataRecorder, returns
             ' False and leaves btnSendProject disabled.
             Try
-                Dim recorder = DirectCast(Progetto.DR, EVLETIX.DataRec.DataRecorder)
+                Dim recorder = Progetto.DR
                 Dim percorso As String = System.IO.Path.GetDirectoryName(recorder.File)
                 Dim len As Long = getDirectorySize(percorso)
                 ' 10485760 = 10 * 1024 * 1024, so folders of 10 MiB or more disable project
@@ -115,7 +115,7 @@ Public Class frmInviaException
     Private Function getZippedFileName() As String
         Try
             'comprimo la directory del DR
-            Dim recorder = DirectCast(Progetto.DR, EVLETIX.DataRec.DataRecorder)
+            Dim recorder = Progetto.DR
             Dim fname As String = recorder.NomeFile & ".zip"
             Dim percorso As String = System.IO.Path.GetDirectoryName(recorder.File)
             ' This temp path is rebuilt the same way in mMailer_SendCompleted to delete the
@@ -193,7 +193,7 @@ Public Class frmInviaException
         ' The temp archive is removed after both success and failure; a failed delete is ignored,
         ' and with no project there is nothing to remove.
         If Progetto IsNot Nothing Then
-            Dim recorder = DirectCast(Progetto.DR, EVLETIX.DataRec.DataRecorder)
+            Dim recorder = Progetto.DR
             Dim fname As String = recorder.NomeFile & ".zip"
             Dim tempfname As String = System.IO.Path.GetTempPath() & fname
             If File.Exists(tempfname) Then
