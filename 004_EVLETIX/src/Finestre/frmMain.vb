@@ -119,7 +119,7 @@ Public Class frmMain
                     ' missing or non-sqlite entries are skipped.
                     menuItem.Text = "&" & (Index + 1) & " " & fileName 'N File (indicizzato da 1) & nomeFile
                     AddHandler menuItem.Click, mEventHandlerFileRecenti
-                    msFileRecenti.DropDownItems.Insert(Index, CType(menuItem, ToolStripItem))
+                    msFileRecenti.DropDownItems.Insert(Index, menuItem)
                     Index += 1
                 End If
             Next
@@ -132,7 +132,7 @@ Public Class frmMain
             Dim menuItem = New ToolStripMenuItem
             menuItem.Text = "&1 " & nomeFile 'N File (indicizzato da 1) & nomeFile
             AddHandler menuItem.Click, mEventHandlerFileRecenti
-            .Insert(0, CType(menuItem, ToolStripItem))
+            .Insert(0, menuItem)
 
             For i As Integer = 1 To .Count - 1
                 ' After the insert at 0, an older entry at index i still carries number i, so a
@@ -185,7 +185,7 @@ Public Class frmMain
                     Dim menuItem = New ToolStripMenuItem
                     menuItem.Text = "&" & (Index + 1) & " " & fileName 'N File (indicizzato da 1) & nomeFile
                     AddHandler menuItem.Click, mEventHandlerFileConfigRecenti
-                    msFileConfigurazioniRecenti.DropDownItems.Insert(Index, CType(menuItem, ToolStripItem))
+                    msFileConfigurazioniRecenti.DropDownItems.Insert(Index, menuItem)
                     Index += 1
                 End If
             Next
@@ -198,7 +198,7 @@ Public Class frmMain
             Dim menuItem = New ToolStripMenuItem
             menuItem.Text = "&1 " & nomeFile 'N File (indicizzato da 1) & nomeFile
             AddHandler menuItem.Click, mEventHandlerFileConfigRecenti
-            .Insert(0, CType(menuItem, ToolStripItem))
+            .Insert(0, menuItem)
 
             For i As Integer = 1 To .Count - 1
                 If .Item(i).Text = "&" & i & " " & nomeFile Then
@@ -410,7 +410,7 @@ Public Class frmMain
             Dim str As String = String.Empty
             ' A build number above zero is shown as a beta suffix after the version.
             If App.Build > 0 Then
-                str = " (Beta " & CType(App.Build, String) & ")"
+                str = " (Beta " & App.Build & ")"
             End If
             .Version = App.VersioneFormattata & str
             .Company = CommonRes.CompanyFullName
@@ -839,7 +839,7 @@ Public Class frmMain
         tc.ChartBackColor = Color.FromArgb(Setting.ChartBackColor)
         tc.ChartForeColor = Color.FromArgb(Setting.ChartForeColor)
 
-        tc.txtNome.Text = "Trend Viewer " & CType(currTrenNumber + 1, String)
+        tc.txtNome.Text = "Trend Viewer " & (currTrenNumber + 1)
 
         'mando in focus al nuovo tab creato in memoria
         Me.TabControl.SelectedTab = tp
