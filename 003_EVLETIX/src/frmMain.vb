@@ -1090,7 +1090,7 @@ Partial Public Class frmMain
             For Each p In processlist
                 If p.MainWindowTitle.Contains(searchArgument) Then
                     Try
-                        AppActivate(CInt(p.Id))
+                        AppActivate(p.Id)
                     Catch ex As Exception
                     End Try
                     Exit Sub
@@ -1109,7 +1109,7 @@ Partial Public Class frmMain
                 If workingdirectory.Length > 0 Then
                     psi.WorkingDirectory = workingdirectory
                 End If
-                Dim myOriginalProcess As Process = System.Diagnostics.Process.Start(psi)
+                System.Diagnostics.Process.Start(psi)
             Else
                 MessageBox.Show(TestiNs.TestiLoc.frmMain.FileNonEsiste.FormatWith(path), Landador.Testi.TestiComuni.Errore, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
