@@ -651,7 +651,6 @@ Public Class Channel
 #Region "Util privati"
 
     Private Sub setAlarmQuery(ByVal at As AlarmTypes, ByVal state As Boolean)
-        Dim sql As String
         ' The alarm type name is followed by ON or OFF; an empty name gives just "ON" or
         ' "OFF".
         Dim txt As String = DataRec.Configuration.TipiAllarme(at).Nome
@@ -664,9 +663,8 @@ Public Class Channel
         End If
         ' Quotes are doubled for the SQL literals; the query is only stored here, and the
         ' caller runs it.
-        sql = "INSERT INTO [Alarm] VALUES ('" _
+        mAlarmQuery = "INSERT INTO [Alarm] VALUES ('" _
             & FunzioniDB.GetFormattedDate(TimeStamp) & "','" & Replace(mChannel.Name, "'", "''") & "','" & Replace(txt, "'", "''") & "')"
-        mAlarmQuery = sql
 
     End Sub
     ''' <summary>
