@@ -288,8 +288,7 @@ Public Class Http
                 SyncLock Me
                     mReading = True
                 End SyncLock
-                Dim str As String = rSource.ReadToEnd
-                Return str
+                Return rSource.ReadToEnd
 
             Catch ex As Exception
                 Throw ex
