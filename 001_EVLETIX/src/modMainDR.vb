@@ -501,7 +501,6 @@ Public Module modMainDR
     Public Sub WriteProjectFolder()
         Dim impostazioniGlobaliEVLETIX As New INI(FileImpostazioniEVLETIX)
         impostazioniGlobaliEVLETIX.LoadFile()
-        Dim defCartella As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & TestiCommon.ProgettiEVLETIX
         impostazioniGlobaliEVLETIX.Sezione = sezImpostazioni
         impostazioniGlobaliEVLETIX.ScriviChiave(chCartellaProgetti, Setting.CartellaProgetti)
 
