@@ -139,9 +139,9 @@ Partial Public Class frmMain
             Next
 
             ' Cancello eventuali oggetti di troppo
-            If .Count = 10 Then
-                RemoveHandler .Item(9).Click, mEventHandlerFileRecenti
-                .RemoveAt(9)
+            If .Count = MAX_FILE_RECENTI + 1 Then
+                RemoveHandler .Item(MAX_FILE_RECENTI).Click, mEventHandlerFileRecenti
+                .RemoveAt(MAX_FILE_RECENTI)
             End If
         End With
     End Sub

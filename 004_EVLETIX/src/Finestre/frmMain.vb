@@ -152,9 +152,9 @@ Public Class frmMain
             Next
 
             'remove last item in case of max
-            If .Count = 10 Then
-                RemoveHandler .Item(9).Click, mEventHandlerFileRecenti
-                .RemoveAt(9)
+            If .Count = MAX_FILE_RECENTI + 1 Then
+                RemoveHandler .Item(MAX_FILE_RECENTI).Click, mEventHandlerFileRecenti
+                .RemoveAt(MAX_FILE_RECENTI)
             End If
         End With
     End Sub
@@ -214,9 +214,9 @@ Public Class frmMain
             Next
 
             'remove last item in case of max
-            If .Count = 10 Then
-                RemoveHandler .Item(9).Click, mEventHandlerFileConfigRecenti
-                .RemoveAt(9)
+            If .Count = MAX_FILE_RECENTI + 1 Then
+                RemoveHandler .Item(MAX_FILE_RECENTI).Click, mEventHandlerFileConfigRecenti
+                .RemoveAt(MAX_FILE_RECENTI)
             End If
         End With
     End Sub
