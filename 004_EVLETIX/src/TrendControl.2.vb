@@ -407,11 +407,11 @@ Partial Public Class TrendControl
             ' Tables hold at most 4 pens each, and each group prints as its own document. With 6
             ' pens, numRpt = 1 gives groups 0-3 and 4-5. With 8 pens, numRpt = 2 and the third
             ' pass stops at startPen > endPen (8 > 7).
-            If mNumeroPenne > 4 Then
-                Dim numRpt As Integer = Math.Floor(mNumeroPenne / 4)
+            If mNumeroPenne > MAX_NUMERO_COLONNE_PER_REPORT Then
+                Dim numRpt As Integer = Math.Floor(mNumeroPenne / MAX_NUMERO_COLONNE_PER_REPORT)
                 For j As Integer = 0 To numRpt
-                    startPen = j * 4
-                    endPen = (j + 1) * 4 - 1
+                    startPen = j * MAX_NUMERO_COLONNE_PER_REPORT
+                    endPen = (j + 1) * MAX_NUMERO_COLONNE_PER_REPORT - 1
                     If endPen > mReportSettings.ListaPenne.Count - 1 Then
                         endPen = mReportSettings.ListaPenne.Count - 1
                     End If

@@ -511,8 +511,8 @@ Partial Public Class TrendControl
 
             ' ridefinisce il tempo di acquisizione tendendo in considerazione il grafico
             Dim NumeroDiValori As Double = Math.Round(secondiTot / samplingTime)
-            If NumeroDiValori > 1000 Then
-                NumeroDiValori = 1000
+            If NumeroDiValori > NUM_CAMPIONI_MAX Then
+                NumeroDiValori = NUM_CAMPIONI_MAX
             End If
             Dim sampling As Double = secondiTot / NumeroDiValori
             If sampling < samplingTime OrElse Double.IsNaN(sampling) OrElse Double.IsNegativeInfinity(sampling) OrElse Double.IsPositiveInfinity(sampling) Then
@@ -654,8 +654,8 @@ Partial Public Class TrendControl
             If NumeroDiValori = 0 Then
                 NumeroDiValori = 1
             End If
-            If (NumeroDiValori > 1000) Then
-                NumeroDiValori = 1000
+            If (NumeroDiValori > NUM_CAMPIONI_MAX) Then
+                NumeroDiValori = NUM_CAMPIONI_MAX
             End If
             Dim sampling As Double = secondiTot / NumeroDiValori
             If (sampling < samplingTime) Then
