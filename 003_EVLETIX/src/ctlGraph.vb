@@ -302,10 +302,10 @@ Public Class ctlGraph
                 .Left = MARGINE
                 .Width = pnlBack.Width - ALT
                 .Anchor = AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
-                Dim NumR As Integer = Posiziona(pnlDisplay, 4, nd0.Width, nd0.Height, False)
+                Dim NumR As Integer = Posiziona(pnlDisplay, MARGINE_ND, nd0.Width, nd0.Height, False)
                 ' The height fits the row count returned by Posiziona, with 4 px between rows and
                 ' 8 px of padding.
-                .Height = 8 + NumR * (nd0.Height + 4)
+                .Height = 8 + NumR * (nd0.Height + MARGINE_ND)
 
                 dispContainer.Width = .Width
                 dispContainer.Top = .Top + .Height

@@ -86,10 +86,10 @@ Public Class frmReportSettings
 				Dim img As Drawing.Image = Drawing.Image.FromFile(ofd.FileName)
 				' An image over 200 pixels in either dimension leaves the logo empty, which
 				' replaces any logo shown before.
-				If img.Width > 200 Or img.Height > 200 Then
+				If img.Width > MAX_IMAGE_WIDTH Or img.Height > MAX_IMAGE_HEIGHT Then
 					img.Dispose()
 					img = Nothing
-					MsgBox(TestiLoc.LogoTroppoGrande.FormatWith(200, 200))
+					MsgBox(TestiLoc.LogoTroppoGrande.FormatWith(MAX_IMAGE_WIDTH, MAX_IMAGE_HEIGHT))
 				End If
 				pbLogo.Image = img
 			Catch ex As Exception
