@@ -483,7 +483,7 @@ Public Class ServerConfiguration
 
                 .Add(New ServerSecurityPolicy() With {
                     .SecurityMode = MessageSecurityMode.None,
-                    .SecurityLevel = CByte(1),
+                    .SecurityLevel = 1,
                     .SecurityPolicyUri = SecurityPolicies.None
                 })
             End With
