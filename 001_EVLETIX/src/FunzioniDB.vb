@@ -44,11 +44,11 @@ Public Class FunzioniDB
     Public Shared Sub EseguiComando(ByVal c As SQLiteConnection, ByVal query As String)
         Using sqCmd As New SQLiteCommand
 
-        With sqCmd
-            .CommandText = query
-            .Connection = c
-            .ExecuteNonQuery()
-        End With
+            With sqCmd
+                .CommandText = query
+                .Connection = c
+                .ExecuteNonQuery()
+            End With
         End Using
     End Sub
 

@@ -76,17 +76,17 @@ Public Class NumericalDisplay2
     Private Sub DoppioClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Using f As New frmEditProperties(mCanale)
 
-        ' Keeps the editor on screen: a 1920-wide screen, a 400-wide editor and X 1700 give X
-        ' 1515.
-        If mPosizioneEditor.X + f.Width > My.Computer.Screen.Bounds.Width Then
-            mPosizioneEditor.X = My.Computer.Screen.Bounds.Width - f.Width - 5
-        End If
-        f.Location = mPosizioneEditor
-        If f.ShowDialog = DialogResult.OK Then
-            Me.BackColor = mCanale.PenColor
-            ' Raises TextChanged so listeners learn the channel was edited.
-            Me.OnTextChanged(System.EventArgs.Empty)
-        End If
+            ' Keeps the editor on screen: a 1920-wide screen, a 400-wide editor and X 1700 give X
+            ' 1515.
+            If mPosizioneEditor.X + f.Width > My.Computer.Screen.Bounds.Width Then
+                mPosizioneEditor.X = My.Computer.Screen.Bounds.Width - f.Width - 5
+            End If
+            f.Location = mPosizioneEditor
+            If f.ShowDialog = DialogResult.OK Then
+                Me.BackColor = mCanale.PenColor
+                ' Raises TextChanged so listeners learn the channel was edited.
+                Me.OnTextChanged(System.EventArgs.Empty)
+            End If
         End Using
     End Sub
 

@@ -91,15 +91,15 @@ Friend Class frmOpzioniLog
     Private Sub btnCartellaProgetti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCartellaProgetti.Click
         Using fVis As New FolderBrowserDialog
 
-        With fVis
-            .Description = grpCartella.Text
-            .SelectedPath = lblCartellaProgetti.Text
-            If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ' If the folder dialog is cancelled, the label keeps the old folder, and that
-                ' label text is what Apply stores.
-                lblCartellaProgetti.Text = .SelectedPath
-            End If
-        End With
+            With fVis
+                .Description = grpCartella.Text
+                .SelectedPath = lblCartellaProgetti.Text
+                If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ' If the folder dialog is cancelled, the label keeps the old folder, and that
+                    ' label text is what Apply stores.
+                    lblCartellaProgetti.Text = .SelectedPath
+                End If
+            End With
         End Using
     End Sub
 

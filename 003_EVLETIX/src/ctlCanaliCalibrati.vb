@@ -265,15 +265,15 @@ Public Class ctlCanaliCalibrati
             tf.Tags.Sort(Calib.ComparaTag.Default)
             Logger.WriteInfo("Letto file calibrazione: " & importDlg.FileName)
             Using importCalib As New frmImportCalib(mCanali, tf)
-            If (importCalib.ShowDialog = DialogResult.OK) Then
-                ' Unbinding first makes the grid reread mCanali after the dialog changed it.
-                grd.SetDataBinding(Nothing, String.Empty, True)
-                grd.SetDataBinding(mCanali, String.Empty, True)
-                setHeaderText()
-                OnTextChanged(EventArgs.Empty)
-                CheckDuplicate()
+                If (importCalib.ShowDialog = DialogResult.OK) Then
+                    ' Unbinding first makes the grid reread mCanali after the dialog changed it.
+                    grd.SetDataBinding(Nothing, String.Empty, True)
+                    grd.SetDataBinding(mCanali, String.Empty, True)
+                    setHeaderText()
+                    OnTextChanged(EventArgs.Empty)
+                    CheckDuplicate()
 
-            End If
+                End If
             End Using
         End If
     End Sub

@@ -244,22 +244,22 @@ Public Class AlarmControl
         mReport = New C1.C1Report.C1Report
         Dim dlg As New PageSetupDialog()
         Try
-        dlg.PrinterSettings = mReportSettings.SettingsStampante
-        dlg.PageSettings = mReportSettings.SettingsStampante.DefaultPageSettings
-        dlg.PageSettings.Landscape = False
+            dlg.PrinterSettings = mReportSettings.SettingsStampante
+            dlg.PageSettings = mReportSettings.SettingsStampante.DefaultPageSettings
+            dlg.PageSettings.Landscape = False
 
-        Dim str As String = String.Empty
-        Dim dt As New DataTable
-        str = buildQuery(0, mReportSettings.ListaPenne.Count - 1)
-        If str.Length > 0 Then
-            dt = Fill(mConn, str)
-            generaReport(dt)
-            mReport.Document.PrinterSettings = mReportSettings.SettingsStampante
-            mReport.DataSource.Recordset = dt
-            mReport.Document.Print()
-        Else
-            stErrore += TestiLoc.ErroreStringaQuery & vbCrLf
-        End If
+            Dim str As String = String.Empty
+            Dim dt As New DataTable
+            str = buildQuery(0, mReportSettings.ListaPenne.Count - 1)
+            If str.Length > 0 Then
+                dt = Fill(mConn, str)
+                generaReport(dt)
+                mReport.Document.PrinterSettings = mReportSettings.SettingsStampante
+                mReport.DataSource.Recordset = dt
+                mReport.Document.Print()
+            Else
+                stErrore += TestiLoc.ErroreStringaQuery & vbCrLf
+            End If
 
         Finally
             dlg.Dispose()

@@ -184,85 +184,85 @@ Partial Public Class TrendControl
         Dim conn As New SQLiteConnection(Funzioni.GetConnectionString(mFile))
         Try
 
-        Dim tables As New List(Of DataTable)
-        Dim table As DataTable
-        Dim WHEREstring As String = String.Empty
-        If selezionaDate Then
-            ' Without a date filter no ORDER BY is added and every row is exported.
-            WHEREstring = " WHERE ([TimeStamp] BETWEEN " + DbStrDate(dataIniziale) + " AND " + DbStrDate(dataFinale) + ") ORDER BY [TimeStamp]"
-        End If
-        If (conn IsNot Nothing) Then
-            conn.Open()
-            Dim has_old_data_table = mDataTableNames.Contains(DATA_TABLE_NAME)
-            Dim SQLstring As String = "SELECT * FROM "
-            Dim da As SQLiteDataAdapter
-            '========== inizio export csv =============
-            Dim TableStr As New StringBuilder
+            Dim tables As New List(Of DataTable)
+            Dim table As DataTable
+            Dim WHEREstring As String = String.Empty
+            If selezionaDate Then
+                ' Without a date filter no ORDER BY is added and every row is exported.
+                WHEREstring = " WHERE ([TimeStamp] BETWEEN " + DbStrDate(dataIniziale) + " AND " + DbStrDate(dataFinale) + ") ORDER BY [TimeStamp]"
+            End If
+            If (conn IsNot Nothing) Then
+                conn.Open()
+                Dim has_old_data_table = mDataTableNames.Contains(DATA_TABLE_NAME)
+                Dim SQLstring As String = "SELECT * FROM "
+                Dim da As SQLiteDataAdapter
+                '========== inizio export csv =============
+                Dim TableStr As New StringBuilder
 
-            Dim i As Integer
-            For i = 0 To mDataTableNames.Count - 1
-                table = New DataTable
-                da = New SQLiteDataAdapter(SQLstring + mDataTableNames(i) + WHEREstring, conn)
-                da.Fill(table)
-                tables.Add(table)
-                da.Dispose()
-                ' Only the first table contributes its column 0, so the timestamp appears once in
-                ' the header and once per row; the other tables start from column 1.
-                If i = 0 Then
-                    Dim j As Integer = 0   'altrimenti la prima colonna è il timestamp e si ripete piu volte
-                    TableStr.Append(table.Columns(j).ToString)
-                End If
-                Dim k As Integer
-                For k = 1 To table.Columns.Count - 1
-                    TableStr.Append(";" & table.Columns(k).ToString)
-                Next
-            Next
-            TableStr.Append(vbNewLine)
-
-            Dim idx As Integer
-            Dim j1 As Integer
-            ' Rows are joined by position, not by timestamp. The row count comes from the first
-            ' table, and every other table must have at least as many rows, in the same order.
-            For idx = 0 To (tables(0).Rows.Count - 1)
-                For i = 0 To (mDataTableNames.Count - 1)
+                Dim i As Integer
+                For i = 0 To mDataTableNames.Count - 1
+                    table = New DataTable
+                    da = New SQLiteDataAdapter(SQLstring + mDataTableNames(i) + WHEREstring, conn)
+                    da.Fill(table)
+                    tables.Add(table)
+                    da.Dispose()
+                    ' Only the first table contributes its column 0, so the timestamp appears once in
+                    ' the header and once per row; the other tables start from column 1.
                     If i = 0 Then
-                        TableStr.Append(tables(i).Rows(idx)(0).ToString)
+                        Dim j As Integer = 0   'altrimenti la prima colonna è il timestamp e si ripete piu volte
+                        TableStr.Append(table.Columns(j).ToString)
                     End If
-
-                    For j1 = 1 To (tables(i).Columns.Count - 1)
-                        TableStr.Append(";" & tables(i).Rows(idx)(j1).ToString)
+                    Dim k As Integer
+                    For k = 1 To table.Columns.Count - 1
+                        TableStr.Append(";" & table.Columns(k).ToString)
                     Next
                 Next
                 TableStr.Append(vbNewLine)
-            Next
 
-            For i = 0 To (mDataTableNames.Count - 1)
-                tables(i).Dispose()
-            Next
-            tables.Clear()
+                Dim idx As Integer
+                Dim j1 As Integer
+                ' Rows are joined by position, not by timestamp. The row count comes from the first
+                ' table, and every other table must have at least as many rows, in the same order.
+                For idx = 0 To (tables(0).Rows.Count - 1)
+                    For i = 0 To (mDataTableNames.Count - 1)
+                        If i = 0 Then
+                            TableStr.Append(tables(i).Rows(idx)(0).ToString)
+                        End If
 
-            Dim newpath As String = System.IO.Path.GetDirectoryName(File)
-            Dim filecsv As String = newpath + "\" + System.IO.Path.GetFileNameWithoutExtension(File)
-            Dim filecsv1 As String
-            Dim k1 As Integer = 1
-            Do
-                filecsv1 = filecsv + k1.ToString + ".csv"
-                If Not IO.File.Exists(filecsv1) Then
-                    filecsv = filecsv1
-                    Exit Do
-                End If
-                k1 = k1 + 1
-            Loop
-            Dim sw As New IO.StreamWriter(filecsv)
-            sw.Write(TableStr.ToString())
+                        For j1 = 1 To (tables(i).Columns.Count - 1)
+                            TableStr.Append(";" & tables(i).Rows(idx)(j1).ToString)
+                        Next
+                    Next
+                    TableStr.Append(vbNewLine)
+                Next
 
-            sw.Close()
-            modMain.Logger.WriteInfo(TestiLoc.CSVGenerato.FormatWith(filecsv))
-            MsgBox(TestiLoc.CSVGenerato.FormatWith(filecsv), MsgBoxStyle.Information)
-        Else
-            modMain.Logger.WriteError(TestiLoc.CSVErrore)
-            MsgBox(TestiLoc.CSVErrore, MsgBoxStyle.Critical)
-        End If
+                For i = 0 To (mDataTableNames.Count - 1)
+                    tables(i).Dispose()
+                Next
+                tables.Clear()
+
+                Dim newpath As String = System.IO.Path.GetDirectoryName(File)
+                Dim filecsv As String = newpath + "\" + System.IO.Path.GetFileNameWithoutExtension(File)
+                Dim filecsv1 As String
+                Dim k1 As Integer = 1
+                Do
+                    filecsv1 = filecsv + k1.ToString + ".csv"
+                    If Not IO.File.Exists(filecsv1) Then
+                        filecsv = filecsv1
+                        Exit Do
+                    End If
+                    k1 = k1 + 1
+                Loop
+                Dim sw As New IO.StreamWriter(filecsv)
+                sw.Write(TableStr.ToString())
+
+                sw.Close()
+                modMain.Logger.WriteInfo(TestiLoc.CSVGenerato.FormatWith(filecsv))
+                MsgBox(TestiLoc.CSVGenerato.FormatWith(filecsv), MsgBoxStyle.Information)
+            Else
+                modMain.Logger.WriteError(TestiLoc.CSVErrore)
+                MsgBox(TestiLoc.CSVErrore, MsgBoxStyle.Critical)
+            End If
         Finally
             conn.Dispose()
         End Try

@@ -68,12 +68,12 @@ Friend Class frmOpzioni
 
 	Private Sub lblChartBackColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblChartBackColor.Click, lblChartForeColor.Click
 		Using col As New ColorDialog
-		' Shared by both colour labels; each label's BackColor holds the colour that apply reads.
-		Dim lbl As Label = sender
-		col.Color = lbl.BackColor
-		If col.ShowDialog = Windows.Forms.DialogResult.OK Then
-			lbl.BackColor = col.Color
-		End If
+			' Shared by both colour labels; each label's BackColor holds the colour that apply reads.
+			Dim lbl As Label = sender
+			col.Color = lbl.BackColor
+			If col.ShowDialog = Windows.Forms.DialogResult.OK Then
+				lbl.BackColor = col.Color
+			End If
 		End Using
 	End Sub
 

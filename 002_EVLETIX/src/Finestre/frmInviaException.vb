@@ -126,12 +126,12 @@ Public Class frmInviaException
                 File.Delete(tempfname)
             End If
             Using fs As New FileStream(tempfname, FileMode.Create)
-            Dim z As New C1ZipFile(fs, True)
-            z.CompressionLevel = CompressionLevelEnum.BestCompression
-            z.Entries.AddFolder(percorso, "*.*", True)
-            z.Close()
-            fs.Close()
-            fs.Dispose()
+                Dim z As New C1ZipFile(fs, True)
+                z.CompressionLevel = CompressionLevelEnum.BestCompression
+                z.Entries.AddFolder(percorso, "*.*", True)
+                z.Close()
+                fs.Close()
+                fs.Dispose()
             End Using
             Return tempfname
         Catch
