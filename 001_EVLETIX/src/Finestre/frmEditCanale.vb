@@ -453,31 +453,31 @@ Public Class frmEditCanale
         ' offset as address. Other projects pick only module I/O, whose slave and register come
         ' from the variable.
         If mTWS.TipoProgetto = Config.TipiProgetto.M100_PLC Then
-            Dim ffs As New frmSceltaVarDR(mTWS)
-            If ffs.ShowDialog() = DialogResult.OK Then
+            Dim frmScelta As New frmSceltaVarDR(mTWS)
+            If frmScelta.ShowDialog() = DialogResult.OK Then
                 Dim modulo As EVLETIX.Moduli.Modulo = Nothing
-                If ffs.IndiceModulo = -1 Then
+                If frmScelta.IndiceModulo = -1 Then
                     lblModuleNumber.Text = "PLC"
                 Else
-                    If ffs.IndiceModulo = -2 Then
+                    If frmScelta.IndiceModulo = -2 Then
                         modulo = mTWS.ModuloRTU1
                     Else
-                        modulo = mTWS.Moduli(ffs.IndiceModulo)
+                        modulo = mTWS.Moduli(frmScelta.IndiceModulo)
                     End If
                     lblModuleNumber.Text = modulo.ToString()
                 End If
-                lblModuleNumber.Tag = ffs.IndiceModulo
-                lblVariableNumber.Tag = ffs.IndiceVariabile
+                lblModuleNumber.Tag = frmScelta.IndiceModulo
+                lblVariableNumber.Tag = frmScelta.IndiceVariabile
 
-                If ffs.Bit < 0 Then
+                If frmScelta.Bit < 0 Then
                     lblBit.Text = String.Empty
                     lblBit.Tag = -1
 
                     Dim variabile As EVLETIX.Variabili.Variable
-                    If ffs.IndiceModulo = -1 Then
-                        variabile = mTWS.Variables(ffs.IndiceVariabile)
+                    If frmScelta.IndiceModulo = -1 Then
+                        variabile = mTWS.Variables(frmScelta.IndiceVariabile)
                     Else
-                        variabile = modulo.Variables(ffs.IndiceVariabile)
+                        variabile = modulo.Variables(frmScelta.IndiceVariabile)
                     End If
 
                     lblVariableNumber.Text = variabile.Nome
@@ -520,12 +520,12 @@ Public Class frmEditCanale
                         lblBit.Text = String.Empty
                         lblBit.Tag = 0
                     Else
-                        lblBit.Text = ffs.Bit.ToString()
-                        lblBit.Tag = ffs.Bit
+                        lblBit.Text = frmScelta.Bit.ToString()
+                        lblBit.Tag = frmScelta.Bit
                     End If
 
 
-                    Dim variabile As EVLETIX.Variabili.VariableBit = CType(modulo.Bits, List(Of Variabili.VariableBit))(ffs.IndiceVariabile)
+                    Dim variabile As EVLETIX.Variabili.VariableBit = CType(modulo.Bits, List(Of Variabili.VariableBit))(frmScelta.IndiceVariabile)
                     lblVariableNumber.Text = variabile.Nome
 
                     If txtNome.Text.Length = 0 Then
@@ -551,19 +551,19 @@ Public Class frmEditCanale
                 txtNome.Focus()
             End If
         Else
-            Dim ffs As New frmSceltaVarDR_IO(mTWS)
-            If ffs.ShowDialog() = DialogResult.OK Then
+            Dim frmScelta As New frmSceltaVarDR_IO(mTWS)
+            If frmScelta.ShowDialog() = DialogResult.OK Then
 
-                lblModuleNumber.Text = mTWS.Moduli(ffs.IndiceModulo).ToString()
-                lblModuleNumber.Tag = ffs.IndiceModulo
-                lblVariableNumber.Tag = ffs.IndiceVariabile
+                lblModuleNumber.Text = mTWS.Moduli(frmScelta.IndiceModulo).ToString()
+                lblModuleNumber.Tag = frmScelta.IndiceModulo
+                lblVariableNumber.Tag = frmScelta.IndiceVariabile
 
-                If ffs.Bit < 0 Then
+                If frmScelta.Bit < 0 Then
                     lblBit.Text = String.Empty
                     lblBit.Tag = -1
 
-                    Dim modulo As EVLETIX.Moduli.Modulo = mTWS.Moduli(ffs.IndiceModulo)
-                    Dim variabile As EVLETIX.Variabili.Variable = modulo.Variables(ffs.IndiceVariabile)
+                    Dim modulo As EVLETIX.Moduli.Modulo = mTWS.Moduli(frmScelta.IndiceModulo)
+                    Dim variabile As EVLETIX.Variabili.Variable = modulo.Variables(frmScelta.IndiceVariabile)
                     lblVariableNumber.Text = variabile.Nome
 
                     If txtNome.Text.Length = 0 Then
@@ -582,11 +582,11 @@ Public Class frmEditCanale
                     lblDataType.Text = mDS.DataType.FindByIDDataType(CType(variabile.TipoDato, Integer)).Name
                     lblDataType.Tag = variabile.TipoDato
                 Else
-                    lblBit.Text = ffs.Bit.ToString()
-                    lblBit.Tag = ffs.Bit
+                    lblBit.Text = frmScelta.Bit.ToString()
+                    lblBit.Tag = frmScelta.Bit
 
-                    Dim modulo As EVLETIX.Moduli.Modulo = mTWS.Moduli(ffs.IndiceModulo)
-                    Dim variabile As EVLETIX.Variabili.VariableBit = CType(modulo.Bits, List(Of EVLETIX.Variabili.VariableBit))(ffs.IndiceVariabile)
+                    Dim modulo As EVLETIX.Moduli.Modulo = mTWS.Moduli(frmScelta.IndiceModulo)
+                    Dim variabile As EVLETIX.Variabili.VariableBit = CType(modulo.Bits, List(Of EVLETIX.Variabili.VariableBit))(frmScelta.IndiceVariabile)
                     lblVariableNumber.Text = variabile.Nome
 
                     If txtNome.Text.Length = 0 Then
