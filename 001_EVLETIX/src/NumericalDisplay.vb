@@ -35,6 +35,9 @@ Public Class NumericalDisplay
                         ' alarm indicator.
                         lblHighHigh.Text = String.Empty
                     Else
+                        lblHigh.Visible = True
+                        lblLow.Visible = True
+                        lblLowLow.Visible = True
                         lblHighHigh.Text = "HH"
                     End If
 

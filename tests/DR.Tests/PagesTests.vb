@@ -137,6 +137,18 @@ Public Class PagesTests
             Dim d As ctlDisplay = Pagina(Of ctlDisplay)(f, "msVisualizzaDisplay")
             Dim riquadri = Trova(Of Control)(d, "dispContainer").Controls.OfType(Of NumericalDisplay)()
             Assert.Equal({"Temperatura", "Livello"}, riquadri.Select(Function(n) n.Canale.ChannelRow.Name))
+            ' Di ritorno da una pagina digitale con allarme, il riquadro analogico mostra le sue quattro spie.
+            Dim t = modMainDR.Progetto.DR.Tabelle
+            Dim pompa = t.Channels.FindChannelByName("Pompa")
+            pompa.AlarmEnabled = True
+            Dim r = t.ChannelPage.NewChannelPageRow
+            r.ChannelsRow = pompa
+            r.PagesRow = t.Pages.AddPagesRow("Digitale", 0, False, False, False)
+            r.Ordine = 1
+            t.ChannelPage.AddChannelPageRow(r)
+            Trova(Of ComboBox)(d, "cmbPagine").SelectedValue = r.PagesRow.IDPage
+            Trova(Of ComboBox)(d, "cmbPagine").SelectedValue = 1
+            Assert.Equal({True, True, True, True}, {"lblHighHigh", "lblHigh", "lblLow", "lblLowLow"}.Select(Function(n) Trova(Of Label)(riquadri(0), n).Visible))
         Finally
             ChiudiFinestraPrincipale(f)
         End Try
