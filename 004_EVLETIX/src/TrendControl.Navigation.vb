@@ -39,6 +39,8 @@ Partial Public Class TrendControl
 					If valoriReali(i) > max AndAlso valoriReali(i) <> hole Then max = valoriReali(i)
 					If valoriReali(i) < min AndAlso valoriReali(i) <> hole Then min = valoriReali(i)
 				Next
+				' A flat signal has no span: it is drawn at 0 rather than as NaN.
+				If max = min Then max = min + 1
 			Case TipoNormalizzazione.FondoScala
 				min = penna.BeginScale
 				max = penna.EndScale

@@ -43,7 +43,8 @@ Public Class JobTests
 
     <Fact>
     Public Sub APenPlotsTheRowsOfItsChannelAndNormalisesThem()
-        Dim tc = TV.NewTab(Opened("pen").f)
+        Dim f = Opened("pen").f
+        Dim tc = TV.NewTab(f)
         ChooseChannel(tc, 1, "T1")
         Dim y = SerieY(tc, 0)
         Assert.Equal(360, y.Length)
@@ -59,6 +60,15 @@ Public Class JobTests
         Dim p = CType(tc.grdPenne.Rows(1).DataSource, EVLETIX.Penna)
         Assert.Equal(55.9, p.Max, 6)
         Assert.Equal(20, p.Min, 6)
+        ' A flat signal has no span: it is drawn at 0.
+        Dim flat = TV.MakeDb("flat")
+        Using c As New System.Data.SQLite.SQLiteConnection("data source=" & flat)
+            c.Open()
+            TV.Exec(c, "UPDATE [DataTable1] SET [T1] = 20")
+        End Using
+        TV.Open(f, flat)
+        ChooseChannel(tc, 1, "T1")
+        Assert.Equal({0.0}, SerieY(tc, 0).Distinct())
     End Sub
 
     <Fact>
