@@ -104,9 +104,9 @@ Partial Public Class TrendControl
 
                 ' Restores the previous configuration by position: pen i takes the channel named
                 ' in mSetting.Pens(i). A name with no matching channel gives Nothing, which leaves
-                ' the pen unbound.
+                ' the pen unbound, as are the pens added after the configuration.
                 If mSetting IsNot Nothing Then  'caricamento della precedente configurazione
-                    For i As Integer = 0 To mPenne.Count - 1
+                    For i As Integer = 0 To Math.Min(mPenne.Count, mSetting.Pens.Count) - 1
                         mPenne(i).SetCanale(getChannelFromName(mSetting.Pens(i).CanaleSelezionato))
                     Next
                 End If

@@ -96,6 +96,11 @@ Public Class JobTests
         o.f.msFileConfigurazioniRecenti.DropDownItems(0).PerformClick()
         Assert.Equal("Pressione", o.f.TC.txtNome.Text)
         Assert.Equal("P1", o.f.TC.PenneSelezionate.Single)
+        ' With a pen more than the layout holds, the recording opens again and the layout's pen is restored.
+        o.f.TC.btnAddPen.PerformClick()
+        TV.Open(o.f, o.db)
+        Assert.True(o.f.TC.btnRipristina.Enabled)
+        Assert.Equal("P1", CType(o.f.TC.grdPenne.Rows(1).DataSource, EVLETIX.Penna).Canale)
     End Sub
 
     <Fact>
