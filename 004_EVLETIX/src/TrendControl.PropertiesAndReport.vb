@@ -563,10 +563,10 @@ Partial Public Class TrendControl
         colWidth = A4Width / dt.Columns.Count
 
         With mReport.Sections(SectionTypeEnum.Header)
-            Dim numCaptions As Integer = 0
+            Dim numCaptions As Integer = 1
             Dim tmpCaptions As String = mReportSettings.NomeAzienda
-            ' Counts one caption line per CRLF in the company name. For example, "Name" & vbCrLf &
-            ' "City" gives 1, so the text area is 600 twips high.
+            ' Counts the caption lines of the company name: one, plus one per CRLF. For example,
+            ' "Name" & vbCrLf & "City" gives 2, so the text area is 1200 twips high.
             Dim res As Integer = tmpCaptions.IndexOf(vbCrLf)
             While res <> -1
                 If (res + 1) < tmpCaptions.Length Then

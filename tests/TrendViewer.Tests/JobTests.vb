@@ -136,6 +136,15 @@ Public Class JobTests
                  End Sub)
         o.f.msStampaReportStampa.PerformClick()
         Assert.Contains(EVLETIX.TestiLoc.ErroreStampante, msg)
+        ' Without a logo, the table's header is as tall as the one line of the company name.
+        o.f.TC.SetReport = New EVLETIX.ReportSettings(Nothing, "Evletix", New List(Of String) From {"T1"}, TV.T0, TV.T0, 0, 0, Nothing)
+        Dim report As New C1.C1Report.C1Report
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(EVLETIX.TrendControl).GetField("mReport", flags).SetValue(o.f.TC, report)
+        Dim dt As New DataTable
+        dt.Columns.Add("T1")
+        GetType(EVLETIX.TrendControl).GetMethod("generaReport", flags).Invoke(o.f.TC, {dt})
+        Assert.Equal(600, report.Sections(C1.C1Report.SectionTypeEnum.Header).Height)
     End Sub
 
     <Fact>
