@@ -304,9 +304,9 @@ Partial Public Class TrendControl
         Dim daPrendere As Boolean = False
         Dim datePrec As Boolean
 
-        ' The cache is valid only for the same channels in the same order. Any change in count or
-        ' position forces a full reload.
-        If (canaliPrecedenti.Count = 0 OrElse canaliPrecedenti.Count <> canaliSelezionati.Count) Then
+        ' The cache is valid only for the same channels in the same order, and while mDati holds
+        ' them: a table emptied by opening a file has no columns. Any change forces a full reload.
+        If (canaliPrecedenti.Count = 0 OrElse canaliPrecedenti.Count <> canaliSelezionati.Count OrElse mDati.Columns.Count = 0) Then
             daPrendere = True
         Else
             ' verifica quali canali sono da prendere

@@ -60,7 +60,8 @@ Public Class JobTests
         Dim p = CType(tc.grdPenne.Rows(1).DataSource, EVLETIX.Penna)
         Assert.Equal(55.9, p.Max, 6)
         Assert.Equal(20, p.Min, 6)
-        ' A flat signal has no span: it is drawn at 0.
+        ' A flat signal has no span: it is drawn at 0. It comes from a second recording with the
+        ' same channels and times, which is read in place of the first one's rows.
         Dim flat = TV.MakeDb("flat")
         Using c As New System.Data.SQLite.SQLiteConnection("data source=" & flat)
             c.Open()
@@ -68,7 +69,9 @@ Public Class JobTests
         End Using
         TV.Open(f, flat)
         ChooseChannel(tc, 1, "T1")
-        Assert.Equal({0.0}, SerieY(tc, 0).Distinct())
+        y = SerieY(tc, 0)
+        Assert.Equal(360, y.Length)
+        Assert.Equal({0.0}, y.Distinct())
     End Sub
 
     <Fact>
